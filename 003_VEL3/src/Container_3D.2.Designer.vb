@@ -1,0 +1,55 @@
+Partial Class Container_3D
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents open_File_ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Container_3D_ToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Container_3D_OpenFileDialog As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents Protokol_3D_TextBox As System.Windows.Forms.TextBox
+    Friend WithEvents TreeView_3D As System.Windows.Forms.TreeView
+    Friend WithEvents Container_3D_ContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents import_Model_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TransformModelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteAllSelectedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteAllUnSelectedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteAllModellsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TransformAllSelectedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents export_Model_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents add_Test_Setup_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents create_model_group_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Add_Model_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents separate_model_group_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EigenschaftenSelectedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeletelSelectedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_delete_results As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents speicher_File_ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Container_3D_ImageList As System.Windows.Forms.ImageList
+    Friend WithEvents Simulation_Fortschritt As System.Windows.Forms.Panel
+    Friend WithEvents Panel_3D_min_max_werte As System.Windows.Forms.Panel
+    Friend WithEvents Label_3D_min_wert As System.Windows.Forms.Label
+    Friend WithEvents Label_3D_max_wert As System.Windows.Forms.Label
+    Friend WithEvents Panel_3D_Add_Modelle As System.Windows.Forms.Panel
+    Friend WithEvents Panel_3D_Start_Simu As System.Windows.Forms.Panel
+    Friend WithEvents Button_Start_MoM As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,57 @@
+Partial Class Container_3D
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents TextBox_3D_fstop As TextBox
+    Friend WithEvents TextBox_3D_fstart As TextBox
+    Friend WithEvents Timer1 As Timer
+    Friend WithEvents ComboBox_max_parallel As ComboBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Container_3D_SaveFileDialog As SaveFileDialog
+    Friend WithEvents Strom_ContextMenuStrip As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As ToolStripMenuItem
+    Friend WithEvents Text_Box_3D_min_wert As TextBox
+    Friend WithEvents Text_Box_3D_max_wert As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents TabControl_3D As TabControl
+    Friend WithEvents TabPage1 As TabPage
+    Friend WithEvents TabPage2 As TabPage
+    Friend WithEvents Panel_for_PictureBoxen As Panel
+    Friend WithEvents PictureBox_Phase_3D As PictureBox
+    Friend WithEvents PictureBox_Mag_3D As PictureBox
+    Friend WithEvents Panel_for_Settings As Panel
+    Friend WithEvents GroupBox3 As GroupBox
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents RadioButton5 As RadioButton
+    Friend WithEvents RadioButton6 As RadioButton
+    Friend WithEvents TextBox_Phase_Max_3D As TextBox
+    Friend WithEvents TextBox_Phase_Min_3D As TextBox
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents RadioButton_X_Achse_Log As RadioButton
+    Friend WithEvents RadioButton_X_Achse_Lin As RadioButton
+    Friend WithEvents TextBox_Frequenz_Max_3D As TextBox
+    Friend WithEvents TextBox_Frequenz_Min_3D As TextBox
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents Label10 As Label
+    Friend WithEvents Label11 As Label
+    Friend WithEvents RadioButton2 As RadioButton
+    Friend WithEvents RadioButton1 As RadioButton
+    Friend WithEvents TextBox_Mag_Max_3D As TextBox
+    Friend WithEvents TextBox_Mag_Min_3D As TextBox
+    Friend WithEvents Panel_3D_Ergebnisse As Panel
+    Friend WithEvents Panel_3D_Knoten_Eigenschaften As Panel
+    Friend WithEvents Label_Array_Size_3D As Label
+    Friend WithEvents Label22 As Label
+    Friend WithEvents Label14 As Label
+    Friend WithEvents Label12 As Label
+    Friend WithEvents Label13 As Label
+    Friend WithEvents Panel_Linien_Farbe_3D As Panel
+    Friend WithEvents CbBox_Linien_Art_3D As ComboBox
+    Friend WithEvents CbBox_Linien_Staerke_3D As ComboBox
+    Friend WithEvents Label_Pfad_der_Linie_3D As Label
+End Class

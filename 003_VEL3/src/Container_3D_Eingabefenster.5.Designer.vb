@@ -1,0 +1,4 @@
+Partial Class Container_3D_Eingabefenster
+    Inherits System.Windows.Forms.Form
+
+End Class

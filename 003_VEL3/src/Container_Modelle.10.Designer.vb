@@ -1,0 +1,62 @@
+Partial Class Container_Modelle
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DeleteSelectedPinToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteUnSelectedPinToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DeleteSelectedModelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteUnSelectedModelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteSelectedModelAndAssiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteUnSelectedModelAndAssignedPinsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents OpenIBISFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents Model_Info_dV_dt_fall_Max_TXB As System.Windows.Forms.TextBox
+    Friend WithEvents Model_Info_dV_dt_fall_Typ_TXB As System.Windows.Forms.TextBox
+    Friend WithEvents Model_Info_dV_dt_fall_Min_TXB As System.Windows.Forms.TextBox
+    Friend WithEvents Model_Info_dV_dt_rise_Max_TXB As System.Windows.Forms.TextBox
+    Friend WithEvents Model_Info_dV_dt_rise_Typ_TXB As System.Windows.Forms.TextBox
+    Friend WithEvents Model_Info_dV_dt_rise_Min_TXB As System.Windows.Forms.TextBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents Model_Info_C_comp_Max_TXB As System.Windows.Forms.TextBox
+    Friend WithEvents Model_Info_C_comp_Typ_TXB As System.Windows.Forms.TextBox
+    Friend WithEvents Model_Info_C_comp_Min_TXB As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Modell_IBIS2Spice_Start_Btn As System.Windows.Forms.Button
+    Friend WithEvents Model_IBIS2Spice_TextBox As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_IBIS_U_min_max_Clamp As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents TabPage_Mixed_Waveform As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage_SpiceModel As System.Windows.Forms.TabPage
+    Friend WithEvents ComboBox_IBIS_2_spice_ModelArt As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents Model_Info_dV_dt_fall_Typ_TXB_100 As System.Windows.Forms.TextBox
+    Friend WithEvents Model_Info_dV_dt_fall_Min_TXB_100 As System.Windows.Forms.TextBox
+    Friend WithEvents Model_Info_dV_dt_rise_Max_TXB_100 As System.Windows.Forms.TextBox
+    Friend WithEvents Model_Info_dV_dt_rise_Typ_TXB_100 As System.Windows.Forms.TextBox
+    Friend WithEvents Model_Info_dV_dt_rise_Min_TXB_100 As System.Windows.Forms.TextBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents TextBox_IBIS_Modell_Schaltfrequenz As System.Windows.Forms.TextBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents TextBox_IBIS_Modell_C_comp_Verhaeltnis As System.Windows.Forms.TextBox
+    Friend WithEvents PictureBox_IBIS_2_Spice As System.Windows.Forms.PictureBox
+    Friend WithEvents ToolTip_IBIS As System.Windows.Forms.ToolTip
+    Friend WithEvents TabControl_Kondensator_Kurven As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage_Wave_Form As System.Windows.Forms.TabPage
+    Friend WithEvents PictureBox_Modelle_Legende_Kondensator As System.Windows.Forms.PictureBox
+
+End Class

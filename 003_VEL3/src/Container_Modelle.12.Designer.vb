@@ -1,0 +1,52 @@
+Partial Class Container_Modelle
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripSeparator34 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator35 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CopyToClipboard_Strom_von_Zeit_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Container_Modelle_L_von_Strom_rechts_click_picture_Box_ContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ShowDataPoints_L_von_Strom_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator36 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents autoscale_x_y_L_von_Strom_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents autoscale_x_L_von_Strom_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents autoscale_y_L_von_Strom_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator37 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator38 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CopyToClipboard_L_von_Strom_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Induktivitaet_Modelle_ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator39 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator40 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabPage_Spice_Model_from_permeability As System.Windows.Forms.TabPage
+    Friend WithEvents Panel_for_Settings As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox_Impedanz_Inductor_Phase As System.Windows.Forms.GroupBox
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents RadioButton_Log_Phase_Impedanz_Inductor As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton_Lin_Phase_Impedanz_Inductor As System.Windows.Forms.RadioButton
+    Friend WithEvents TextBox_Phase_Max_Impedanz_Inductor As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_Phase_Min_Impedanz_Inductor As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox_Impedanz_Inductor_Frequenz As System.Windows.Forms.GroupBox
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents RadioButton_X_Achse_Log_Impedanz_Inductor As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton_X_Achse_Lin_Impedanz_Inductor As System.Windows.Forms.RadioButton
+    Friend WithEvents TextBox_Frequenz_Max_Impedanz_Inductor As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_Frequenz_Min_Impedanz_Inductor As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox_Impedanz_Inductor_Mag As System.Windows.Forms.GroupBox
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents RadioButton_log_Mag_Impedanz_Inductor As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton_lin_Mag_Impedanz_Inductor As System.Windows.Forms.RadioButton
+    Friend WithEvents TextBox_Mag_Max_Impedanz_Inductor As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_Mag_Min_Impedanz_Inductor As System.Windows.Forms.TextBox
+    Friend WithEvents Panel_for_PictureBoxen As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,54 @@
+Partial Class Container_Modelle
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PictureBox_Phase_Impedanz_Inductor As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox_Mag_Impedanz_Inductor As System.Windows.Forms.PictureBox
+    Friend WithEvents Model_Info_dV_dt_fall_Max_TXB_100 As System.Windows.Forms.TextBox
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Nachrichten_Panel_Modelle_rechts As System.Windows.Forms.Panel
+    Friend WithEvents Nachrichten_ToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Nachrichten_Panel_Modelle_links As System.Windows.Forms.Panel
+    Friend WithEvents Modelle__TextBox_Status As System.Windows.Forms.TextBox
+    Friend WithEvents ProgressBar_IBIS_Modelle_Status As System.Windows.Forms.ProgressBar
+    Friend WithEvents ProgressBar_Modelle_Status As System.Windows.Forms.ProgressBar
+    Friend WithEvents Label_IBIS_Modelle_Status As System.Windows.Forms.Label
+    Friend WithEvents Label_Modelle_Status As System.Windows.Forms.Label
+    Friend WithEvents Panel_Geometrie_Kerne As System.Windows.Forms.Panel
+    Friend WithEvents Inductor_Panel As System.Windows.Forms.Panel
+    Friend WithEvents Induktor_Anzahl_F_Punkte_downSample_TextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents Label73 As System.Windows.Forms.Label
+    Friend WithEvents Induktor_Resample_F_End_TextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label71 As System.Windows.Forms.Label
+    Friend WithEvents Induktor_Resample_F_Start_TextBox As System.Windows.Forms.TextBox
+    Friend WithEvents LOG_STEP_RadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents reduziere_Daten_max_hold_RadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents Container_Induktiviaet_rechts_click_picture_Box_Mue_Daten_ContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ShowDataPointsToolStripMenuItem_Induktor_Mue_Daten As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator41 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents autoscale_x_y_ToolStripMenuItem_Induktor_Mue_Daten As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents autoscale_x_ToolStripMenuItem_Induktor_Mue_Daten As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents autoscale_y_ToolStripMenuItem_Induktor_Mue_Daten As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator42 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents marker_ToolStripMenuItem_Induktor_Mue_Daten As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents delete_all_marker_ToolStripMenuItem_Induktor_Mue_Daten As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator43 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CopyToClipboardToolStripMenuItem_Induktor_Mue_Daten As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Induktor_ContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents Induktor_create_spice_model_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Vorschau_Impedanz_mit_Geometrie_Button As System.Windows.Forms.Button
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Induktor_save_analytical_impedance_to_z1p_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator44 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator45 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Induktor_Save_SpiceModel_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator46 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Induktor_Delete_Data_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Inductor_combine_Model__Baustelle_Panel As System.Windows.Forms.Panel
+    Friend WithEvents Inductor_current_saturation_Baustelle_Panel As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents ToolStripSeparator47 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,51 @@
+Partial Class Container_Modelle
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents TreeView_Modelle_parameter As System.Windows.Forms.TreeView
+    Friend WithEvents Modelle_Induktivitaet_Panel As System.Windows.Forms.Panel
+    Friend WithEvents Modelle_Kondensator_Panel As System.Windows.Forms.Panel
+    Friend WithEvents Modelle_Kondensator_TextBox12 As System.Windows.Forms.TextBox
+    Friend WithEvents Modelle_Kondensator_Button4 As System.Windows.Forms.Button
+    Friend WithEvents Modelle_Kondensator_TextBox11 As System.Windows.Forms.TextBox
+    Friend WithEvents Modelle_Kondensator_Label9 As System.Windows.Forms.Label
+    Friend WithEvents Modelle_Kondensator_C_min_TextBox10 As System.Windows.Forms.TextBox
+    Friend WithEvents Modelle_Kondensator_Label10 As System.Windows.Forms.Label
+    Friend WithEvents Modelle_Kondensator_C_max_TextBox9 As System.Windows.Forms.TextBox
+    Friend WithEvents Modelle_Kondensator_Label5 As System.Windows.Forms.Label
+    Friend WithEvents Modelle_Kondensator_U_min_TextBox5 As System.Windows.Forms.TextBox
+    Friend WithEvents Modelle_Kondensator_Label4 As System.Windows.Forms.Label
+    Friend WithEvents Modelle_Kondensator_U_max_TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents Modelle_Kondensator_Button3 As System.Windows.Forms.Button
+    Friend WithEvents Modelle_Kondensator_GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Modelle_Kondensator_GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Kondensator_Fit__TextBox_Daten_out As System.Windows.Forms.TextBox
+    Friend WithEvents Kondensator_Modelle_ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents PasteXyDataFromClipboardToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenXyDataFilleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowXyDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents Container_Modelle_rechts_click_picture_Box_ContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ShowDataPointsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents autoscale_x_y_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents autoscale_x_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents autoscale_y_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents marker_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents delete_all_marker_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CopyToClipboardToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Modell_Knoten_Eigenschaften_Panel As System.Windows.Forms.Panel
+    Friend WithEvents Label_Array_Size As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+End Class

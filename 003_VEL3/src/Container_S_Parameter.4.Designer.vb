@@ -1,0 +1,51 @@
+Partial Class Container_S_Parameter
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Berechne_2_Port_Shunt_in_1_Port_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TextBox_S_Parameter_TMP As System.Windows.Forms.TextBox
+    Friend WithEvents open_file_ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents save_file_ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents erzeuge_sNp_daten_aus_s2p_daten_ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents import_special_data_format As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_Math As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Filter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Berechne_ABCD_ParameterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Berechne_h_ParameterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Berechne_RL_ParameterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Berechne_RC_ParameterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Berechne_S_ParameterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem17 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem18 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Container_S_Parameter_rechts_click_picture_Box_ContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ShowDataPointsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents autoscale_x_y_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents autoscale_x_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents autoscale_y_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents marker_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents delete_all_marker_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CopyToClipboardToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PictureBox_S_Parameter_Marker As System.Windows.Forms.PictureBox
+    Friend WithEvents EQuelleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HQuelleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Welche_Quelle_Label As System.Windows.Forms.Label
+    Friend WithEvents FromYParameterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FromZParameterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FromYParameterToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FromZParameterToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MeasurementDataFromIpedanceAnalyserXXXToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents S_Parameter_ContextMenu_UnterKnoten As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents SkinModel4LadderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,53 @@
+Partial Class Container_dBuV
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PictureBox_dBuV_Zeitdaten_Legende As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox_dBuV_Ergebnisse_Marker As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox_dBuV_Ergebnisse_Legende As System.Windows.Forms.PictureBox
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents peak_werte_on_über_Box_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents avg_werte_on_über_Box_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents quasipeak_werte_on_über_Box_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents setting_for_FFT_GroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents use_fast_algo_RadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents use_slow_algo_RadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents Transducer_Panel As System.Windows.Forms.Panel
+    Friend WithEvents Transducer_FileName_TextBox As System.Windows.Forms.TextBox
+    Friend WithEvents open_Transducer_file_PictureBox As System.Windows.Forms.PictureBox
+    Friend WithEvents Transduce_const_Wert_TextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Transducer_file_RadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents Transducer_const_RadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents Transducer_off_RadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents new_ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents speicher_File_ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents CbBox_Linien_Art_dBuV_Ergebnisse_QuasiPeak As System.Windows.Forms.ComboBox
+    Friend WithEvents CbBox_Linien_Staerke_dBuV_Ergebnisse_QuasiPeak As System.Windows.Forms.ComboBox
+    Friend WithEvents Panel_Linien_Farbe_dBuV_Ergebnisse_QuasiPeak As System.Windows.Forms.Panel
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents Schreibe_Daten_zum_Test_in_Dateien_GroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents CheckBox_speicher_Daten_aller_Fenster_nach_dem_Sampling As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox_speicher_Daten_aller_Fenster As System.Windows.Forms.CheckBox
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents TextBox_speicher_Daten_Nach As System.Windows.Forms.TextBox
+    Friend WithEvents more_user_settings_GroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents verfügbare_Band_Breiten_TextBox As System.Windows.Forms.TextBox
+    Friend WithEvents up_date_BW_List_Button As System.Windows.Forms.Button
+    Friend WithEvents zeige_Filter_Kurven_Button As System.Windows.Forms.Button
+    Friend WithEvents show_FFT_Windows_Panel As System.Windows.Forms.Panel
+    Friend WithEvents exit_FFT_Windows_Button As System.Windows.Forms.Button
+    Friend WithEvents FFT_Window_gugenPanel As System.Windows.Forms.Panel
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents Kaiser12_show_FFT_Winow_CheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,57 @@
+Partial Class Container_dBuV
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents BerechneMitTransducerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReduziereDatenpunkteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dBuV_max_Fenster_der_BW_Begrenzung_TextBox As System.Windows.Forms.TextBox
+    Friend WithEvents dBuV_max_Fenster_der_BW_Begrenzung_CheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents FFT_slow_parallel_CheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents start_stop_dummy_Button As System.Windows.Forms.Button
+    Friend WithEvents Transducer_FilePfad_Label As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Single_Shot_ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Single_Shot_RadioButton3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Lbl_Ausgewaehlter_Knoten_dBuV_Zeit_Eigenschaften As System.Windows.Forms.Label
+    Friend WithEvents Panel14 As System.Windows.Forms.Panel
+    Friend WithEvents Transducer_Panel_Start_Button As System.Windows.Forms.Button
+    Friend WithEvents Transducer_file_Berechne_auch_Phase_CheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents ToLTSpiceDataForPlotSettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToLTSpiceDataForPlotSettingsToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Nachrichten_Panel As System.Windows.Forms.Panel
+    Friend WithEvents Nachrichten_ListView_dBuV As System.Windows.Forms.ListView
+    Friend WithEvents Nachrichten_ToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents Nachrichten_clear_ToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Button_test As System.Windows.Forms.Button
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Nachrichten_Panel_links As System.Windows.Forms.Panel
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_für_Schrittweite As System.Windows.Forms.TextBox
+    Friend WithEvents Start_Parallel_Analyse_zum_Test As System.Windows.Forms.Button
+    Friend WithEvents MathToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToTransducerFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RadioButton_dBuV_Ergebniss_lin As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton_dBuV_Ergebniss_log As System.Windows.Forms.RadioButton
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Knoten_Eigenschaften_Daten_Panel_Zeit As System.Windows.Forms.Panel
+    Friend WithEvents Lbl_Ausgewaehlter_Knoten_dBuV_Zeit_Daten_T_Step_min As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label76 As System.Windows.Forms.Label
+    Friend WithEvents Label77 As System.Windows.Forms.Label
+    Friend WithEvents Label79 As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Ausgewaehlter_Knoten_dBuV_Zeit_Daten As System.Windows.Forms.Label
+    Friend WithEvents Label82 As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Ausgewaehlter_Knoten_dBuV_Zeit_Daten_y_max As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Ausgewaehlter_Knoten_dBuV_Zeit_Daten_y_min As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Ausgewaehlter_Knoten_dBuV_Zeit_Daten_f_max As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Ausgewaehlter_Knoten_dBuV_Zeit_Daten_Daten_Punkte As System.Windows.Forms.Label
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+End Class

@@ -1,0 +1,57 @@
+Partial Class Container_dBuV
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents reduziere_Daten_avg_RadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents reduziere_Daten_max_hold_RadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel15 As System.Windows.Forms.Panel
+    Friend WithEvents Reduziere_Daren_Ergebniss_Start_Button As System.Windows.Forms.Button
+    Friend WithEvents f_Source_for_AC_simulation As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButton8 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton9 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton10 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton11 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton12 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton13 As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel31 As System.Windows.Forms.Panel
+    Friend WithEvents f_Source_for_AC_simulation_export_Start_Button6 As System.Windows.Forms.Button
+    Friend WithEvents RadioButton_qPeak_AC_Sim As RadioButton
+    Friend WithEvents RadioButton_rms_AC_Sim As RadioButton
+    Friend WithEvents RadioButton_avg_AC_Sim As RadioButton
+    Friend WithEvents RadioButton_peak_AC_Sim_single_shot As RadioButton
+    Friend WithEvents RadioButton_peak_AC_Sim As RadioButton
+    Friend WithEvents f_Source_for_TD_simulation As Panel
+    Friend WithEvents GroupBox18 As GroupBox
+    Friend WithEvents RadioButton_peak_TD_Sim As RadioButton
+    Friend WithEvents RadioButton_qPeak_TD_Sim As RadioButton
+    Friend WithEvents RadioButton_rms_TD_Sim As RadioButton
+    Friend WithEvents RadioButton_avg_TD_Sim As RadioButton
+    Friend WithEvents RadioButton_peak_TD_Sim_single_shot As RadioButton
+    Friend WithEvents GroupBox19 As GroupBox
+    Friend WithEvents RadioButton6 As RadioButton
+    Friend WithEvents RadioButton7 As RadioButton
+    Friend WithEvents RadioButton14 As RadioButton
+    Friend WithEvents RadioButton15 As RadioButton
+    Friend WithEvents RadioButton16 As RadioButton
+    Friend WithEvents RadioButton17 As RadioButton
+    Friend WithEvents Panel24 As Panel
+    Friend WithEvents f_Source_for_TD_simulation_export_Start_Button6 As Button
+    Friend WithEvents reduziere_Daten_Welvetia_test_Value_RadioButton As RadioButton
+    Friend WithEvents Label86 As Label
+    Friend WithEvents Resample_Split_Frequenz_TextBox4 As TextBox
+    Friend WithEvents F_Bereich_Reduziere_Daten_Help_Button As Button
+    Friend WithEvents Export_dBuV_Freq_MAG_Phase_DataToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents Export_dBuV_FreqPeakAvgQPeakRMSToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents SimpleCsvDataToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents import_Freq_MAG_Phase_DataToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FromCSVDataFreqMAGPeakToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MeasurementReceiverToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CSTDataFromClipboardToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents import_measurement_receiver_ESL3 As ToolStripMenuItem
+    Friend WithEvents import_measurement_receiver_software_EMC32 As ToolStripMenuItem
+    Friend WithEvents CSTData_dB_FromClipboardToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CSTData_dBuV_FromClipboardToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents calculate_max_hold_from_selected_results As ToolStripMenuItem
+    Friend WithEvents Export_Freq_RE_IM_DataToolStripMenuItem As ToolStripMenuItem
+End Class

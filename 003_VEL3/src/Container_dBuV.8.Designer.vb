@@ -1,0 +1,53 @@
+Partial Class Container_dBuV
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Knoten_Eigenschaften_Panel_Zeit As System.Windows.Forms.Panel
+    Friend WithEvents Label_Array_Size_dBuV_Zeit As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Panel_Linien_Farbe_dBuV_Zeit As System.Windows.Forms.Panel
+    Friend WithEvents CbBox_Linien_Art_dBuV_Zeit As System.Windows.Forms.ComboBox
+    Friend WithEvents CbBox_Linien_Staerke_dBuV_Zeit As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_Pfad_der_Linie_dBuV_Zeit As System.Windows.Forms.Label
+    Friend WithEvents Label_Text_der_Linie_dBuV_Zeit As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label_Art_der_Linie_dBuV_Zeit As System.Windows.Forms.Label
+    Friend WithEvents Label_Staerke_der_Linie_dBuV_Zeit As System.Windows.Forms.Label
+    Friend WithEvents Label_Farbe_der_Linie_dBuV_Zeit As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Ausgewaehlter_Knoten_dBuV_Zeit As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Ausgewaehlter_Knoten_Eigenschaften_dBuV_Zeit As System.Windows.Forms.Label
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents Grenzwerte_dBuV_ContextMenuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents Erstellen_eines_Grenzwertes_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents öffner_Grenzwert_Daten_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents speicher_Grenzwert_linie_ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents berechne_min_Grenzwert_Linie_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents edit_show_Grenzwert_Linie_ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem16 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PictureBox_dBuV_Ergebnisse As PictureBox
+    Friend WithEvents dBuV_Settings_Ergebnisse_GroupBox As GroupBox
+    Friend WithEvents CheckBox2 As CheckBox
+    Friend WithEvents GroupBox5 As GroupBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents TextBox_dBuV_Ergebnisse_Frequenz_max As TextBox
+    Friend WithEvents TextBox_dBuV_Ergebnisse_Frequenz_min As TextBox
+    Friend WithEvents GroupBox6 As GroupBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents Label16 As Label
+    Friend WithEvents TextBox_dBuV_Ergebnisse_Amplitue_min As TextBox
+    Friend WithEvents TextBox_dBuV_Ergebnisse_Amplitue_max As TextBox
+    Friend WithEvents ToolStripSeparator11 As ToolStripSeparator
+    Friend WithEvents Lösche_Grenzwert_Linie_ToolStripMenuItem As ToolStripMenuItem
+End Class

@@ -1,0 +1,55 @@
+Partial Class Container_dBuV
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Knoten_Eigenschaften_Panel_Grenzwerte As System.Windows.Forms.Panel
+    Friend WithEvents Label_Array_Size_dBuV_Grenzwerte As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Panel_Linien_Farbe_dBuV_Grenzwerte As System.Windows.Forms.Panel
+    Friend WithEvents CbBox_Linien_Art_dBuV_Grenzwerte As System.Windows.Forms.ComboBox
+    Friend WithEvents CbBox_Linien_Staerke_dBuV_Grenzwerte As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_Pfad_der_Linie_dBuV_Grenzwerte As System.Windows.Forms.Label
+    Friend WithEvents Label_Text_der_Linie_dBuV_Grenzwerte As System.Windows.Forms.Label
+    Friend WithEvents Label_Art_der_Linie_dBuV_Grenzwerte As System.Windows.Forms.Label
+    Friend WithEvents Label_Staerke_der_Linie_dBuV_Grenzwerte As System.Windows.Forms.Label
+    Friend WithEvents Label_Farbe_der_Linie_dBuV_Grenzwerte As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Ausgewaehlter_Knoten_dBuV_Grenzwerte As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Ausgewaehlter_Knoten_Eigenschaften_dBuV_Grenzwerte As System.Windows.Forms.Label
+    Friend WithEvents Knoten_Eigenschaften_Panel_Ergebnisse As System.Windows.Forms.Panel
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label_Array_Size_dBuV_Ergebniss As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Panel_Linien_Farbe_dBuV_Ergebnisse_Peak As System.Windows.Forms.Panel
+    Friend WithEvents CbBox_Linien_Art_dBuV_Ergebnisse_Peak As System.Windows.Forms.ComboBox
+    Friend WithEvents CbBox_Linien_Staerke_dBuV_Ergebnisse_Peak As System.Windows.Forms.ComboBox
+    Friend WithEvents Label_Pfad_der_Linie_dBuV_Ergebnisse As System.Windows.Forms.Label
+    Friend WithEvents Label_Text_der_Linie_Ergebnisse As System.Windows.Forms.Label
+    Friend WithEvents Label_Art_der_Linie_dBuV_Ergebnisse_dim1 As System.Windows.Forms.Label
+    Friend WithEvents Label_Staerke_der_Linie_dBuV_Ergebnisse_dim1 As System.Windows.Forms.Label
+    Friend WithEvents Label_Farbe_der_Linie_dBuV_Ergebnisse_dim1 As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Ausgewaehlter_Knoten_dBuV_Ergebnisse As System.Windows.Forms.Label
+    Friend WithEvents Label_Art_der_Linie_dBuV_Ergebnisse_dim2 As System.Windows.Forms.Label
+    Friend WithEvents Label_Staerke_der_Linie_dBuV_Ergebnisse_dim2 As System.Windows.Forms.Label
+    Friend WithEvents Label_Farbe_der_Linie_dBuV_Ergebnisse_dim2 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents CbBox_Linien_Art_dBuV_Ergebnisse_AVG As System.Windows.Forms.ComboBox
+    Friend WithEvents CbBox_Linien_Staerke_dBuV_Ergebnisse_AVG As System.Windows.Forms.ComboBox
+    Friend WithEvents Panel_Linien_Farbe_dBuV_Ergebnisse_AVG As System.Windows.Forms.Panel
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents Stop_FFT_Button As System.Windows.Forms.Button
+    Friend WithEvents Start_FFT_Button As System.Windows.Forms.Button
+    Friend WithEvents Label2_dBuV As System.Windows.Forms.Label
+    Friend WithEvents Label1_dBuV As System.Windows.Forms.Label
+    Friend WithEvents ProgressBar2_dBuV As System.Windows.Forms.ProgressBar
+    Friend WithEvents ProgressBar1_dBuV As System.Windows.Forms.ProgressBar
+    Friend WithEvents Single_Shot_Panel As System.Windows.Forms.Panel
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Single_Shot_TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Single_Shot_TextBox1 As System.Windows.Forms.TextBox
+End Class
