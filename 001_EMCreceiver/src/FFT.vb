@@ -949,7 +949,7 @@ Module FFT
                         ''''must be here, else min values wrong result, y_berechune is changing with the counter, in case of min (quasi min hold)
                         fftresults(counter_a, Windows_max_check_count) = y_berechnung
 
-                        x_SignalFrequenzNew_Array(counter_a) = 1000000.0 * counter_a ''in Hz
+                        x_SignalFrequenzNew_Array(counter_a) = Daten_Simulation_Array(counter_z, 3) * counter_a * 1000 ''in Hz
                         If y_berechnung > strValues_quasi_max(counter_a) Then
                             strValues_quasi_max(counter_a) = y_berechnung
                         End If

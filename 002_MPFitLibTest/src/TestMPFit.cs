@@ -14,6 +14,8 @@ namespace MPFitLib.Test
         /// </summary>
         public static void Main(string[] args)
         {
+            // VEL3 writes and reads these files with en-US numbers, whatever the system locale
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture;
             if (args.Length == 4)
             {
 
