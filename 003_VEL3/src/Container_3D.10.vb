@@ -392,7 +392,7 @@ Partial Public Class Container_3D
                     newNode1.Text = "EMCoS import"
                     ' Name packs several fields joined by the same separator token. The line
                     ' colour is the first entry of Linien_Farben_3D_Simulation.
-                    newNode1.Name = "CST import62suaMelluMpfad_der_Datei62suaMelluM" & Linien_Farben_3D_Simulation.Item(0) & "62suaMelluM262suaMelluM0"
+                    newNode1.Name = "CST import62suaMelluMpfad_der_Datei62suaMelluM" & Linien_Farben_3D_Simulation(0) & "62suaMelluM262suaMelluM0"
                     newNode1.BackColor = Color.White
                     newNode1.ForeColor = Color.Black
                     newNode1.Tag = data_haupt

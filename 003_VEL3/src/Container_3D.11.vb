@@ -118,7 +118,12 @@ Partial Public Class Container_3D
         End If
     End Sub
     Private Sub PictureBox_add_Stromquelle_3D_Click(sender As System.Object, e As System.EventArgs) Handles PictureBox_add_Stromquelle_3D.Click
-
+        If Not (My.Forms.Container_3D_Eingabefenster.Visible) Then
+            My.Forms.Container_3D_Eingabefenster.Objekt_TAG_zum_Löschen.Text = "0"
+            My.Forms.Container_3D_Eingabefenster.Text = "Erstelle Stromquelle"
+            My.Forms.Container_3D_Eingabefenster.Show(Me)
+            My.Forms.Container_3D_Eingabefenster.Visible = True
+        End If
     End Sub
 
     Private Sub PictureBox_add_Wire_Click(sender As System.Object, e As System.EventArgs) Handles PictureBox_add_Wire.Click
@@ -196,7 +201,7 @@ Partial Public Class Container_3D
     ''' Covers the form with a waiting message. Refresh paints it before the folder delete and the
     ''' sleep block the UI thread.
     ''' </summary>
-    Private Sub Container_3D_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Container_3D_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim striPfad As String
         Protokol_3D_TextBox.Dock = DockStyle.Fill
         Protokol_3D_TextBox.Clear()
@@ -210,7 +215,7 @@ Partial Public Class Container_3D
             Threading.Thread.Sleep(2000)
         End If
     End Sub
-    Private Sub Container_3D_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub Container_3D_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         ' RGB returns a Win32 colour value, which is why FromWin32 is needed to get a Color.
         Maus_Over_Farbe = ColorTranslator.FromWin32(RGB(230, 250, 255))

@@ -140,6 +140,17 @@ Partial Public Class Container_3D
                 If Not Container_3D_Eingabefenster.Visible Then
                     Container_3D_Eingabefenster.Objekt_TAG_zum_Löschen.Text = CType(colect_selected_Knoten.Tag, String)
                     Container_3D_Eingabefenster.Text = "properties RLC Parallel"
+                    Container_3D_Eingabefenster.RLC_Par_Name_TextBox.Text = colect_selected_Knoten.Text
+                    Container_3D_Eingabefenster.wire_segmente_TextBox.Text = token(2)
+                    Container_3D_Eingabefenster.RLC_Par_x_start_TextBox.Text = token(3)
+                    Container_3D_Eingabefenster.RLC_Par_y_start_TextBox.Text = token(4)
+                    Container_3D_Eingabefenster.RLC_Par_z_start_TextBox.Text = token(5)
+                    Container_3D_Eingabefenster.RLC_Par_x_ende_TextBox.Text = token(6)
+                    Container_3D_Eingabefenster.RLC_Par_y_ende_TextBox.Text = token(7)
+                    Container_3D_Eingabefenster.RLC_Par_z_ende_TextBox.Text = token(8)
+                    Container_3D_Eingabefenster.RLC_Par_R_TextBox.Text = Replace(token(10), "R_Par", "")
+                    Container_3D_Eingabefenster.RLC_Par_L_TextBox.Text = Replace(token(11), "L_Par", "")
+                    Container_3D_Eingabefenster.RLC_Par_C_TextBox.Text = Replace(token(12), "C_Par", "")
 
                     Container_3D_Eingabefenster.Show(Me)
                     Container_3D_Eingabefenster.Visible = True
@@ -336,9 +347,10 @@ l1:
     End Sub
     ''' <summary>
     ''' This fills the array the same way as the collector above, leaving a trailing empty slot.
+    ''' Only un-selected leaves that carry a 3D object ("hash/hash" Tag) are taken, not the ground node.
     ''' </summary>
     Public Sub TreeView_3D_Anzahl_der_Nicht_Ausgewählten_Knoten(ByRef n As TreeNode, ByRef n_colect() As TreeNode)
-        If n.GetNodeCount(True) = 0 AndAlso (n.BackColor = Knoten_Selektiert_Back_Farbe Or n.IsSelected) Then
+        If n.GetNodeCount(True) = 0 AndAlso InStr(CStr(n.Tag), "/") > 0 AndAlso n.Name <> "GND_Plane" AndAlso Not (n.BackColor = Knoten_Selektiert_Back_Farbe Or n.IsSelected) Then
             n_colect(UBound(n_colect)) = n
             ReDim Preserve n_colect(UBound(n_colect) + 1)
         End If

@@ -252,7 +252,7 @@ Partial Public Class Container_3D
     Public Sub zeichne_ein_RLC_Par_Endgültig(ByVal label As String, ByVal segmente As Integer, ByVal x_start As Double, ByVal y_start As Double, ByVal z_start As Double, ByVal x_ende As Double, ByVal y_ende As Double, ByVal z_ende As Double, ByVal R_Ser As String, ByVal L_Ser As String, ByVal C_Ser As String)
         ' The returned hash code identifies the drawn 3D object and is stored with the tree node,
         ' linking the two.
-        Dim hash_code As Integer = UserControl11.zeichne_ein_RLC(label, x_start, y_start, z_start, x_ende, y_ende, z_ende)
+        Dim hash_code As String = UserControl11.zeichne_ein_RLC(label, x_start, y_start, z_start, x_ende, y_ende, z_ende)
         Erstelle_Knoten_für_ein_RLC(label, "RLC_Par", x_start, y_start, z_start, x_ende, y_ende, z_ende, R_Ser, L_Ser, C_Ser, hash_code)
     End Sub
     Public Sub zeichne_ein_RLC_Ser_Endgültig(ByVal label As String, ByVal segmente As Integer, ByVal x_start As Double, ByVal y_start As Double, ByVal z_start As Double, ByVal x_ende As Double, ByVal y_ende As Double, ByVal z_ende As Double, ByVal R_Ser As String, ByVal L_Ser As String, ByVal C_Ser As String)

@@ -75,7 +75,7 @@ Partial Public Class Container_3D
     ''' a NullReferenceException.
     ''' </summary>
     Dim Eltern_Knoten As String
-    Dim GND_Plane_Hash_Code As String
+    Dim GND_Plane_Hash_Code As String = "0/0" ' freespace before any ground deletes nothing
 
     Dim welche_pictureBox_wurde_Angeklickt As String
     Dim Daten_Punkte_Spannung_Strom_Darstellen As Boolean

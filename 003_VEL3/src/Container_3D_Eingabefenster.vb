@@ -6,7 +6,7 @@ Partial Public Class Container_3D_Eingabefenster
     ''' next time it is shown. Before hiding, the subtitle, marker points and any preview object are
     ''' removed from the 3D view.
     ''' </summary>
-    Private Sub Container_3D_Eingabefenster_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub Container_3D_Eingabefenster_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         If e.CloseReason = CloseReason.UserClosing Then
             e.Cancel = True
             Visible = False
@@ -20,7 +20,7 @@ Partial Public Class Container_3D_Eingabefenster
         Container_3D.TreeView_3D.Enabled = True
     End Sub
 
-    Private Sub Container_3D_Eingabefenster_Load(sender As Object, e As EventArgs)
+    Private Sub Container_3D_Eingabefenster_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' The form is positioned relative to the main window, 200 pixels right of and 25 pixels
         ' below its top-left corner.
@@ -81,7 +81,7 @@ Partial Public Class Container_3D_Eingabefenster
     ''' matching the window Text is docked to fill. The caller must set Text to one of the exact
     ''' strings below before showing the form. If nothing matches, no tab control is visible.
     ''' </summary>
-    Private Sub Container_3D_Eingabefenster_VisibleChanged(sender As Object, e As EventArgs)
+    Private Sub Container_3D_Eingabefenster_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
         If Visible = True Then
             Container_3D.Sub_Titel_an_aus("press 'ESC-key* for ... : delete marker points")
 

@@ -598,6 +598,7 @@ Module Container_3D_Module
                             ' depth-first by TreeView_3D_save_alle_Knoten. Zeile is advanced here,
                             ' so the outer For resumes after them, and a file that ends early
                             ' throws.
+                            Gruppen_Knoten_Index = t_View.Nodes(Haupt_Knoten_Nummer).Nodes.Add(New TreeNode With {.Text = Fields(5), .Name = Fields(6), .Tag = 0})
                             For Unterknoten = 0 To CInt(Fields(1)) - 1
                                 Dim Unter_Knoten As New TreeNode
                                 Zeile += 1

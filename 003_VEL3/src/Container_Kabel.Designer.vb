@@ -42,6 +42,9 @@ Partial Class Container_Kabel
         Me.TabPage1 = New System.Windows.Forms.TabPage()
         Me.ElementHost_Kabel = New System.Windows.Forms.Integration.ElementHost()
         Me.UserControl22 = New VEL3.UserControl2()
+        Me.TabPage2 = New System.Windows.Forms.TabPage()
+        Me.ElementHost_Kabel_Verlegt = New System.Windows.Forms.Integration.ElementHost()
+        Me.UserControl21 = New VEL3.UserControl2()
         Me.Panel4 = New System.Windows.Forms.Panel()
         Me.Kabel_OpenFileDialog = New System.Windows.Forms.OpenFileDialog()
         Me.Container_Kabel_ContextMenuStrip = New System.Windows.Forms.ContextMenuStrip(Me.components)
@@ -257,6 +260,7 @@ Partial Class Container_Kabel
         'TabControl_Kabel
         '
         Me.TabControl_Kabel.Controls.Add(Me.TabPage1)
+        Me.TabControl_Kabel.Controls.Add(Me.TabPage2)
         Me.TabControl_Kabel.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TabControl_Kabel.Location = New System.Drawing.Point(0, 0)
         Me.TabControl_Kabel.Name = "TabControl_Kabel"
@@ -283,6 +287,26 @@ Partial Class Container_Kabel
         Me.ElementHost_Kabel.Size = New System.Drawing.Size(692, 272)
         Me.ElementHost_Kabel.TabIndex = 0
         Me.ElementHost_Kabel.Child = Me.UserControl22
+        '
+        'TabPage2
+        '
+        Me.TabPage2.Controls.Add(Me.ElementHost_Kabel_Verlegt)
+        Me.TabPage2.Location = New System.Drawing.Point(4, 22)
+        Me.TabPage2.Name = "TabPage2"
+        Me.TabPage2.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPage2.Size = New System.Drawing.Size(698, 278)
+        Me.TabPage2.TabIndex = 1
+        Me.TabPage2.Text = "Kabel Verlegt"
+        Me.TabPage2.UseVisualStyleBackColor = True
+        '
+        'ElementHost_Kabel_Verlegt
+        '
+        Me.ElementHost_Kabel_Verlegt.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ElementHost_Kabel_Verlegt.Location = New System.Drawing.Point(3, 3)
+        Me.ElementHost_Kabel_Verlegt.Name = "ElementHost_Kabel_Verlegt"
+        Me.ElementHost_Kabel_Verlegt.Size = New System.Drawing.Size(692, 272)
+        Me.ElementHost_Kabel_Verlegt.TabIndex = 0
+        Me.ElementHost_Kabel_Verlegt.Child = Me.UserControl21
         '
         'Panel4
         '
@@ -480,6 +504,8 @@ Partial Class Container_Kabel
     Friend WithEvents Panel4 As System.Windows.Forms.Panel
     Friend WithEvents TabControl_Kabel As System.Windows.Forms.TabControl
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents ElementHost_Kabel_Verlegt As Integration.ElementHost
     Friend WithEvents Kabel_OpenFileDialog As System.Windows.Forms.OpenFileDialog
     Friend WithEvents TreeView_Kabel As System.Windows.Forms.TreeView
     Friend WithEvents Panel1 As System.Windows.Forms.Panel

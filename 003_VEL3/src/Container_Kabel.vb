@@ -268,6 +268,11 @@ Public Class Container_Kabel
     End Sub
 
 
+    Private Sub ToolStripMenuItem4_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem4.Click
+        ' Kabel Model löschen (das Menü zeigt den Eintrag nur unter "Kabel Modelle")
+        TreeView_Kabel.SelectedNode.Remove()
+    End Sub
+
     Private Sub ToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem5.Click
         If Container_Kabel_Eingabefenster.Visible = False Then
             Container_Kabel_Eingabefenster.Left = 100

@@ -233,12 +233,12 @@ Partial Public Class Container_Modelle
         Pin_Info_R_Typ_TXB.Text = daten(1)
         Pin_Info_R_Max_TXB.Text = daten(3)
 
-        daten = COMPONENT_DESCRIPTION(4, 1).Split(t, StringSplitOptions.RemoveEmptyEntries)
+        daten = COMPONENT_DESCRIPTION(4, 1).Replace("H", "").Split(t, StringSplitOptions.RemoveEmptyEntries)
         Pin_Info_L_Min_TXB.Text = daten(2)
         Pin_Info_L_Typ_TXB.Text = daten(1)
         Pin_Info_L_Max_TXB.Text = daten(3)
 
-        daten = COMPONENT_DESCRIPTION(5, 1).Split(t, StringSplitOptions.RemoveEmptyEntries)
+        daten = COMPONENT_DESCRIPTION(5, 1).Replace("F", "").Split(t, StringSplitOptions.RemoveEmptyEntries)
         Pin_Info_C_Min_TXB.Text = daten(2)
         Pin_Info_C_Typ_TXB.Text = daten(1)
         Pin_Info_C_Max_TXB.Text = daten(3)

@@ -180,7 +180,7 @@ Partial Public Class Container_Modelle
                             Exit For
                         End If
                         Variation_Hilfe = Schleifen_min_max_index
-                        If (System.Text.RegularExpressions.Regex.IsMatch(Info_Vergleicher_Zeile_up, "\s?" + Variation_Hilfe + "\s?=", System.Text.RegularExpressions.RegexOptions.IgnoreCase)) Then
+                        If (System.Text.RegularExpressions.Regex.IsMatch(Info_Vergleicher_Zeile_up, "\s?" + Regex.Escape(Variation_Hilfe), System.Text.RegularExpressions.RegexOptions.IgnoreCase)) Then
                             '' jetzt muss ich alle weiteren Zeilen abarbeiten bis ein neues "[" erkannt wird
                             For nr_index_2 As Integer = nr_index + 1 To UBound(aktueller_Node_IBIS.Modelle_Orginal_Daten)
                                 Info_Vergleicher_Zeile_down = aktueller_Node_IBIS.Modelle_Orginal_Daten(nr_index_2)
@@ -327,7 +327,7 @@ Partial Public Class Container_Modelle
                             Exit For
                         End If
                         Variation_Hilfe = Schleifen_min_max_index
-                        If (System.Text.RegularExpressions.Regex.IsMatch(Info_Vergleicher_Zeile_up, "\s?" + Variation_Hilfe + "\s?=", System.Text.RegularExpressions.RegexOptions.IgnoreCase)) Then
+                        If (System.Text.RegularExpressions.Regex.IsMatch(Info_Vergleicher_Zeile_up, "\s?" + Regex.Escape(Variation_Hilfe), System.Text.RegularExpressions.RegexOptions.IgnoreCase)) Then
                             '' jetzt muss ich alle weiteren Zeilen abarbeiten bis ein neues "[" erkannt wird
                             For nr_index_2 As Integer = nr_index + 1 To UBound(aktueller_Node_IBIS.Modelle_Orginal_Daten)
                                 Info_Vergleicher_Zeile_down = aktueller_Node_IBIS.Modelle_Orginal_Daten(nr_index_2)

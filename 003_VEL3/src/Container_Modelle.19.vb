@@ -112,7 +112,7 @@ Partial Public Class Container_Modelle
 
         args = ""
         LT_startargs(0) = "-b"
-        LT_startargs(1) = Spice_K_List
+        LT_startargs(1) = """" & Spice_K_List & """"
         LT_startargs(2) = "-ascii "
 
 

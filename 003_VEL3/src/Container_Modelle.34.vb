@@ -694,8 +694,8 @@ Partial Public Class Container_Modelle
 
         ' Es handelt sich um den Haupt Knoten ??
         aktueller_Node_IBIS = n
-        Modelle_IBIS_Panel.Visible = True
         Modelle_IBIS_Panel.Dock = DockStyle.Fill
+        Modelle_IBIS_Panel.Visible = True
         Modelle_IBIS_Panel.BringToFront()
 
         If IsNothing(n.Parent) Then
@@ -718,6 +718,7 @@ Partial Public Class Container_Modelle
 
         ' Es handelt sich um einen 3 Level = Fahnen Knoten
         If n.Level = 3 Then
+            If n.Parent.Text = "Component" Then Zeige_IBIS_Pin_Daten() Else Zeige_IBIS_Kurven()
 
         End If
 

@@ -512,5 +512,45 @@ Partial Public Class Container_Modelle
         End If
     End Sub
 
+    ''' <summary>
+    ''' Impedance of a ferrite ring after Olbrich (as Suche_Induktor_Kern.Berechne_R_L_Werte_aus_Daten_nach_Olbrich):
+    ''' Z = omega*(mu'' + j*mu')*mu0*A/l with A = (ra-ri)*h and l = pi*(ra+ri); geometry in m, f in MHz.
+    ''' Fills the same arrays and min/max ranges as the Stadler routine.
+    ''' </summary>
+    Public Sub Berechne_Impedanz_eines_Ferrit_Ringes_nach_Olbrich_algo(ByVal n As My_Modelle_Node, ByRef Impedanz_Inductor_Frequenz() As Decimal, ByRef Impedanz_Inductor_Mag() As Decimal, ByRef Impedanz_Inductor_Mag_in_dB() As Decimal, ByRef Impedanz_Inductor_Phase() As Decimal, ByRef Impedanz_Inductor_RE() As Decimal, ByRef Impedanz_Inductor_IM() As Decimal, ByRef y_Daten_min_MAG_LOG As Decimal, ByRef y_Daten_max_MAG_LOG As Decimal, ByRef y_Daten_min_Phase As Decimal, ByRef y_Daten_max_Phase As Decimal, ByRef y_Daten_min_MAG_LIN As Decimal, ByRef y_Daten_max_MAG_LIN As Decimal, ByRef y_Daten_min_RE As Decimal, ByRef y_Daten_max_RE As Decimal, ByRef y_Daten_min_IM As Decimal, ByRef y_Daten_max_IM As Decimal, ByVal Impedanz_Inductor_Core_Radius_Aussen As Double, ByVal Impedanz_Inductor_Core_Radius_Innen As Double, ByVal Impedanz_Inductor_Core_Tiefe As Double, ByVal Impedanz_Inductor_Core_Anzahl_der_Leiter As Integer, ByVal SolverTyp As String)
+        Impedanz_Inductor_Frequenz = n.x_data_Node
+        Dim Mue_Daten_IM() As Decimal = n.y_data_Node_IM
+        Dim Mue_Daten_RE() As Decimal = n.y_data_Node_RE
+        Dim ub As Integer = UBound(Impedanz_Inductor_Frequenz)
+        ReDim Impedanz_Inductor_Mag(ub)
+        ReDim Impedanz_Inductor_Mag_in_dB(ub)
+        ReDim Impedanz_Inductor_Phase(ub)
+        ReDim Impedanz_Inductor_RE(ub)
+        ReDim Impedanz_Inductor_IM(ub)
+
+        ' p = mu0 * A / l (Kenngroesse nach Olbrich)
+        Dim Querschnitt As Double = (Impedanz_Inductor_Core_Radius_Aussen - Impedanz_Inductor_Core_Radius_Innen) * Impedanz_Inductor_Core_Tiefe
+        Dim l_Kern As Double = (Impedanz_Inductor_Core_Radius_Aussen + Impedanz_Inductor_Core_Radius_Innen) * Math.PI
+        Dim p As Double = 4 * Math.PI * 10 ^ -7 * Querschnitt / l_Kern
+
+        For i As Integer = 0 To ub
+            Dim Z As System.Numerics.Complex = 2 * Math.PI * (Impedanz_Inductor_Frequenz(i) * 1000000.0) * p * New System.Numerics.Complex(Mue_Daten_IM(i), Mue_Daten_RE(i))
+            Dim Werte() As Double = {20 * Math.Log10(Z.Magnitude), Z.Phase * (180 / Math.PI), Z.Magnitude, Z.Real, Z.Imaginary}
+            For k As Integer = 0 To 4
+                If Werte(k) < -1.0E+15 Then Werte(k) = -1000000000000000
+                If Werte(k) > 1.0E+15 Then Werte(k) = 1000000000000000
+            Next
+            Impedanz_Inductor_Mag_in_dB(i) = Werte(0)
+            Impedanz_Inductor_Phase(i) = Werte(1)
+            Impedanz_Inductor_Mag(i) = Werte(2)
+            Impedanz_Inductor_RE(i) = Werte(3)
+            Impedanz_Inductor_IM(i) = Werte(4)
+            y_Daten_min_MAG_LOG = Math.Min(y_Daten_min_MAG_LOG, Impedanz_Inductor_Mag_in_dB(i)) : y_Daten_max_MAG_LOG = Math.Max(y_Daten_max_MAG_LOG, Impedanz_Inductor_Mag_in_dB(i))
+            y_Daten_min_Phase = Math.Min(y_Daten_min_Phase, Impedanz_Inductor_Phase(i)) : y_Daten_max_Phase = Math.Max(y_Daten_max_Phase, Impedanz_Inductor_Phase(i))
+            y_Daten_min_MAG_LIN = Math.Min(y_Daten_min_MAG_LIN, Impedanz_Inductor_Mag(i)) : y_Daten_max_MAG_LIN = Math.Max(y_Daten_max_MAG_LIN, Impedanz_Inductor_Mag(i))
+            y_Daten_min_RE = Math.Min(y_Daten_min_RE, Impedanz_Inductor_RE(i)) : y_Daten_max_RE = Math.Max(y_Daten_max_RE, Impedanz_Inductor_RE(i))
+            y_Daten_min_IM = Math.Min(y_Daten_min_IM, Impedanz_Inductor_IM(i)) : y_Daten_max_IM = Math.Max(y_Daten_max_IM, Impedanz_Inductor_IM(i))
+        Next
+    End Sub
 
 End Class

@@ -368,9 +368,8 @@ Partial Public Class Container_Modelle
 
         Next
 
-        ' A middle segment repeats its left y at both ends, while the first and last segments use
-        ' each point's own y. For x = 1,2,3,4 and y = 10,20,30,40 the result is
-        ' "Q=x*table(x,1,10,2,20,2,20,3,20,3,30,4,40)".
+        ' Each segment writes both of its points. For x = 1,2,3,4 and y = 10,20,30,40 the result
+        ' is "Q=x*table(x,1,10,2,20,2,20,3,30,3,30,4,40)".
         Dim Spice_String As String = "Q=x*table(x,"
         Dim i As Integer
 
@@ -379,7 +378,7 @@ Partial Public Class Container_Modelle
                 Case 0
                     Spice_String &= x_Fit_array(i) & "," & y_Fit_array(i) & "," & x_Fit_array(i + 1) & "," & y_Fit_array(i + 1) & ","
                 Case Is < UBound(x_Fit_array) - 1
-                    Spice_String &= x_Fit_array(i) & "," & y_Fit_array(i) & "," & x_Fit_array(i + 1) & "," & y_Fit_array(i) & ","
+                    Spice_String &= x_Fit_array(i) & "," & y_Fit_array(i) & "," & x_Fit_array(i + 1) & "," & y_Fit_array(i + 1) & ","
                 Case Else
                     Spice_String &= x_Fit_array(i) & "," & y_Fit_array(i) & "," & x_Fit_array(i + 1) & "," & y_Fit_array(i + 1)
             End Select
@@ -410,10 +409,10 @@ Partial Public Class Container_Modelle
         Dim Spice_String As String = ""
         Dim i As Integer
 
-        For i = 0 To UBound(x_Fit_array) - 1
+        For i = 0 To UBound(x_Fit_array)
 
             Select Case i
-                Case Is < UBound(x_Fit_array) - 1
+                Case Is < UBound(x_Fit_array)
                     Spice_String &= x_Fit_array(i) & " " & y_Fit_array(i) & ","
                 Case Else
                     Spice_String &= x_Fit_array(i) & " " & y_Fit_array(i)

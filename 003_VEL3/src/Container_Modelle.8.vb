@@ -122,7 +122,7 @@ Partial Public Class Container_Modelle
 
         Dim Daten_Kondensator_Fit_Solver As New System.Diagnostics.Process()
         Dim solver As String
-        solver = pfad & "\Solver\Fit_Solver.exe"
+        solver = IO.Path.Combine(pfad, "Solver", "Fit_Solver.exe")
         Dim Solver_arguments As String
         Solver_arguments = arguments
         Daten_Kondensator_Fit_Solver.StartInfo.FileName = solver

@@ -380,7 +380,7 @@ Partial Public Class Container_S_Parameter
             ' −6 dB gives about 0.501.
             Reihen_Magnituden_Werte_LNV(i) = 10 ^ (CDbl((nur_Mag(S22_Daten(1, i)))) / 20)
             Reihen_Magnituden_Werte_dBm(i) = Mag_dB_Phase_in_re_complex(CDbl(nur_Mag(S22_Daten(1, i))) & "i" & CDbl(nur_phase(S22_Daten(1, i))))
-            Reihen_Magnituden_Werte_dBpW(i) = Mag_dB_Phase_in_re_complex(CDbl(nur_Mag(S22_Daten(1, i))) & "i" & CDbl(nur_phase(S22_Daten(1, i))))
+            Reihen_Magnituden_Werte_dBpW(i) = Mag_dB_Phase_in_im_complex(CDbl(nur_Mag(S22_Daten(1, i))) & "i" & CDbl(nur_phase(S22_Daten(1, i))))
             ' Each line holds frequency, magnitude and phase separated by tabs. The list becomes
             ' the data lines of the new parent node.
             Liste_MulitPort_Ausgabe.Add(CDbl(S22_Daten(0, i)) / 1000000.0 & vbTab & CDbl(nur_Mag(S22_Daten(1, i))) & vbTab & CDbl(nur_phase(S22_Daten(1, i))))

@@ -172,11 +172,10 @@ Partial Public Class Container_S_Parameter
                 lbl_Fortschritt_S_Parameter.Text = "start, speicher Daten für : " & speicher_Node.Text
                 lbl_Fortschritt_S_Parameter.Refresh()
 
-                ' Two-port files get log magnitude and phase; every other port count gets real and
-                ' imaginary parts.
+                ' Real and imaginary parts, as the RI option line says.
                 For i2 = 0 To UBound(speicher_Node.x_data_Node)
                     touchstone_format_array(i2, zähler_Datei_Touchstone_Format_Anordnung(knoten_counter), 0) = speicher_Node.x_data_Node(i2).ToString
-                    touchstone_format_array(i2, zähler_Datei_Touchstone_Format_Anordnung(knoten_counter), 1) = speicher_Node.y_data_Node_MAG_LOG(i2).ToString & vbTab & speicher_Node.y_data_Node_Phase(i2).ToString
+                    touchstone_format_array(i2, zähler_Datei_Touchstone_Format_Anordnung(knoten_counter), 1) = speicher_Node.y_data_Node_RE(i2).ToString & vbTab & speicher_Node.y_data_Node_IM(i2).ToString
                 Next
                 knoten_counter += 1
             Next

@@ -259,12 +259,11 @@ Partial Public Class Container_S_Parameter
                     Else
                         Dim b_Complex_y As New System.Numerics.Complex(my_result_Y(m_zeile, n_spalte).Real, my_result_Y(m_zeile, n_spalte).Imaginary)
 
-                        ags_pegel(frequenz, x_zaehler, 0) = Math.Abs(b_Complex_y.Real) ' Y_RE
-                        ' Keeps Im(Y)/omega only when it is positive. Zero or negative results
-                        ' store 1e-21, so this column never holds zero or a negative value.
-                        ' Example: Im(Y) = 0.01 S at 100 gives about 1.59e-11.
-                        If b_Complex_y.Imaginary / omega > 0 Then
-                            ags_pegel(frequenz, x_zaehler, 1) = b_Complex_y.Imaginary / omega
+                        ags_pegel(frequenz, x_zaehler, 0) = 1 / Math.Abs(b_Complex_y.Real) ' Rp
+                        ' Lp = 1/(|Im(Y)|·omega) for a negative (inductive) Im(Y); otherwise 1e-21
+                        ' stands in. Example: Im(Y) = -0.01 S at 100 gives about 1.59e-7.
+                        If b_Complex_y.Imaginary / omega < 0 Then
+                            ags_pegel(frequenz, x_zaehler, 1) = 1 / (Math.Abs(b_Complex_y.Imaginary) * omega)
                         Else
                             ags_pegel(frequenz, x_zaehler, 1) = 10 ^ -21 ' C
                         End If
@@ -574,15 +573,13 @@ Partial Public Class Container_S_Parameter
                     Else
                         Dim b_Complex_y As New System.Numerics.Complex(my_result_Y(m_zeile, n_spalte).Real, my_result_Y(m_zeile, n_spalte).Imaginary)
 
-                        ags_pegel(frequenz, x_zaehler, 0) = Math.Abs(b_Complex_y.Real) ' Y_RE
-                        ' A positive Im(Y) stores 1e-21; otherwise the value is 1/(|Im(Y)|·omega).
-                        ' Example: Im(Y) = -0.01 S at 100 gives 1/(0.01·6.283e8), about 1.59e-7.
-                        ' Im(Y) = 0 gives an infinite Double, its conversion to Decimal throws,
-                        ' and the point ends in the Catch.
+                        ags_pegel(frequenz, x_zaehler, 0) = 1 / Math.Abs(b_Complex_y.Real) ' Rp
+                        ' Cp = Im(Y)/omega for a positive (capacitive) Im(Y); otherwise 1e-21 stands
+                        ' in. Example: Im(Y) = 0.01 S at 100 gives about 1.59e-11.
                         If b_Complex_y.Imaginary / omega > 0 Then
-                            ags_pegel(frequenz, x_zaehler, 1) = 10 ^ -21 ' R
+                            ags_pegel(frequenz, x_zaehler, 1) = b_Complex_y.Imaginary / omega ' C
                         Else
-                            ags_pegel(frequenz, x_zaehler, 1) = 1 / (Math.Abs(b_Complex_y.Imaginary) * omega) ' C
+                            ags_pegel(frequenz, x_zaehler, 1) = 10 ^ -21
                         End If
                         ags_pegel(frequenz, x_zaehler, 2) = Math.Abs(b_Complex_y.Real) ' RL parallel-> Rv
                         ags_pegel(frequenz, x_zaehler, 3) = Math.Abs(b_Complex_y.Real) ' RL seriell -> Rs

@@ -144,6 +144,11 @@ Partial Public Class Container_S_Parameter
         Dim Z_RLC() As Double = Nothing
         Dim Z_RLC_IM() As Double = Nothing
         Analog_Simulation.lese_LT_Daten_nach_Vektor_Fit_Fortran(Error_Raw_File, F_Punkte, Z_E, Z_E_IM, Z_RLC, Z_RLC_IM)
+        If IsNothing(F_Punkte) Then
+            Error_Status = "error simulation gave no result"
+            If IO.File.Exists(Daten_Pfad & "\error_sim.log") Then Error_Status &= " : " & IO.File.ReadAllText(Daten_Pfad & "\error_sim.log").Trim()
+            Exit Sub
+        End If
 
         'Fehler ermitteln  -> Differenz der Kurven berechnen Z_E / Z_RLC 
         Dim fehler_Komplex_Operator As Complex

@@ -227,7 +227,7 @@ Partial Public Class Container_S_Parameter
         Dim spath As String
 
         sModuleName = "S_Solver.exe"
-        spath = sAppPath + "\Solver\"
+        spath = (sAppPath + "\Solver\").Replace("\", IO.Path.DirectorySeparatorChar)
         Dim VFit_prozess As New System.Diagnostics.Process()
 
 
@@ -263,7 +263,7 @@ Partial Public Class Container_S_Parameter
 
 
         VFit_prozess.StartInfo.FileName = spath + sModuleName
-        VFit_prozess.StartInfo.Arguments = sAppPath + "\tmp_S_Par\Vfit.coe"
+        VFit_prozess.StartInfo.Arguments = """" + sAppPath + "\tmp_S_Par\Vfit.coe"""
 
         VFit_prozess.StartInfo.UseShellExecute = False
         VFit_prozess.StartInfo.RedirectStandardOutput = True
@@ -272,7 +272,7 @@ Partial Public Class Container_S_Parameter
         Application.DoEvents()
 
         ' The coefficient file is passed as a full path, and the working directory is tmp_S_Par.
-        VFit_prozess.StartInfo.WorkingDirectory = sAppPath + "\tmp_S_Par\"
+        VFit_prozess.StartInfo.WorkingDirectory = (sAppPath + "\tmp_S_Par\").Replace("\", IO.Path.DirectorySeparatorChar)
         VFit_prozess.Start()
 
         Me.TextBox_S_Parameter_TMP.AppendText(VFit_prozess.StandardOutput.ReadToEnd + vbCrLf)

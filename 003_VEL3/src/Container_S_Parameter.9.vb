@@ -337,6 +337,11 @@ Partial Public Class Container_S_Parameter
                 _txt_array_Daten(r) = Replace(_txt_array_Daten(r), "�)", vbTab)
 
                 _txt_array_Daten(r) = Replace(_txt_array_Daten(r), " ", vbTab)
+                ' LTspice gives S11 S12 S21 S22; the node builder reads the Touchstone order S11 S21 S12 S22.
+                If Port_Anzahl = 2 Then
+                    Dim w() As String = _txt_array_Daten(r).Split(_sNp_Seperators, StringSplitOptions.RemoveEmptyEntries)
+                    _txt_array_Daten(r) = String.Join(vbTab, w(0), w(1), w(2), w(5), w(6), w(3), w(4), w(7), w(8))
+                End If
 
                 _sNp_data_2.Add(_txt_array_Daten(r))
 

@@ -491,7 +491,7 @@ Partial Public Class Container_dBuV
 
         ' Unlike the menu handler, which stops at the first match, this cuts every child that has
         ' the selection colour, and each one gets its own new node.
-        For Each MyBase_Zeit_dBuV_Knoten In TreeView_dBuV.Nodes(0).Nodes
+        For Each MyBase_Zeit_dBuV_Knoten In TreeView_dBuV.Nodes(0).Nodes.Cast(Of TreeNode).ToArray()
             If MyBase_Zeit_dBuV_Knoten.BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then
                 Dim x_data_array_out() As Decimal = Nothing
                 Dim y_data_array_out() As Decimal = Nothing

@@ -279,7 +279,8 @@ Partial Public Class Container_dBuV
         For x = 0 To UBound(Daten_Simulation_Array)
             tline = ""
             For y = 0 To UBound(Daten_Simulation_Array, 2)
-                tline = tline & Daten_Simulation_Array(x, y) & vbTab
+                If y > 0 Then tline = tline & vbTab
+                tline = tline & Daten_Simulation_Array(x, y)
             Next
             swrite.WriteLine(tline)
         Next
@@ -348,6 +349,102 @@ Partial Public Class Container_dBuV
         swrite.Dispose()
         fstr.Dispose()
 
+
+    End Sub
+
+    ''' <summary>
+    ''' Slow algorithm in parallel: writes the settings and every signal, runs one
+    ''' Solver\EMC_receiver.exe per signal, waits for all of them and reads each .fdd back as a
+    ''' result node.
+    ''' </summary>
+    Public Sub slow_Algo_Parallel(n_colect() As My_dBuV_Node, ByRef Parameters_saver() As String, ByRef local_ParametersS() As String)
+
+        Dim EMC_receiver_exe As String = Application.StartupPath & "\" & "Solver\EMC_receiver.exe"
+        Dim Arbeits_Pfad As String = IO.Path.Combine(IO.Path.GetTempPath(), "VEL3_parallel")
+        IO.Directory.CreateDirectory(Arbeits_Pfad)
+
+        DataGridView1.EndEdit()
+        DataGridView1.Enabled = False
+
+        uebernehme_Daten()
+        schreibe_Daten_nach_Array()
+        suche_FFT_Fenster_auto()
+
+        Dim input_param_file As String = IO.Path.Combine(Arbeits_Pfad, "Set.ini")
+        save_settings_for_parallel_calc(input_param_file)
+
+        Dim input_file(UBound(n_colect)) As String
+        Dim output_file(UBound(n_colect)) As String
+        Dim myp(UBound(n_colect)) As Process
+        Dim index1 As Integer
+
+        For index1 = 0 To UBound(n_colect)
+            input_file(index1) = IO.Path.Combine(Arbeits_Pfad, index1 & "_" & n_colect(index1).Text & ".txt")
+            output_file(index1) = IO.Path.ChangeExtension(input_file(index1), ".fdd")
+            If File.Exists(output_file(index1)) Then File.Delete(output_file(index1))
+            save_time_data_for_parallel_calc(input_file(index1), n_colect(index1))
+
+            Nachricht_short_text_dBuv = "start FFT slow algo parallel : " & n_colect(index1).Text & " " & System.DateTime.Now
+            Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
+            Nachricht_symbol_dBuv = 2
+            Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
+
+            myp(index1) = New Process()
+            myp(index1).StartInfo.FileName = EMC_receiver_exe
+            myp(index1).StartInfo.Arguments = "SOLVER_KEY_PLACEHOLDER " & "-s """ & input_param_file & """ -i """ & input_file(index1) & """ -o """ & output_file(index1) & """"
+            myp(index1).StartInfo.UseShellExecute = False
+            myp(index1).Start()
+        Next
+
+        For index1 = 0 To UBound(n_colect)
+
+            myp(index1).WaitForExit()
+            myp(index1).Close()
+
+            If Not File.Exists(output_file(index1)) Then
+                Nachricht_short_text_dBuv = "abort : " & System.DateTime.Now & " no result from EMC_receiver for : " & n_colect(index1).Text
+                Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
+                Nachricht_symbol_dBuv = 5
+                Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
+                Continue For
+            End If
+
+            Dim fr1() As Decimal = Nothing
+            Dim peak1() As Decimal = Nothing
+            Dim avg1() As Decimal = Nothing
+            Dim qp1() As Decimal = Nothing
+            Dim an() As Decimal = Nothing
+            Dim parameters() As String = Nothing
+            Dim Lese_Fehler As String = ""
+
+            RE_load_sim_results_Neu(output_file(index1), "fdd3", fr1, peak1, avg1, qp1, an, parameters, Lese_Fehler, False)
+
+            Dim Results_Path_name As String = n_colect(index1).Text
+            If Transducer_const_RadioButton.Checked Then
+                Results_Path_name = n_colect(index1).Text & "const" & "_" & Transduce_const_Wert_TextBox.Text
+            End If
+            If Transducer_file_RadioButton.Checked Then
+                If TreeView_dBuV.Nodes(1).Nodes(1).GetNodeCount(False) = 1 Then
+                    Results_Path_name = n_colect(index1).Text & "data" & "_" & TreeView_dBuV.Nodes(1).Nodes(1).Text
+                Else
+                    Results_Path_name = n_colect(index1).Text & "data" & "_" & "unbekannt"
+                End If
+            End If
+
+            erzeuge_einen_Knoten_Ergebnis_dBuV(Results_Path_name, "FFT slow algo", "Settings noch hinzufügen", _
+                                           fr1, peak1, 1000000000000000000D, -1000000000000000000D, _
+                                           avg1, 1000000000000000000D, -1000000000000000000D, _
+                                           qp1, 1000000000000000000D, -1000000000000000000D, _
+                                           an, 1000000000000000000D, -1000000000000000000D, _
+                                           parameters, "avg")
+
+            Nachricht_short_text_dBuv = "end : " & System.DateTime.Now & " " & n_colect(index1).Text
+            Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
+            Nachricht_symbol_dBuv = 2
+            Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
+        Next
+
+        DataGridView1.Enabled = True
 
     End Sub
 

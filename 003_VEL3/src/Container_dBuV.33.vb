@@ -271,6 +271,83 @@ Partial Public Class Container_dBuV
 
     End Sub
     ''' <summary>
+    ''' Applies the operation from dbuV_Mathe_Zeitsignale_Form.ComboBox1 to the two selected time
+    ''' signals A and B, sample by sample, and adds one new time-signal node. A and B must have the
+    ''' same time points.
+    ''' </summary>
+    Public Sub Mathe_Zeitsignale_zwei_Signale()
+        Dim Welche_Rechenoperation As String
+        Dim Knoten_a As My_dBuV_Node = Nothing
+        Dim Knoten_b As My_dBuV_Node = Nothing
+        Dim i As Integer
+
+        Nachrichten_ListView_dBuV.Items.Clear()
+
+        Welche_Rechenoperation = dbuV_Mathe_Zeitsignale_Form.ComboBox1.SelectedItem
+        If IsNothing(Welche_Rechenoperation) = True Then
+            MessageBox.Show("no operation select !", "info", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+
+        For Each mein_Knoten As My_dBuV_Node In TreeView_dBuV.Nodes(0).Nodes
+            If IsNothing(Knoten_a) AndAlso mein_Knoten.Text = Welche_dBuV_Zeitsignale_wurden_Selektiert(0).ToString() Then Knoten_a = mein_Knoten
+            If IsNothing(Knoten_b) AndAlso mein_Knoten.Text = Welche_dBuV_Zeitsignale_wurden_Selektiert(1).ToString() Then Knoten_b = mein_Knoten
+        Next
+
+        ' Both signals must share the time grid; otherwise the user resamples first.
+        If UBound(Knoten_a.x_data_Node) <> UBound(Knoten_b.x_data_Node) Then
+            MessageBox.Show("array A length <> array B length, please resample signals...exit", "info", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        For i = 0 To UBound(Knoten_a.x_data_Node)
+            If Knoten_a.x_data_Node(i) <> Knoten_b.x_data_Node(i) Then
+                Nachricht_short_text_dBuv = "time point @ line : " & i & " time point A <> time point B "
+                Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
+                Nachricht_symbol_dBuv = 5
+                Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
+                Exit Sub
+            End If
+        Next
+
+        Dim x_data() As Decimal = Knoten_a.x_data_Node.Clone
+        Dim y_data(UBound(x_data)) As Decimal
+        Dim String_Ergebnis_Versuch As String = ""
+        Dim a, b As Decimal
+
+        Select Case Welche_Rechenoperation
+            Case "A-B"
+                String_Ergebnis_Versuch = Knoten_a.Text & "_minus_" & Knoten_b.Text
+            Case "A+B"
+                String_Ergebnis_Versuch = Knoten_a.Text & "_plus_" & Knoten_b.Text
+            Case "maxhold(A,B)"
+                String_Ergebnis_Versuch = Knoten_a.Text & "_maxhold_" & Knoten_b.Text
+            Case "minhold(A,B)"
+                String_Ergebnis_Versuch = Knoten_a.Text & "_minhold_" & Knoten_b.Text
+        End Select
+
+        Dim y_min As Decimal = Decimal.MaxValue
+        Dim y_max As Decimal = Decimal.MinValue
+        For i = 0 To UBound(x_data)
+            a = Knoten_a.y1_data_Node(i)
+            b = Knoten_b.y1_data_Node(i)
+            Select Case Welche_Rechenoperation
+                Case "A-B"
+                    y_data(i) = a - b
+                Case "A+B"
+                    y_data(i) = a + b
+                Case "maxhold(A,B)"
+                    If a >= b Then y_data(i) = a Else y_data(i) = b
+                Case "minhold(A,B)"
+                    If a <= b Then y_data(i) = a Else y_data(i) = b
+            End Select
+            If y_data(i) < y_min Then y_min = y_data(i)
+            If y_data(i) > y_max Then y_max = y_data(i)
+        Next
+
+        erzeuge_einen_Knoten_Zeitsignal(String_Ergebnis_Versuch, x_data, y_data, y_min, y_max, "", Knoten_a.x_data_Node_minimaler_Zeitschritt, Knoten_a.x_data_Node_maximaler_Zeitschritt)
+
+    End Sub
+    ''' <summary>
     ''' For each highlighted child of root node 3, runs the transducer correction on copies of x and
     ''' y1 to y4 and adds a result node.
     ''' </summary>
@@ -280,7 +357,7 @@ Partial Public Class Container_dBuV
         Dim mein_Knoten As My_dBuV_Node
 
 
-        For Each mein_Knoten In TreeView_dBuV.Nodes(3).Nodes
+        For Each mein_Knoten In TreeView_dBuV.Nodes(3).Nodes.Cast(Of TreeNode).ToArray()
 
             If mein_Knoten.BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then
 

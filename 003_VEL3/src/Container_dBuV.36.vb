@@ -74,7 +74,7 @@ weiter_1:
         ' Only the direct children of the first root node are scanned. A node counts as selected
         ' when its background colour matches the selection colour, so one click can repeat several
         ' nodes.
-        For Each repeat_knoten In TreeView_dBuV.Nodes(0).Nodes
+        For Each repeat_knoten In TreeView_dBuV.Nodes(0).Nodes.Cast(Of TreeNode).ToArray()
 
             If repeat_knoten.BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then
 

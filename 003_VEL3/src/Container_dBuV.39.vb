@@ -39,10 +39,10 @@ Partial Public Class Container_dBuV
         ' InvalidCastException. Matching is by Text, and the first node with that text wins.
         For Each FBuV_Node In TreeView_dBuV.Nodes(3).Nodes
             If FBuV_Node.Text = Welche_dBuV_Ergebnisse_wurden_Selektiert(0).ToString() Then
-                ' Index 0 is never copied. Points with frequency 0 are dropped, so the copied
-                ' arrays are compacted and can be shorter than the node arrays. If no point is
-                ' nonzero, ReDim (-1) gives an empty array.
-                For j = 1 To UBound(FBuV_Node.x_data_Node)
+                ' Points with frequency 0 are dropped, so the copied arrays are compacted and
+                ' can be shorter than the node arrays. If no point is nonzero, ReDim (-1) gives
+                ' an empty array.
+                For j = 0 To UBound(FBuV_Node.x_data_Node)
                     If FBuV_Node.x_data_Node(j) <> 0 Then Anzahl_Subtraktionen = Anzahl_Subtraktionen + 1
                 Next
                 ReDim f_data_a(Anzahl_Subtraktionen - 1)
@@ -52,7 +52,7 @@ Partial Public Class Container_dBuV
                 ReDim y4_data_a(Anzahl_Subtraktionen - 1)
 
                 Anzahl_Subtraktionen = 0
-                For j = 1 To UBound(FBuV_Node.x_data_Node)
+                For j = 0 To UBound(FBuV_Node.x_data_Node)
                     If FBuV_Node.x_data_Node(j) <> 0 Then
                         f_data_a(Anzahl_Subtraktionen) = FBuV_Node.x_data_Node(j)
                         y1_data_a(Anzahl_Subtraktionen) = FBuV_Node.y1_data_Node(j)
@@ -74,7 +74,7 @@ Partial Public Class Container_dBuV
         Anzahl_Subtraktionen = 0
         For Each FBuV_Node In TreeView_dBuV.Nodes(3).Nodes
             If FBuV_Node.Text = Welche_dBuV_Ergebnisse_wurden_Selektiert(1).ToString() Then
-                For j = 1 To UBound(FBuV_Node.x_data_Node)
+                For j = 0 To UBound(FBuV_Node.x_data_Node)
                     If FBuV_Node.x_data_Node(j) <> 0 Then Anzahl_Subtraktionen = Anzahl_Subtraktionen + 1
                 Next
                 ReDim f_data_b(Anzahl_Subtraktionen - 1)
@@ -84,7 +84,7 @@ Partial Public Class Container_dBuV
                 ReDim y4_data_b(Anzahl_Subtraktionen - 1)
 
                 Anzahl_Subtraktionen = 0
-                For j = 1 To UBound(FBuV_Node.x_data_Node)
+                For j = 0 To UBound(FBuV_Node.x_data_Node)
                     If FBuV_Node.x_data_Node(j) <> 0 Then
                         f_data_b(Anzahl_Subtraktionen) = FBuV_Node.x_data_Node(j)
                         y1_data_b(Anzahl_Subtraktionen) = FBuV_Node.y1_data_Node(j)

@@ -14,6 +14,12 @@ Partial Public Class Container_dBuV
     Private aktueller_Node As My_dBuV_Node
     Private öffne_Datei As Boolean
     Private maus_knopf_Zeitsignal As String
+
+    Private draw_dBuV_Ergebnisse As Boolean
+    Private dBuV_Ergebnisse_ersterPoint_Zomm As Point
+    Private dBuV_Ergebnisse_Zomm_pdraw As Boolean
+    Private maus_knopf_Ergebnis As String
+    Private dBuV_welche_Maus_Taste As String
     ''' <summary>
     ''' Draws the marker table into P_box. The first array index selects the value: 0 frequency, 1
     ''' peak, 2 avg, 3 quasi-peak. The second index is the graph and the third is the marker.

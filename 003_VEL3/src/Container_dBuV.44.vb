@@ -499,4 +499,13 @@ Partial Public Class Container_dBuV
         dbuV_Mathe_Zeitsignale_Form.ShowDialog()
     End Sub
 
+    Private Sub Math_ToolStripMenuItem31_Click(sender As Object, e As EventArgs) Handles Math_ToolStripMenuItem31.Click
+        ' Two selected signals go to the two-signal math, anything else to the one-signal math.
+        If Welche_dBuV_Zeitsignale_wurden_Selektiert.Count = 2 Then
+            MathTwoTimeSignalsToolStripMenuItem_Click(sender, e)
+        Else
+            MathOneTimeSignalToolStripMenuItem_Click(sender, e)
+        End If
+    End Sub
+
 End Class

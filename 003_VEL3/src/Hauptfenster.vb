@@ -1,6 +1,8 @@
 Imports System.Threading.Thread
 Public Class Hauptfenster
     Private f As SearchFile
+    ' Container_3D, Container_Kabel und Container_Kabel_Eingabefenster enthalten WPF (ElementHost): wo WPF fehlt (Mono), werden sie nicht erzeugt
+    Private WPF_vorhanden As Boolean = Type.GetType("System.Windows.Forms.Integration.ElementHost, WindowsFormsIntegration, Version=4.0.0.0, Culture=neutral, PublicKeyToken=31bf3856ad364e35") IsNot Nothing
 
 
     Sub check_komma_punkt()
@@ -144,17 +146,17 @@ Public Class Hauptfenster
         End If
 
         Software_Stand.AutoSizeMode = CheckBox2_Checked
-        Container_3D.AutoSizeMode = CheckBox2_Checked
+        If WPF_vorhanden Then Container_3D.AutoSizeMode = CheckBox2_Checked
         Container_3D_Eingabefenster.AutoSizeMode = CheckBox2_Checked
         my_InputBox.AutoSizeMode = CheckBox2_Checked
         Container_dBuV.AutoSizeMode = CheckBox2_Checked
-        dBuV_Limit_Lines_show_data.AutoSizeMode = CheckBox2_Checked
+        dBuV_Limit_Line_Data.AutoSizeMode = CheckBox2_Checked
         dbuV_Mathe_Frequenzsignale_Form.AutoSizeMode = CheckBox2_Checked
         dbuV_Mathe_Zeitsignale_Form.AutoSizeMode = CheckBox2_Checked
         dBuV_Melde_Fenster.AutoSizeMode = CheckBox2_Checked
         LT_Spice_Plot_Data.AutoSizeMode = CheckBox2_Checked
-        Container_Kabel.AutoSizeMode = CheckBox2_Checked
-        Container_Kabel_Eingabefenster.AutoSizeMode = CheckBox2_Checked
+        If WPF_vorhanden Then Container_Kabel.AutoSizeMode = CheckBox2_Checked
+        If WPF_vorhanden Then Container_Kabel_Eingabefenster.AutoSizeMode = CheckBox2_Checked
         Container_Material.AutoSizeMode = CheckBox2_Checked
         Material_Data.AutoSizeMode = CheckBox2_Checked
         Container_Modelle.AutoSizeMode = CheckBox2_Checked
@@ -183,17 +185,21 @@ Public Class Hauptfenster
         If Not Anwendung_Beenden Then
             Form_Wird_geladen = True
 
+            If WPF_vorhanden Then
             Container_3D.MdiParent = Me
             Container_3D.Show()
             Container_3D.Visible = False
+            End If
 
             Container_dBuV.MdiParent = Me
             Container_dBuV.Show()
             Container_dBuV.Visible = False
 
+            If WPF_vorhanden Then
             Container_Kabel.MdiParent = Me
             Container_Kabel.Show()
             Container_Kabel.Visible = False
+            End If
 
             Container_S_Parameter.MdiParent = Me
             Container_S_Parameter.Show()
@@ -587,17 +593,21 @@ Public Class Hauptfenster
         Dim Rahmen_im_client_Width As Int32 = 5
         Dim Rahmen_im_client_Height As Int32 = 5
 
+        If WPF_vorhanden Then
         Container_3D.Left = 0
         Container_3D.Top = 0
         Container_3D.Size = New System.Drawing.Size(Me.ClientSize.Width - Rahmen_im_client_Width, Me.ClientSize.Height - (Panel1.Height + Hauptfenster_MenuStrip.Height + Rahmen_im_client_Height))
+        End If
 
         Container_dBuV.Left = 0
         Container_dBuV.Top = 0
         Container_dBuV.Size = New System.Drawing.Size(Me.ClientSize.Width - Rahmen_im_client_Width, Me.ClientSize.Height - (Panel1.Height + Hauptfenster_MenuStrip.Height + Rahmen_im_client_Height))
 
+        If WPF_vorhanden Then
         Container_Kabel.Left = 0
         Container_Kabel.Top = 0
         Container_Kabel.Size = New System.Drawing.Size(Me.ClientSize.Width - Rahmen_im_client_Width, Me.ClientSize.Height - (Panel1.Height + Hauptfenster_MenuStrip.Height + Rahmen_im_client_Height))
+        End If
 
         Container_S_Parameter.Left = 0
         Container_S_Parameter.Top = 0
@@ -617,20 +627,12 @@ Public Class Hauptfenster
             Panel_Buttons_im_Hauptfenster.Visible = False
             Panel2.Left = CInt(Me.Width / 2 - Panel2.Width / 2)
 
-            Container_3D.Panel1.BorderStyle = Rahmen_der_Panel
-            Container_3D.Panel2.BorderStyle = Rahmen_der_Panel
-            Container_3D.Panel3.BorderStyle = Rahmen_der_Panel
-            Container_3D.Panel4.BorderStyle = Rahmen_der_Panel
+            If WPF_vorhanden Then Container_Anordnen_WPF(Rahmen_der_Panel)
 
             Container_dBuV.Panel1.BorderStyle = Rahmen_der_Panel
             Container_dBuV.Panel2.BorderStyle = Rahmen_der_Panel
             Container_dBuV.Panel3.BorderStyle = Rahmen_der_Panel
             Container_dBuV.Panel4.BorderStyle = Rahmen_der_Panel
-
-            Container_Kabel.Panel1.BorderStyle = Rahmen_der_Panel
-            Container_Kabel.Panel2.BorderStyle = Rahmen_der_Panel
-            Container_Kabel.Panel3.BorderStyle = Rahmen_der_Panel
-            Container_Kabel.Panel4.BorderStyle = Rahmen_der_Panel
 
             Container_S_Parameter.Panel1.BorderStyle = Rahmen_der_Panel
             Container_S_Parameter.Panel2.BorderStyle = Rahmen_der_Panel
@@ -647,10 +649,6 @@ Public Class Hauptfenster
             Container_Modelle.Panel3.BorderStyle = Rahmen_der_Panel
             Container_Modelle.Panel4.BorderStyle = Rahmen_der_Panel
 
-            Container_3D.SplitContainer1.SplitterDistance = 400
-            Container_3D.SplitContainer2.SplitterDistance = Me.ClientSize.Height - 420
-            Container_3D.SplitContainer3.SplitterDistance = Me.ClientSize.Height - 300
-
             If Me.ClientSize.Height - 500 < 0 Then
                 Container_dBuV.SplitContainer2.SplitterDistance = 10
             Else
@@ -658,10 +656,6 @@ Public Class Hauptfenster
             End If
 
             Container_dBuV.SplitContainer3.SplitterDistance = Me.ClientSize.Height - 300
-
-            Container_Kabel.SplitContainer1.SplitterDistance = 400
-            Container_Kabel.SplitContainer2.SplitterDistance = Me.ClientSize.Height - 400
-            Container_Kabel.SplitContainer3.SplitterDistance = Me.ClientSize.Height - 300
 
             Container_S_Parameter.SplitContainer1.SplitterDistance = 400
             Container_S_Parameter.SplitContainer2.SplitterDistance = Me.ClientSize.Height - 500
@@ -676,6 +670,23 @@ Public Class Hauptfenster
 
 
         End If
+    End Sub
+    ' Teil von Container_Anordnen für Container_3D und Container_Kabel (WPF), eigener Sub: Mono lädt deren Klassen erst hier
+    Sub Container_Anordnen_WPF(Rahmen_der_Panel As Int32)
+        Container_3D.Panel1.BorderStyle = Rahmen_der_Panel
+        Container_3D.Panel2.BorderStyle = Rahmen_der_Panel
+        Container_3D.Panel3.BorderStyle = Rahmen_der_Panel
+        Container_3D.Panel4.BorderStyle = Rahmen_der_Panel
+        Container_Kabel.Panel1.BorderStyle = Rahmen_der_Panel
+        Container_Kabel.Panel2.BorderStyle = Rahmen_der_Panel
+        Container_Kabel.Panel3.BorderStyle = Rahmen_der_Panel
+        Container_Kabel.Panel4.BorderStyle = Rahmen_der_Panel
+        Container_3D.SplitContainer1.SplitterDistance = 400
+        Container_3D.SplitContainer2.SplitterDistance = Me.ClientSize.Height - 420
+        Container_3D.SplitContainer3.SplitterDistance = Me.ClientSize.Height - 300
+        Container_Kabel.SplitContainer1.SplitterDistance = 400
+        Container_Kabel.SplitContainer2.SplitterDistance = Me.ClientSize.Height - 400
+        Container_Kabel.SplitContainer3.SplitterDistance = Me.ClientSize.Height - 300
     End Sub
     Private Sub dBuV_PictureBox_MouseDown(sender As Object, e As MouseEventArgs) Handles dBuV_PictureBox.MouseDown
         Container_Anordnen(False, 2)

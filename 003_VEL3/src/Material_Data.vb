@@ -66,10 +66,10 @@ Public Class Material_Data
 
                 ' words counts tokens after splitting on comma, space and tab and dropping empty
                 ' ones, not columns. An empty cell or a name with a space shifts this position,
-                ' and fewer than seven tokens raises an exception.
-                If IsNumeric(words(6)) Then
+                ' and fewer than six tokens raises an exception.
+                If IsNumeric(words(5)) Then
 
-                    Modelle_Melde_Fenster.Kondensator_Fit_Er_TextBox3.Text = words(6)
+                    Modelle_Melde_Fenster.Kondensator_Fit_Er_TextBox3.Text = words(5)
 
                     Material_Datenbank_Aufruf = ""
                     Material_Eigenschaften_selected = Nothing
@@ -110,7 +110,7 @@ Public Class Material_Data
                 ' read.
                 If words(4) <> "--" Then
                     Dim Selected_Material_File As String
-                    Selected_Material_File = Application.StartupPath & "\Data\" & words(4) & ".dat"
+                    Selected_Material_File = Application.StartupPath & "\data\" & words(4) & ".dat"
                     Material_Datenbank_Aufruf = ""
                     Material_Eigenschaften_selected = Nothing
 

@@ -91,7 +91,7 @@ Module Modul_Datei_Operation
         Dim last_backslash As Integer = 0
         Dim pfad As String
 
-        last_backslash = InStrRev(spath, "\")
+        last_backslash = Math.Max(InStrRev(spath, "\"), InStrRev(spath, "/"))
         ' InStrRev is 1-based, so this keeps the path up to and including the last backslash. For
         ' L:\verz1\verz2\abcd.asd it is 15, which leaves abcd.asd.
         pfad = spath.Substring(0, last_backslash)

@@ -1040,12 +1040,12 @@ Module Modul_S_parameter
         Txt_tmp.AppendText("SYMATTR ModelFile " & nur_FileName_ohne_Extension(Pfad) & ".lib" & vbCrLf)
         Dim spice_order As Integer = 1
         For i = 1 To ports
-            Txt_tmp.AppendText("PIN -160 " & 80 * (i - 1) & "LEFT 8" & vbCrLf)
+            Txt_tmp.AppendText("PIN -160 " & 80 * (i - 1) & " LEFT 8" & vbCrLf)
             Txt_tmp.AppendText("PINATTR PinName " & "Port_" & i & "_p" & vbCrLf)
             ' Port k gets SpiceOrder 2k−1 for _p and 2k for _m, matching the .SUBCKT header.
             Txt_tmp.AppendText("PINATTR SpiceOrder " & spice_order & vbCrLf)
             spice_order += 1
-            Txt_tmp.AppendText("PIN 160 " & 80 * (i - 1) & "RIGHT 8" & vbCrLf)
+            Txt_tmp.AppendText("PIN 160 " & 80 * (i - 1) & " RIGHT 8" & vbCrLf)
             Txt_tmp.AppendText("PINATTR PinName " & "Port_" & i & "_m" & vbCrLf)
             Txt_tmp.AppendText("PINATTR SpiceOrder " & spice_order & vbCrLf)
             spice_order += 1
@@ -1185,7 +1185,7 @@ Module Modul_S_parameter
         Dim rtn As String = ""
         Dim ausgabe_path As String
         Dim FindIndex As Integer
-        FindIndex = InStrRev(spath, "\")
+        FindIndex = Math.Max(InStrRev(spath, "\"), InStrRev(spath, "/"))
         ausgabe_path = spath.Substring(0, FindIndex)
         nur_FileName_ohne_Extension = Replace(spath, ausgabe_path, "")
         If InStr(nur_FileName_ohne_Extension, ".") > 0 Then

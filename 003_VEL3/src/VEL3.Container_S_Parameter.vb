@@ -332,10 +332,10 @@ Partial Public Class Container_S_Parameter
                     Else
                         Dim n_Zahl_Z As New System.Numerics.Complex(matrix_z(n, m).Real, matrix_z(n, m).Imaginary) 'ist noch eine Widerstands Zahl in Ohm
                         Array_S_RC(i_zz, j_zz, 0) = Math.Abs(n_Zahl_Z.Real)
-                        ' Only a positive Im(Z) / Omega yields C = 1 / (|Im(Z)| * Omega);
-                        ' otherwise 1e-21 is stored. Example: Im(Z) = 159.15 Ohm at 1 MHz gives 1
+                        ' Only a negative (capacitive) Im(Z) / Omega yields C = 1 / (|Im(Z)| * Omega);
+                        ' otherwise 1e-21 is stored. Example: Im(Z) = -159.15 Ohm at 1 MHz gives 1
                         ' / (159.15 * 6.283e6), about 1e-9 F.
-                        If (n_Zahl_Z.Imaginary / Omega) > 0 Then
+                        If (n_Zahl_Z.Imaginary / Omega) < 0 Then
                             Array_S_RC(i_zz, j_zz, 1) = 1 / (Math.Abs(n_Zahl_Z.Imaginary) * (Omega))
                         Else
                             Array_S_RC(i_zz, j_zz, 1) = 1.0E-21

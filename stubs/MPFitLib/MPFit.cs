@@ -1,10 +1,10 @@
 // Stand-in for the MPFit library (MINPACK-1 Levenberg-Marquardt least squares), which is not in the
 // tree and is served by no package registry. Own code, written from what Fit_Solver
 // (002_MPFitLibTest) calls: the residual delegate, MPFit.Solve, mp_par, mp_config and mp_result.
-// Real fit: Levenberg-Marquardt with Marquardt scaling on a forward-difference Jacobian; the linear
-// algebra is handed on to MathNet.Numerics. pars gets the fit, bestnorm is the chi-square, xerror the
-// unscaled 1-sigma errors sqrt(diag((J'J)^-1)). mp_par is accepted but holds nothing (all free);
-// stepfactor is accepted, the step is bounded by the damping instead.
+// Real fit: Levenberg-Marquardt as in MINPACK (column-norm scaling, trust region starting at
+// stepfactor, ftol/xtol/gtol tests) on a forward-difference Jacobian; the linear algebra is handed on
+// to MathNet.Numerics. pars gets the fit, bestnorm is the chi-square, xerror the unscaled 1-sigma
+// errors sqrt(diag((J'J)^-1)). mp_par is accepted but holds nothing (all free).
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -39,7 +39,7 @@ namespace MPFitLib
 
     public static class MPFit
     {
-        // Status as in MPFit: > 0 success (1 ftol, 2 xtol, 3 both, 4 gtol, 5 maxiter, 7 no further
+        // Status as in MPFit: > 0 success (1 ftol, 2 xtol, 3 both, 4 gtol, 5 maxiter, 6/7 no further
         // improvement possible), <= 0 error (0 input, -16 non-finite residual, -18 m < npar).
         public static int Solve(mp_func funct, int m, int npar, double[] xall, mp_par[] pars,
             mp_config config, object prv, ref mp_result result, TextWriter logger = null)
@@ -60,87 +60,172 @@ namespace MPFitLib
             };
             if (!eval(x, r)) return -16;
 
-            double chi = SumSq(r);
-            double lambda = 1e-3;
-            double[] scale = new double[npar];
+            // MINPACK-style LM: parameters scaled by diag (Jacobian column norms, never shrinking),
+            // the step bounded by a trust region delta (first delta = stepfactor * |diag * x|)
+            double fnorm = Math.Sqrt(SumSq(r)), delta = 0, xnorm = 0, par = 0;
+            double[] diag = new double[npar];
             int iter = 0, status = 0;
-            Matrix<double> J = Jacobian(eval, x, r, m, npar);
+            Matrix<double> J;
 
             while (status == 0)
             {
-                if (J == null) return -16;
-                iter++;
-                Matrix<double> A = J.TransposeThisAndMultiply(J);
-                Vector<double> g = J.TransposeThisAndMultiply(Vector<double>.Build.Dense(r));
-
-                // gtol: largest cosine between the residual vector and a Jacobian column
-                double rnorm = Math.Sqrt(chi), gnorm = 0;
-                for (int j = 0; j < npar; j++)
-                {
-                    scale[j] = Math.Max(scale[j], A[j, j]);
-                    double cn = Math.Sqrt(A[j, j]);
-                    if (cn > 0 && rnorm > 0) gnorm = Math.Max(gnorm, Math.Abs(g[j]) / (cn * rnorm));
-                }
-                if (gnorm <= config.gtol) { status = 4; break; }
-
-                // Marquardt loop: raise lambda until a step lowers the chi-square
-                double[] xn = new double[npar], rn = new double[m];
-                Vector<double> d = null;
-                double chin = double.PositiveInfinity;
-                while (true)
-                {
-                    Matrix<double> B = A.Clone();
-                    for (int j = 0; j < npar; j++) B[j, j] += lambda * (scale[j] > 0 ? scale[j] : 1.0);
-                    d = B.Solve(-g);
-                    for (int j = 0; j < npar; j++) xn[j] = x[j] + d[j];
-                    if (eval(xn, rn)) chin = SumSq(rn); else chin = double.PositiveInfinity;
-                    if (chin < chi) break;
-                    lambda *= 10;
-                    if (lambda > 1e20) { status = 7; break; }
-                }
-                if (status != 0) break;
-
-                // predicted and actual relative reduction, scaled step and parameter norms
-                double pred = 1.0 - SumSq((J * d + Vector<double>.Build.Dense(r)).ToArray()) / chi;
-                double act = 1.0 - chin / chi;
-                double dn = 0, xnorm = 0;
-                for (int j = 0; j < npar; j++)
-                {
-                    double s = Math.Sqrt(scale[j] > 0 ? scale[j] : 1.0);
-                    dn += s * s * d[j] * d[j];
-                    xnorm += s * s * x[j] * x[j];
-                }
-                Array.Copy(xn, x, npar);
-                Array.Copy(rn, r, m);
-                chi = chin;
-                lambda = Math.Max(lambda / 10, 1e-12);
-                if (logger != null) logger.WriteLine("iter {0}: chi-square = {1}", iter, chi);
-
-                bool fconv = Math.Abs(act) <= config.ftol && pred <= config.ftol;
-                bool xconv = Math.Sqrt(dn) <= config.xtol * Math.Sqrt(xnorm);
-                if (fconv && xconv) status = 3;
-                else if (fconv) status = 1;
-                else if (xconv) status = 2;
-                else if (chi == 0) status = 4;
-                else if (iter >= config.maxiter) status = 5;
                 J = Jacobian(eval, x, r, m, npar);
+                if (J == null) return -16;
+                double gnorm = 0;
+                for (int j = 0; j < npar; j++)
+                {
+                    double cn = J.Column(j).L2Norm();
+                    diag[j] = iter == 0 ? (cn > 0 ? cn : 1.0) : Math.Max(diag[j], cn);
+                    double g = 0;
+                    for (int i = 0; i < m; i++) g += J[i, j] * r[i];
+                    if (cn > 0 && fnorm > 0) gnorm = Math.Max(gnorm, Math.Abs(g) / (cn * fnorm));
+                }
+                if (iter == 0)
+                {
+                    xnorm = ScaledNorm(diag, x);
+                    delta = config.stepfactor * xnorm;
+                    if (delta == 0) delta = config.stepfactor;
+                }
+                // gtol: largest cosine between the residual vector and a Jacobian column
+                if (gnorm <= config.gtol) { status = 4; break; }
+                if (iter >= config.maxiter) { status = 5; break; }
+                iter++;
+
+                double ratio = 0;
+                do
+                {
+                    double[] p = LmStep(J, r, diag, delta, ref par);
+                    double pnorm = ScaledNorm(diag, p);
+                    if (iter == 1) delta = Math.Min(delta, pnorm);
+                    double[] xn = new double[npar], rn = new double[m];
+                    for (int j = 0; j < npar; j++) xn[j] = x[j] + p[j];
+                    double fnorm1 = eval(xn, rn) ? Math.Sqrt(SumSq(rn)) : double.PositiveInfinity;
+
+                    // actual and predicted relative reduction of the chi-square
+                    double actred = 0.1 * fnorm1 < fnorm ? 1 - (fnorm1 / fnorm) * (fnorm1 / fnorm) : -1;
+                    double t1 = (J * Vector<double>.Build.Dense(p)).L2Norm() / fnorm;
+                    double t2 = Math.Sqrt(par) * pnorm / fnorm;
+                    double prered = t1 * t1 + 2 * t2 * t2, dirder = -(t1 * t1 + t2 * t2);
+                    ratio = prered != 0 ? actred / prered : 0;
+
+                    if (ratio <= 0.25)
+                    {
+                        double t = actred >= 0 ? 0.5 : 0.5 * dirder / (dirder + 0.5 * actred);
+                        if (0.1 * fnorm1 >= fnorm || t < 0.1 || double.IsNaN(t)) t = 0.1;
+                        delta = t * Math.Min(delta, pnorm / 0.1);
+                        par /= t;
+                    }
+                    else if (par == 0 || ratio >= 0.75)
+                    {
+                        delta = pnorm / 0.5;
+                        par *= 0.5;
+                    }
+                    if (ratio >= 1e-4)
+                    {
+                        Array.Copy(xn, x, npar);
+                        Array.Copy(rn, r, m);
+                        xnorm = ScaledNorm(diag, x);
+                        fnorm = fnorm1;
+                    }
+                    if (logger != null) logger.WriteLine("iter {0}: chi-square = {1}", iter, fnorm * fnorm);
+
+                    bool fconv = Math.Abs(actred) <= config.ftol && prered <= config.ftol && 0.5 * ratio <= 1;
+                    bool xconv = delta <= config.xtol * xnorm;
+                    if (fconv && xconv) status = 3;
+                    else if (fconv) status = 1;
+                    else if (xconv) status = 2;
+                    else if (fnorm == 0) status = 4;
+                    // MINPACK's "tolerance too small" ends: nothing more can be gained
+                    else if (Math.Abs(actred) <= Eps && prered <= Eps && 0.5 * ratio <= 1) status = 6;
+                    else if (delta <= Eps * xnorm) status = 7;
+                    if (status != 0) break;
+                } while (ratio < 1e-4);
             }
 
             Array.Copy(x, xall, npar);
             if (result != null)
             {
-                result.bestnorm = chi;
+                result.bestnorm = fnorm * fnorm;
                 result.nfunc = m;
                 result.npar = npar;
                 result.nfree = npar;
                 result.npegged = 0;
                 result.niter = iter;
                 if (result.xerror == null || result.xerror.Length < npar) result.xerror = new double[npar];
-                double[] err = Errors(J != null ? J : Jacobian(eval, x, r, m, npar), npar, config.covtol);
+                double[] err = Errors(Jacobian(eval, x, r, m, npar), npar, config.covtol);
                 Array.Copy(err, result.xerror, npar);
                 result.nfev = nfev;
             }
             return status;
+        }
+
+        const double Eps = 2.2204460492503131e-16;
+
+        static double ScaledNorm(double[] diag, double[] v)
+        {
+            double s = 0;
+            for (int j = 0; j < v.Length; j++) s += diag[j] * v[j] * diag[j] * v[j];
+            return Math.Sqrt(s);
+        }
+
+        // Step p with |diag * p| about delta (Gauss-Newton when that fits inside): the damping par of
+        // min |J p + r|^2 + par |diag * p|^2 is found by More's Newton iteration; QR of the stacked
+        // scaled matrix [J / diag; sqrt(par) I] instead of the normal equations
+        static double[] LmStep(Matrix<double> J, double[] r, double[] diag, double delta, ref double par)
+        {
+            int m = J.RowCount, n = J.ColumnCount;
+            Matrix<double> Js = Matrix<double>.Build.Dense(m, n, (i, j) => J[i, j] / diag[j]);
+            Vector<double> b = Vector<double>.Build.Dense(m + n, i => i < m ? -r[i] : 0.0);
+            Matrix<double> R = null;
+            Func<double, Vector<double>> solve = lam =>
+            {
+                var qr = Js.Stack(Matrix<double>.Build.DenseIdentity(n) * Math.Sqrt(lam)).QR();
+                R = qr.R.SubMatrix(0, n, 0, n);
+                return qr.Solve(b);
+            };
+            // |R^-T z / |z||^2 = -d|z|/dpar / |z|
+            Func<Vector<double>, double, double> deriv = (z, zn) =>
+            {
+                double[] w = new double[n];
+                for (int i = 0; i < n; i++)
+                {
+                    double s = z[i] / zn;
+                    for (int k = 0; k < i; k++) s -= R[k, i] * w[k];
+                    w[i] = s / R[i, i];
+                }
+                return SumSq(w);
+            };
+
+            Vector<double> zz = solve(0);
+            double dn = zz.L2Norm(), fp = dn - delta, parl = 0;
+            bool regular = !double.IsNaN(dn) && !double.IsInfinity(dn);
+            if (regular && fp <= 0.1 * delta) par = 0;
+            else
+            {
+                if (regular) parl = fp / delta / deriv(zz, dn);
+                double gn = (Js.TransposeThisAndMultiply(b.SubVector(0, m))).L2Norm();
+                double paru = gn / delta;
+                if (paru == 0) paru = double.Epsilon / Math.Min(delta, 0.1);
+                par = Math.Min(Math.Max(par, parl), paru);
+                if (par == 0 && regular) par = gn / dn;
+                double fpold = double.NaN;
+                for (int it = 1; ; it++)
+                {
+                    if (par == 0) par = Math.Max(double.Epsilon, 0.001 * paru);
+                    zz = solve(par);
+                    dn = zz.L2Norm();
+                    fp = dn - delta;
+                    if (Math.Abs(fp) <= 0.1 * delta || (parl == 0 && fp <= fpold && fpold < 0) || it == 10) break;
+                    double parc = fp / delta / deriv(zz, dn);
+                    if (fp > 0) parl = Math.Max(parl, par);
+                    if (fp < 0) paru = Math.Min(paru, par);
+                    par = Math.Max(parl, par + parc);
+                    fpold = fp;
+                }
+            }
+            double[] p = new double[n];
+            for (int j = 0; j < n; j++) p[j] = zz[j] / diag[j];
+            return p;
         }
 
         static double SumSq(double[] v)

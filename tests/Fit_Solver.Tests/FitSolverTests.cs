@@ -28,20 +28,22 @@ public class FitSolverTests
     }
 
     [Theory]
-    [InlineData("FitPeda", new[] { 1.5, 4.7, 2.0, 0.05 })]
+    [InlineData("FitPeda", new[] { 1e-6, 4e-6, 3.0, 2e-8 })]
     [InlineData("Fit_Kondensator", new[] { 2.0, 3.0 })]
     [InlineData("Fit_Kondensator_offset", new[] { 2.0, 3.0, 0.7 })]
     public void Fit_schreibt_die_Parameter_der_Daten_zurueck(string funktion, double[] p)
     {
-        // C(V)-like curve as VEL3 writes it (x TAB y); Kondensator data start at 0.5 V (x = 0 gives NaN)
-        var zeilen = Enumerable.Range(0, 40).Select(i =>
+        // C(V) curve as VEL3 writes it (x TAB y), PEDA a 1 uF part at 21 points -10..10 V, with VEL3's
+        // 200 iterations and y error 0.01; Kondensator data start at 0.5 V (x = 0 gives NaN)
+        bool peda = funktion == "FitPeda";
+        var zeilen = Enumerable.Range(0, peda ? 21 : 40).Select(i =>
         {
-            double x = funktion == "FitPeda" ? -10 + 0.5 * i : 0.5 + 0.5 * i;
-            double y = funktion == "FitPeda" ? Peda(p, x) : Kondensator(p, x, 3500, 0.5);
+            double x = peda ? -10 + i : 0.5 + 0.5 * i;
+            double y = peda ? Peda(p, x) : Kondensator(p, x, 3500, 0.5);
             return x.ToString("R", CultureInfo.InvariantCulture) + "\t" + y.ToString("R", CultureInfo.InvariantCulture);
         });
         string data = Datei(funktion + ".in", string.Join("\n", zeilen));
-        string ini = Datei(funktion + ".ini", "1000\n0.01\n3500\n0.5\n");
+        string ini = Datei(funktion + ".ini", "200\n0.01\n3500\n0.5\n");
         string aus = Path.Combine(Tmp, funktion + ".out");
 
         TestMPFit.Main(new[] { funktion, data, aus, ini });

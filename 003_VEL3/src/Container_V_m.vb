@@ -1,0 +1,3 @@
+Public Class Container_V_m
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Form_Protokol
+
+End Class

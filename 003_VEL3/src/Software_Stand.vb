@@ -1,0 +1,3 @@
+Public Class Software_Stand
+
+End Class

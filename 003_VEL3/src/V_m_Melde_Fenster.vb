@@ -1,0 +1,3 @@
+Public Class V_m_Melde_Fenster
+
+End Class

@@ -1,0 +1,3 @@
+Public Class meine_person
+
+End Class
