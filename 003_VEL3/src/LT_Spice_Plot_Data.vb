@@ -291,7 +291,7 @@ Public Class LT_Spice_Plot_Data
 
                     If frequency_range_from_display_RadioButton.Checked = False Then
                         Untergrenze = LBound(all_dBuV_ROot_SubNodes_x_Node(Counter_All_dBuV_ROot_SubNodes_Node).x_data_Node)
-                        Obergrenze = UBound(all_dBuV_ROot_SubNodes_x_Node(Counter_All_dBuV_ROot_SubNodes_Node).x_data_Node)
+                        Obergrenze = all_dBuV_ROot_SubNodes_x_Node(Counter_All_dBuV_ROot_SubNodes_Node).x_data_Node(UBound(all_dBuV_ROot_SubNodes_x_Node(Counter_All_dBuV_ROot_SubNodes_Node).x_data_Node))
                     End If
 
                     ' where is the maximum of the frequency ??

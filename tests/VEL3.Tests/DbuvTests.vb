@@ -1,0 +1,436 @@
+Imports System.IO
+Imports System.Reflection
+Imports VEL3
+
+' dBuV receiver (Container_dBuV): each test starts behind the licence check, creates the container
+' as Hauptfenster does and runs its own menus, buttons and routines; file dialogs and message
+' boxes are answered by a timer, as a user would.
+Public Class DbuvTests
+
+    Public Sub New()
+        Vorbereiten()
+    End Sub
+
+    Private Shared Ordner As String = Path.Combine(Path.GetTempPath(), "vel3_dbuv")
+    Private Shared Sel As Color = Color.FromArgb(51, 153, 255)
+
+    Private Shared Function Fenster() As Container_dBuV
+        Directory.CreateDirectory(Ordner)
+        VEL3.My.MyProject.Forms.Container_dBuV = Nothing
+        Dim c = VEL3.My.MyProject.Forms.Container_dBuV
+        c.Show()
+        Return c
+    End Function
+
+    Private Shared Function Datei(name As String, inhalt As String) As String
+        Dim p = Path.Combine(Ordner, name)
+        File.WriteAllText(p, inhalt)
+        Return p
+    End Function
+
+    ' answers the next file dialogs with the given names and confirms every message box
+    Private Shared Sub Antworte(ParamArray namen() As String)
+        Dim offen As New Queue(Of String)(namen)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   Dim n = f.GetType().Name
+                                   If n = "DialogForm" AndAlso offen.Count > 0 Then
+                                       For Each k As Control In f.Controls
+                                           If TypeOf k Is ComboBox AndAlso CType(k, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then k.Text = offen.Dequeue()
+                                       Next
+                                       For Each k As Control In f.Controls
+                                           If TypeOf k Is Button AndAlso (k.Text = "Open" OrElse k.Text = "Save") Then CType(k, Button).PerformClick()
+                                       Next
+                                       Return
+                                   ElseIf n = "MessageBoxForm" Then
+                                       f.Close()
+                                       Return
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    ' runs the action on the modal dialog of type T once it is shown
+    Private Shared Sub Im_Dialog(Of T As Form)(aktion As Action(Of T))
+        Dim z As New Timer With {.Interval = 100}
+        AddHandler z.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If TypeOf f Is T AndAlso f.Visible Then
+                                       z.Stop()
+                                       aktion(CType(f, T))
+                                       Return
+                                   End If
+                               Next
+                           End Sub
+        z.Start()
+    End Sub
+
+    Private Shared Sub Ereignis(ctl As Control, name As String, e As EventArgs)
+        GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {e})
+    End Sub
+
+    ' mouse click (with Ctrl) on a tree node
+    Private Shared Sub Klick(c As Container_dBuV, n As TreeNode, Optional strg As Boolean = False, Optional taste As MouseButtons = MouseButtons.Left)
+        Ereignis(c.TreeView_dBuV, "OnKeyDown", New KeyEventArgs(If(strg, Keys.ControlKey Or Keys.Control, Keys.None)))
+        n.EnsureVisible()
+        Assert.Same(n, c.TreeView_dBuV.GetNodeAt(n.Bounds.X + 3, n.Bounds.Y + 3))
+        Ereignis(c.TreeView_dBuV, "OnMouseDown", New MouseEventArgs(taste, 1, n.Bounds.X + 3, n.Bounds.Y + 3, 0))
+        Ereignis(c.TreeView_dBuV, "OnKeyUp", New KeyEventArgs(Keys.None))
+    End Sub
+
+    Private Shared Function Knoten(c As Container_dBuV, root As Integer, text As String) As Object
+        For Each k As TreeNode In c.TreeView_dBuV.Nodes(root).Nodes
+            If k.Text = text Then Return k
+        Next
+        Throw New Exception("no node " & text & " in " & String.Join(",", c.TreeView_dBuV.Nodes(root).Nodes.Cast(Of TreeNode).Select(Function(x) x.Text)))
+    End Function
+
+    Private Shared Function Sinus(name As String, f As Double, amp As Double, dt As Double, n As Integer) As String
+        Dim sb As New System.Text.StringBuilder
+        For i = 0 To n - 1
+            sb.AppendLine((i * dt).ToString("R", Globalization.CultureInfo.InvariantCulture) & " " & (amp * Math.Sin(2 * Math.PI * f * i * dt)).ToString("R", Globalization.CultureInfo.InvariantCulture))
+        Next
+        Return Datei(name, sb.ToString())
+    End Function
+
+    Private Shared Function Lade(c As Container_dBuV, pfad As String) As Integer
+        Antworte(pfad)
+        c.öffne_Zeit_Daten_File_ToolStripMenuItem.PerformClick()
+        Return c.TreeView_dBuV.Nodes(0).Nodes.Count
+    End Function
+
+    <Fact>
+    Public Sub Zeitsignale_laden_und_zeichnen()
+        Dim c = Fenster()
+        Assert.Equal(2, Lade(c, Datei("sig.csv", "t;ch1;ch2" & vbLf & "0;0.1;1" & vbLf & "1e-9;0.2;2" & vbLf & "2e-9;0.3;3" & vbLf)))
+        Assert.Equal(2D, CDec(Knoten(c, 0, "sig_ch2").y1_data_Node(1)))
+        Assert.Equal(3, Lade(c, Datei("lt.txt", "time" & vbTab & "V(out)" & vbLf & "0.000000000000000e+000" & vbTab & "1.000000e-003" & vbLf & "1.000000000000000e-009" & vbTab & "2.000000e-003" & vbLf)))
+        Assert.Equal(4, Lade(c, Datei("plain.txt", "0 0.1" & vbLf & "1e-9 0.2" & vbLf)))
+        Dim lt = Knoten(c, 0, "lt_V_out")
+        Assert.Equal(0.002D, CDec(lt.y1_data_Node(1)))
+        Assert.Equal(0.000000001D, CDec(lt.x_data_Node(1)))
+        ' right click on a signal opens its menu; left click draws it
+        Klick(c, lt, taste:=MouseButtons.Right)
+        Assert.True(c.lösche_Zeit_Daten_ToolStripMenuItem.Available Or c.lösche_Zeit_Daten_ToolStripMenuItem.Visible)
+        c.Zeitsignale_dBuV_ContextMenuStrip.Close()
+        Klick(c, lt)
+        c.PictureBox_dBuV_Zeitdaten.Refresh()
+    End Sub
+
+    ' one selected signal: cut, repeat, resample, noise and filter each add a new node
+    <Fact>
+    Public Sub Zeitsignal_bearbeiten()
+        Dim c = Fenster()
+        Lade(c, Sinus("s.txt", 1000000.0, 1, 0.00000001, 200))
+        Dim s = Knoten(c, 0, "s")
+        Klick(c, s)
+        c.schneide_Zeit_Daten_ToolStripMenuItem.PerformClick()
+        c.schneide_Zeit_Signal_inside_RadioButton1.Checked = True
+        c.schneide_Zeit_Signal_start_Zeit_TextBox3.Text = "0.5u"
+        c.schneide_Zeit_Signal_ende_Zeit_TextBox3.Text = "1u"
+        c.Beschneide_Zeit_Signal_Button1.PerformClick()
+        Dim cut = Knoten(c, 0, "s_cut_in")
+        Assert.Equal(0.0000005D, CDec(cut.x_data_Node(UBound(cut.x_data_Node))))
+        Klick(c, s)
+        c.erstelle_Zeit_Daten_ToolStripMenuItem.PerformClick()
+        c.repeat_Zeitsignal_TextBox.Text = "2"
+        c.Repeat_Zeit_Signal_Button1.PerformClick()
+        Klick(c, s)
+        c.re_Sample_Zeit_Daten_ToolStripMenuItem.PerformClick()
+        c.re_sample_RadioButton2.Checked = True
+        c.re_sample_TextBox_eingabe_in_punkte.Text = "100"
+        c.re_sample_start_Button4.PerformClick()
+        Klick(c, s)
+        c.rauschen_hinzufügen_Zeit_Daten_ToolStripMenuItem.PerformClick()
+        c.add_noise_erstelle_Button1.PerformClick()
+        Klick(c, s)
+        c.filter_Zeit_Daten_ToolStripMenuItem.PerformClick()
+        c.filter_Signal_RadioButton2.Checked = True
+        c.filter_Signal_TextBox2.Text = "100k"
+        c.filter_Signal_Button1.PerformClick()
+        Dim namen = String.Join(" ", c.TreeView_dBuV.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(x) x.Text & ":" & CType(x, My_dBuV_Node).x_data_Node.Length))
+        Assert.Equal("s:200 s_cut_in:51 s_repeat_2:598 s_resample:101 s_offset_noise:300 s_low_pass_filter_1st_with_f_100k:199", namen)
+    End Sub
+
+    ' math on one time signal (factor) and on two (A op B); no operation gives a message
+    <Fact>
+    Public Sub Zeitsignal_Mathe()
+        Dim c = Fenster()
+        Lade(c, Datei("a.txt", "0 1" & vbLf & "1e-9 2" & vbLf & "2e-9 3" & vbLf))
+        Lade(c, Datei("b.txt", "0 0.5" & vbLf & "1e-9 4" & vbLf & "2e-9 1" & vbLf))
+        Dim a = Knoten(c, 0, "a"), b = Knoten(c, 0, "b")
+        Klick(c, a)
+        Im_Dialog(Of dbuV_Mathe_Zeitsignale_Form)(Sub(f) f.calculate_ein_Signal_Button.PerformClick())
+        c.Math_ToolStripMenuItem31.PerformClick()
+        Assert.Equal("no operation select !", c.Nachrichten_ListView_dBuV.Items(0).SubItems(1).Text)
+        Klick(c, a)
+        Im_Dialog(Of dbuV_Mathe_Zeitsignale_Form)(Sub(f)
+                                                       f.ComboBox2.SelectedItem = "*"
+                                                       f.TextBox1.Text = "2,5"
+                                                       f.calculate_ein_Signal_Button.PerformClick()
+                                                   End Sub)
+        c.MathOneTimeSignalToolStripMenuItem.PerformClick()
+        Assert.Equal({2.5D, 5D, 7.5D}, CType(Knoten(c, 0, "a_multiplication_2_5").y1_data_Node, Decimal()))
+        Klick(c, a)
+        Klick(c, b, True)
+        Im_Dialog(Of dbuV_Mathe_Zeitsignale_Form)(Sub(f)
+                                                       Assert.True(f.Zwei_ZeitSigne_Panel.Visible)
+                                                       f.ComboBox1.SelectedItem = "maxhold(A,B)"
+                                                       f.calculate_zwei_Signale_Button.PerformClick()
+                                                   End Sub)
+        c.Math_ToolStripMenuItem31.PerformClick()
+        Assert.Equal({1D, 4D, 3D}, CType(Knoten(c, 0, "a_maxhold_b").y1_data_Node, Decimal()))
+    End Sub
+
+    ' scan table file with one row: fstart, fstop [MHz], BW, step [kHz], window
+    Private Shared Function Scan(c As Container_dBuV, zeile As String) As String
+        Dim p = Datei("t.sca", "&H04AA &H04FF &HH000 &H04FF &02A1" & vbLf & "chksum = &H0001" & vbLf & "scan settings for RE v3.0" & vbLf & "VEL 3.0" & vbLf & zeile & vbLf & String.Concat(Enumerable.Repeat("||||||||||" & vbLf, 7)))
+        Antworte(p)
+        c.öffne_scan_Tabelle_ToolStripMenuItem1.PerformClick()
+        Return p
+    End Function
+
+    Private Shared Function Spitze(n As My_dBuV_Node) As Tuple(Of Double, Double)
+        Dim i = Array.IndexOf(n.y1_data_Node, CType(n.y1_data_Node, Decimal()).Max())
+        Return Tuple.Create(CDbl(n.x_data_Node(i)), CDbl(n.y1_data_Node(i)))
+    End Function
+
+    ' 1 MHz, 1 V sine (117 dBuV rms), fast algorithm with scan table and a constant transducer
+    ' of 10 dB: result node with its peak at 1 MHz and about 107 dBuV
+    <Fact>
+    Public Sub Spektrum_berechnen()
+        Dim c = Fenster()
+        Lade(c, Sinus("sin.txt", 1000000.0, 1, 0.00000001, 4000))
+        Scan(c, "0.5|2|200|100|Kaiser a = 6|0|0|res|res|res|")
+        Klick(c, Knoten(c, 0, "sin"))
+        Klick(c, Knoten(c, 1, "Scan Tabelle"))
+        c.use_fast_algo_RadioButton.Checked = True
+        c.Transducer_const_RadioButton.Checked = True
+        c.Transduce_const_Wert_TextBox.Text = "10"
+        c.Start_FFT_Button.PerformClick()
+        Dim f = Spitze(Knoten(c, 3, "sinconst_10"))
+        Assert.InRange(f.Item1, 0.99, 1.01)
+        Assert.InRange(f.Item2, 104.0, 108.0)
+    End Sub
+
+    ' fdd3 result file: 26 header lines, then f [MHz] and peak/avg/qp/rms [dBuV]
+    Private Shared Function Fdd(name As String, ParamArray peak() As Integer) As String
+        Dim l As New List(Of String) From {"&H04AA &H04FF &HH000 &H04FF &02A1", "chksum = &HH00", "scan settings for RE v3.0", "1.1.2024", CStr(peak.Length + 25), "test"}
+        For i = 6 To 13 : l.Add("|||||||res|res|res|") : Next
+        l.AddRange({"results for RE v3.0", "time signal : x", "---"})
+        For i = 0 To 7 : l.Add(i & "&H000") : Next
+        l.Add("f[MHz]" & vbTab & vbTab & vbTab & vbTab & vbTab & "peak        avg     qp      xxx")
+        For i = 0 To peak.Length - 1
+            l.Add(String.Join(vbTab & vbTab & vbTab & vbTab, {CStr(i + 1), CStr(peak(i)), CStr(peak(i) - 10), "0", CStr(peak(i) - 5)}))
+        Next
+        Return Datei(name, String.Join(vbCrLf, l) & vbCrLf)
+    End Function
+
+    ' results: open fdd3, save and reopen (.fdd round trip), A-B, max hold, delete
+    <Fact>
+    Public Sub Ergebnisse_oeffnen_speichern_rechnen()
+        Dim c = Fenster()
+        Antworte(Fdd("ra.fdd", 50, 60, 40), Fdd("rb.fdd", 45, 65, 30))
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        Dim a = Knoten(c, 3, "ra"), b = Knoten(c, 3, "rb")
+        Assert.Equal({1D, 2D, 3D}, CType(a.x_data_Node, Decimal()))
+        Assert.Equal({50D, 60D, 40D}, CType(a.y1_data_Node, Decimal()))
+        Klick(c, a)
+        Dim neu = Path.Combine(Ordner, "ra_neu.fdd")
+        If File.Exists(neu) Then File.Delete(neu)
+        Antworte(neu, neu)
+        c.speicher_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        ' saving renames the node after its file; the reopened copy gets a suffix
+        Assert.Equal({40D, 50D, 30D}, CType(Knoten(c, 3, "ra_neu_1").y2_data_Node, Decimal()))
+        Klick(c, a)
+        Klick(c, b, True)
+        Im_Dialog(Of dbuV_Mathe_Frequenzsignale_Form)(Sub(f)
+                                                           f.ComboBox1.SelectedItem = "A-B"
+                                                           f.calculate_Button.PerformClick()
+                                                       End Sub)
+        c.MathToolStripMenuItem.PerformClick()
+        Assert.Equal({5D, -5D, 10D}, CType(Knoten(c, 3, "ra_neu_minus_rb").y1_data_Node, Decimal()))
+        Klick(c, a)
+        Klick(c, b, True)
+        c.calculate_max_hold_from_selected_results.PerformClick()
+        Dim mh As My_dBuV_Node = c.TreeView_dBuV.Nodes(3).Nodes(4)
+        Assert.StartsWith("my_max", mh.Text)
+        Assert.Equal({50D, 65D, 40D}, CType(mh.y1_data_Node, Decimal()))
+        Klick(c, mh)
+        c.lösche_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        Assert.Equal(4, c.TreeView_dBuV.Nodes(3).Nodes.Count)
+    End Sub
+
+    ' limit lines: open two .lim files, min of both, save one and read it back, delete
+    <Fact>
+    Public Sub Grenzwerte()
+        Dim c = Fenster()
+        Dim kopf = "Limit Line for VEL3" & vbLf & "save date: x" & vbLf & "comment...." & vbLf
+        Antworte(Datei("l1.lim", kopf & "0.15" & vbTab & "66" & vbLf & "30" & vbTab & "66" & vbLf & "-" & vbLf & "#end" & vbLf),
+                 Datei("l2.lim", kopf & "0.15" & vbTab & "70" & vbLf & "30" & vbTab & "50" & vbLf & "-" & vbLf & "#end" & vbLf))
+        c.öffner_Grenzwert_Daten_ToolStripMenuItem.PerformClick()
+        c.öffner_Grenzwert_Daten_ToolStripMenuItem.PerformClick()
+        Dim l1 = Knoten(c, 2, "l1.lim"), l2 = Knoten(c, 2, "l2.lim")
+        Assert.Equal(50.0, CDbl(l2.y1_data_Node(1)))
+        Klick(c, l1)
+        Klick(c, l2, True)
+        c.berechne_min_Grenzwert_Linie_ToolStripMenuItem.PerformClick()
+        Assert.Equal(3, c.TreeView_dBuV.Nodes(2).Nodes.Count)
+        Klick(c, l2)
+        Dim neu = Path.Combine(Ordner, "l2neu.lim")
+        File.Delete(neu)
+        Antworte(neu)
+        c.speicher_Grenzwert_linie_ToolStripMenuItem6.PerformClick()
+        Assert.Equal(File.ReadAllLines(Path.Combine(Ordner, "l2.lim")).Skip(3), File.ReadAllLines(neu).Skip(3))
+        Assert.Equal("l2neu.lim", l2.Text)
+        c.Lösche_Grenzwert_Linie_ToolStripMenuItem.PerformClick()
+        Assert.Equal(2, c.TreeView_dBuV.Nodes(2).Nodes.Count)
+    End Sub
+
+    ' project: save time signal, result and limit line as .3dm, clear all, open it again
+    <Fact>
+    Public Sub Projekt_speichern_oeffnen()
+        Dim c = Fenster()
+        Lade(c, Datei("p.txt", "0 1" & vbLf & "1e-9 2" & vbLf & "2e-9 3" & vbLf))
+        Antworte(Fdd("pr.fdd", 50, 60, 40))
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        Dim pj = Path.Combine(Ordner, "proj.3dm")
+        If Directory.Exists(Path.Combine(Ordner, "proj_VEL3DData")) Then Directory.Delete(Path.Combine(Ordner, "proj_VEL3DData"), True)
+        File.Delete(pj)
+        Antworte(pj)
+        c.speicher_File_ToolStripButton1.PerformClick()
+        c.new_ToolStripButton1.PerformClick()
+        Assert.Equal(0, c.TreeView_dBuV.Nodes(0).Nodes.Count + c.TreeView_dBuV.Nodes(3).Nodes.Count)
+        Antworte(pj)
+        c.open_File_ToolStripButton1.PerformClick()
+        Assert.Equal({1D, 2D, 3D}, CType(Knoten(c, 0, "p").y1_data_Node, Decimal()).Select(Function(x) Math.Round(x, 6)).ToArray())
+        Assert.Equal({50D, 60D, 40D}, CType(Knoten(c, 3, "pr").y1_data_Node, Decimal()))
+    End Sub
+
+    ' single shot of a sine on an FFT bin (2.34 MHz, 1 V = 117 dBuV rms), then the inverse FFT of
+    ' that result gives the 1 V sine back over the same time span
+    <Fact>
+    Public Sub Single_Shot_und_inverse_FFT()
+        Dim c = Fenster()
+        ' the ini files beside the exe were read: no "ini file for bandwidth not available"
+        Assert.Equal({"0.2", "9", "120"}, c.ComboBox_für_Bandbreite.Items.Cast(Of String).ToArray())
+        Lade(c, Sinus("ss.txt", 3 / 0.00000128, 1, 0.00000001, 129))
+        Klick(c, Knoten(c, 0, "ss"))
+        Klick(c, Knoten(c, 1, "Single Shot"))
+        c.Single_Shot_RadioButton3.Checked = True
+        c.Single_Shot_ComboBox1.Text = "128"
+        c.single_shot_start_Button4.PerformClick()
+        Dim r As My_dBuV_Node = c.TreeView_dBuV.Nodes(3).Nodes(0)
+        Dim f = Spitze(r)
+        Assert.Equal(2.34375, f.Item1, 5)
+        Assert.InRange(f.Item2, 116.5, 117.5)
+        Klick(c, r)
+        c.Invers_FFT_ToolStripMenuItem.PerformClick()
+        Dim t As My_dBuV_Node = c.TreeView_dBuV.Nodes(0).Nodes(1)
+        Assert.Equal("iFFT_from_Sinalss_iFFT_Points_128", t.Text)
+        Assert.Equal(1.0, CDbl(CType(t.y1_data_Node, Decimal()).Max()), 3)
+        Assert.Equal(0.00000127, CDbl(t.x_data_Node(UBound(t.x_data_Node))), 9)
+    End Sub
+
+    ' exports of a result (60, 80, 40 dBuV at 1, 2, 3 MHz): CSV (mag/phase), RE/IM, LTspice .lib AC and TD, .plt
+    <Fact>
+    Public Sub Ergebnisse_exportieren()
+        Dim c = Fenster()
+        Antworte(Fdd("ex.fdd", 60, 80, 40))
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        Klick(c, Knoten(c, 3, "ex"))
+        Dim csv = Path.Combine(Ordner, "ex_mp.csv"), ri = Path.Combine(Ordner, "ex_ri.csv")
+        Dim lib_ac = Path.Combine(Ordner, "ex_ac.lib"), lib_td = Path.Combine(Ordner, "ex_td.lib")
+        For Each f In {csv, ri, lib_ac, lib_td} : File.Delete(f) : Next
+        Antworte(csv)
+        c.Export_Freq_MAG_Phase_DataToolStripMenuItem.PerformClick()
+        Assert.Equal({"#    Hz  Pk[V]  Phase[deg]", "1000000,0.001,0", "2000000,0.01,0", "3000000,0.0001,0"}, File.ReadAllLines(csv).Skip(5))
+        Antworte(ri)
+        c.Export_Freq_RE_IM_DataToolStripMenuItem.PerformClick()
+        Assert.Equal({"#    Hz  RE[V]  IM[V]", "1000000,0.001,0", "2000000,0.01,0", "3000000,0.0001,0"}, File.ReadAllLines(ri).Skip(5))
+        c.ToLTSpiceBToolStripMenuItem.PerformClick()
+        c.RadioButton_peak_AC_Sim.Checked = True
+        Antworte(lib_ac)
+        c.f_Source_for_AC_simulation_export_Start_Button6.PerformClick()
+        Assert.Equal({".subckt ex_ac 1 2", "B1 1 2 V=V(11,0) DB FREQ=", "+(1000000,-60,0)", "+(2000000,-40,0)", "+(3000000,-80,0)", "V1 11 0 AC 1", ".ends"}, File.ReadAllLines(lib_ac).Skip(5))
+        c.diskrete_Quellen_paralell_ToolStripMenuItem1.PerformClick()
+        c.RadioButton_peak_TD_Sim.Checked = True
+        Antworte(lib_td)
+        c.f_Source_for_TD_simulation_export_Start_Button6.PerformClick()
+        Assert.Equal("V2 10 11 SINE(0 0.014142135623731 2000000 0 0 90)", File.ReadAllLines(lib_td)(8))
+        ' LTspice plot settings (.plt): a loaded FFT plot file gets the selected result's peak curve (full range),
+        ' linear, as Line: "dB" colour style (f1,V1) (f2,V2), indented by the file's widest spacing + 4
+        Dim kopf = {"[FFT of time domain data]", "{", "   Npanes: 1", "   {", "      traces: 1 {524290,0,""V(out)""}"}
+        Dim plt = Datei("fft.plt", String.Join(vbLf, kopf) & vbLf & "   }" & vbLf & "}" & vbLf)
+        Dim plt_neu = Path.Combine(Ordner, "ex_neu.plt")
+        File.Delete(plt_neu)
+        Im_Dialog(Of LT_Spice_Plot_Data)(Sub(f)
+                                             Antworte(plt, plt_neu)
+                                             f.ToolStripButton16.PerformClick()
+                                             f.Save_LT_Spice_Plot_Data.PerformClick()
+                                             f.Close()
+                                         End Sub)
+        c.ToLTSpiceDataForPlotSettingsToolStripMenuItem.PerformClick()
+        Dim ein = Space(12) & "Line: ""dB"" 4 0 "
+        Assert.Equal(kopf.Concat({ein & "(1000000,1000) (2000000,10000) ", ein & "(2000000,10000) (3000000,100) ", "   }", "}"}), File.ReadAllLines(plt_neu))
+    End Sub
+
+    ' damping against a 55 dBuV limit line (1..5 MHz), and reducing the result to 10 points
+    <Fact>
+    Public Sub Daempfung_und_Punkte_reduzieren()
+        Dim c = Fenster()
+        Antworte(Fdd("dm.fdd", 50, 60, 40, 70, 45),
+                 Datei("dl.lim", "Limit Line for VEL3" & vbLf & "x" & vbLf & "c" & vbLf & "1" & vbTab & "55" & vbLf & "5" & vbTab & "55" & vbLf & "-" & vbLf & "#end" & vbLf))
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        c.öffner_Grenzwert_Daten_ToolStripMenuItem.PerformClick()
+        Dim r = Knoten(c, 3, "dm")
+        Klick(c, r)
+        c.CalculateDToolStripMenuItem.PerformClick()
+        c.calculate_damping_from_Limitline_for_peak_results_RadioButton.Checked = True
+        c.Berechne_Damping_Button.PerformClick()
+        Dim d = Knoten(c, 3, "dm_damp_dl.lim")
+        Assert.Equal({-5D, 15D, -15D}, {2D, 3D, 4D}.Select(Function(x) CDec(d.y1_data_Node(Array.IndexOf(d.x_data_Node, x)))))
+        Klick(c, r)
+        c.ReduziereDatenpunkteToolStripMenuItem.PerformClick()
+        c.reduziere_Span_in_Punkten_TextBox.Text = "0"
+        c.Reduziere_Daren_Ergebniss_Start_Button.PerformClick()
+        Dim n = Knoten(c, 3, "dm_reduce_data_to_10pts")
+        Assert.Equal({50D, 60D, 60D, 40D, 40D, 70D, 70D, 45D, 45D, 45D}, CType(n.y1_data_Node, Decimal()))
+    End Sub
+
+    ' time plot: CST clipboard text, marker by double click, zoom by dragging with the left button, SVG file
+    <Fact>
+    Public Sub Zeitplot_CST_Marker_Zoom_SVG()
+        Dim c = Fenster()
+        Lade(c, Datei("z.txt", "0 1" & vbLf & "1e-9 2" & vbLf & "2e-9 3" & vbLf))
+        Klick(c, Knoten(c, 0, "z"))
+        c.CopyDataToClipboardForCSTToolStripMenuItem.PerformClick()
+        Assert.StartsWith("CST XY Data Exchange Format V2", c.Text_Box_tmp.Text)
+        Assert.EndsWith("Npoints             = 3", c.Text_Box_tmp.Lines(8))
+        Assert.Equal("0.000000002" & vbTab & "3", c.Text_Box_tmp.Lines(23))
+        Dim pb = c.PictureBox_dBuV_Zeitdaten
+        c.marker_ToolStripMenuItem_dBuV_Zeitsignal.PerformClick()
+        Ereignis(pb, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, pb.Width \ 2, pb.Height \ 2, 0))
+        Assert.True(c.PictureBox_dBuV_Zeitdaten_Marker.Visible)
+        ' zoom: the left button is held (Mono's X11 mouse state) from MouseDown to MouseUp
+        Dim taste = Type.GetType("System.Windows.Forms.XplatUIX11, System.Windows.Forms").GetField("MouseState", BindingFlags.NonPublic Or BindingFlags.Static)
+        c.marker_ToolStripMenuItem_dBuV_Zeitsignal.PerformClick()
+        taste.SetValue(Nothing, MouseButtons.Left)
+        Ereignis(pb, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, pb.Width \ 4, pb.Height \ 4, 0))
+        Ereignis(pb, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, pb.Width * 3 \ 4, pb.Height * 3 \ 4, 0))
+        taste.SetValue(Nothing, MouseButtons.None)
+        Ereignis(pb, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, pb.Width * 3 \ 4, pb.Height * 3 \ 4, 0))
+        Assert.InRange(CDbl(c.TextBox_dBuV_Zeit_min.Text), 0.01, 0.99)
+        Assert.InRange(CDbl(c.TextBox_dBuV_Zeit_max.Text), CDbl(c.TextBox_dBuV_Zeit_min.Text), 1.99)
+        Dim svg = Path.Combine(Ordner, "z.svg")
+        File.Delete(svg)
+        Antworte(svg)
+        c.SaveToFileToolStripMenuItem_ZeitSignal.PerformClick()
+        Assert.Contains("<svg", File.ReadAllText(svg))
+    End Sub
+
+End Class

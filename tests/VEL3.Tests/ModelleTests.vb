@@ -1,0 +1,374 @@
+Imports System.IO
+Imports System.Reflection
+Imports VEL3
+
+' Jobs of Container_Modelle / Material_Data, run as the program runs them after the licence check:
+' the forms are created (as Hauptfenster_Load does) and the container's own routines are called.
+Public Class ModelleTests
+
+    Public Sub New()
+        Vorbereiten()
+    End Sub
+
+    Private Shared ReadOnly Tmp As String = Path.Combine(Path.GetTempPath(), "vel3_modelle_" & Process.GetCurrentProcess().Id)
+
+    Friend Shared Function Modelle() As Container_Modelle
+        Directory.CreateDirectory(Tmp)
+        Dim s = VEL3.My.MyProject.Forms.Container_S_Parameter ' loads the line styles the inductor nodes take
+        If Not s.Visible Then s.Show()
+        Dim c = VEL3.My.MyProject.Forms.Container_Modelle
+        If Not c.Visible Then c.Show()
+        Return c
+    End Function
+
+    ' answers the next modal dialog: a file dialog gets the path, an input box the text, a message box OK
+    Friend Shared Sub Antworte(Optional dlg As FileDialog = Nothing, Optional text As String = "")
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim fd = GetType(FileDialog)
+                               Dim fl = BindingFlags.NonPublic Or BindingFlags.Instance
+                               If dlg IsNot Nothing Then
+                                   If Not CType(fd.GetField("form", fl).GetValue(dlg), Form).Visible Then Return
+                                   t.Stop()
+                                   CType(fd.GetField("fileNameComboBox", fl).GetValue(dlg), Control).Text = text
+                                   CType(fd.GetField("openSaveButton", fl).GetValue(dlg), Button).PerformClick()
+                                   Return
+                               End If
+                               For Each frm As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToArray()
+                                   t.Stop()
+                                   For Each ctl As Control In frm.Controls
+                                       If TypeOf ctl Is TextBox Then ctl.Text = text
+                                   Next
+                                   frm.DialogResult = DialogResult.OK
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Shared Sub Rufe(c As Object, handler As String, Optional e As EventArgs = Nothing)
+        c.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {Nothing, If(e, EventArgs.Empty)})
+    End Sub
+
+    ' a left click on a tree node: the tree routing runs its licence check ("no license"), then the menu routine runs
+    Private Shared Sub Klick(c As Container_Modelle, n As My_Modelle_Node)
+        Antworte()
+        c.Navigation_durch_den_Modell_Tree(n, MouseButtons.Left, 0, 0)
+        If c.ermittle_Hauptknoten(n) = "Capacitor" Then c.Kondensator_Menue_Aufbauen(n, MouseButtons.Left, 0, 0) Else c.induktor_Menue_Aufbauen(n, MouseButtons.Left, 0, 0)
+    End Sub
+
+    Private Shared Function Kondensator_Import(c As Container_Modelle, name As String, daten As String) As My_Modelle_Node
+        Dim datei = Path.Combine(Tmp, name & ".txt")
+        File.WriteAllText(datei, daten)
+        Antworte(c.OpenFileDialog1, datei)
+        c.open_Daten_File_Kondensator_Modell()
+        Return c.TreeView_Modelle_parameter.Nodes(0).LastNode.FirstNode
+    End Function
+
+    Private Shared Function Fit(c As Container_Modelle, n As My_Modelle_Node, art As Integer) As My_Modelle_Node
+        Klick(c, n)
+        c.Modelle_Kondensator_welche_Art_neu.SelectedIndex = art
+        Rufe(c, "Kondensator_Spice_Model_Erstellen_Click_1")
+        Return n.Parent.LastNode
+    End Function
+
+    <Fact>
+    Public Sub Kondensator_Import_aus_Datei_und_Clipboard()
+        Dim c = Modelle()
+        Dim n = Kondensator_Import(c, "C_Datei", "0 1e-6" & vbLf & "10 8.5e-7" & vbLf & "20 6e-7" & vbLf)
+        Assert.Equal("C_Datei", n.Parent.Text)
+        Assert.Equal({0D, 10D, 20D}, n.Modelle_x_data_Node)
+        Assert.Equal(0.00000085D, n.Modelle_y1_data_Node(1))
+
+        Clipboard.SetText("0 1e-6" & vbLf & "1 2e-6" & vbLf & "2 3e-6" & vbLf & "3 4e-6" & vbLf & "4 5e-6")
+        Antworte(text:="C_Clip")
+        c.open_Daten_clipboard_Kondensator_Modell()
+        Dim clip As My_Modelle_Node = c.TreeView_Modelle_parameter.Nodes(0).LastNode.FirstNode
+        Assert.Equal("C_Clip", clip.Parent.Text)
+        Assert.Equal(5, clip.Modelle_x_data_Node.Length)
+    End Sub
+
+    <Fact>
+    Public Sub Kondensator_Clipboard_mit_weniger_als_fuenf_Zeilen_wird_abgewiesen()
+        Dim c = Modelle()
+        Dim vorher = c.TreeView_Modelle_parameter.Nodes(0).Nodes.Count
+        Clipboard.SetText("0 1e-6" & vbLf & "1 2e-6" & vbLf & "Text" & vbLf & "3 4e-6")
+        c.open_Daten_clipboard_Kondensator_Modell()
+        Assert.Equal(vorher, c.TreeView_Modelle_parameter.Nodes(0).Nodes.Count)
+        Assert.Equal("data from clipboard not valid", c.Nachrichten_ListView_Modelle.Items(c.Nachrichten_ListView_Modelle.Items.Count - 1).SubItems(1).Text)
+    End Sub
+
+    <Fact>
+    Public Sub Kondensator_PEDA_Fit_ueber_Fit_Solver()
+        Dim c = Modelle()
+        ' C(V) built from the PEDA model y = A + 2*l/pi*Q1/(4x^2+Q1^2) - Q2*|x| with A=1e-6, l=2e-4, Q1=20, Q2=1e-8
+        Dim kurve As New Text.StringBuilder
+        For x As Double = 0 To 50 Step 2.5
+            kurve.AppendLine(String.Format(Globalization.CultureInfo.InvariantCulture, "{0} {1}", x, 0.000001 + 2 * 0.0002 / Math.PI * 20 / (4 * x * x + 400) - 0.00000001 * x))
+        Next
+        Dim ergebnis = Fit(c, Kondensator_Import(c, "C_Peda", kurve.ToString()), 0)
+        Assert.Equal("PEDA Fit 4 koeffizienten", ergebnis.Text)
+        Dim k = CType(ergebnis.Modelle_Fitting_Koeffizienten, Double())
+        Assert.Equal(1, k(0) / 0.000001, 4)
+        Assert.Equal(1, Math.Abs(k(1)) / 0.0002, 4)
+        Assert.Equal(1, Math.Abs(k(2)) / 20, 4)
+        Assert.Equal(1, k(3) / 0.00000001, 4)
+        Assert.StartsWith("Q=x*(2*", ergebnis.Modelle_Fitting_String_Kondensator)
+    End Sub
+
+    <Fact>
+    Public Sub Kondensator_Polynom_Look_up_und_LTspice_Modell()
+        Dim c = Modelle()
+        ' y = 1e-6 + 2e-8*x - 3e-10*x^2
+        Dim n = Kondensator_Import(c, "Cap1", "0 1e-6" & vbLf & "1 1.0197e-6" & vbLf & "2 1.0388e-6" & vbLf & "3 1.0573e-6" & vbLf & "4 1.0752e-6" & vbLf)
+        c.Modelle_Kondensator_TextBox2.Text = "2"
+        Dim poly = Fit(c, n, 1)
+        Assert.Equal("Poly Fit 2 koeffizienten", poly.Text)
+        Dim a = CType(poly.Modelle_Fitting_Koeffizienten, Double())
+        Assert.Equal({0.000001, 0.00000002, -0.0000000003}, a.Select(Function(v) Math.Round(v, 13)))
+
+        Assert.Equal("Q=x*table(x,0,1E-06,1,1.0197E-06,1,1.0197E-06,2,1.0388E-06,2,1.0388E-06,3,1.0573E-06,3,1.0573E-06,4,1.0752E-06)", Fit(c, n, 2).Modelle_Fitting_String_Kondensator)
+        Dim strom = Fit(c, n, 3)
+        Assert.Equal("0 1E-06,1 1.0197E-06,2 1.0388E-06,3 1.0573E-06,4 1.0752E-06", strom.Modelle_Fitting_String_Kondensator)
+
+        ' save the current-controlled model: .lib, .asy, test bench .asc and .plt
+        Klick(c, strom)
+        Antworte(c.SaveFileDialog1, Path.Combine(Tmp, "Cap1.asc"))
+        Rufe(c, "ToolStripMenuItem8_Click")
+        Dim lib_Text = File.ReadAllText(Path.Combine(Tmp, "Cap1.lib"))
+        Assert.Contains(".SUBCKT Kondensator_Cap1 1 2", lib_Text)
+        Assert.Contains("TABLE {V(i_xy)} 0 1E-06,1 1.0197E-06", lib_Text)
+        Assert.Contains("SYMATTR Value Kondensator_Cap1", File.ReadAllText(Path.Combine(Tmp, "Cap1.asy")))
+        Assert.Contains(".step param U_DC -4 4 ", File.ReadAllText(Path.Combine(Tmp, "Test_Bench_Cap1.asc")))
+        Assert.Contains("V(U_MESS,U_C)", File.ReadAllText(Path.Combine(Tmp, "Test_Bench_Cap1.plt")))
+    End Sub
+
+    <Fact>
+    Public Sub Kondensator_Solver_Einstellungen()
+        Dim c = Modelle()
+        Rufe(c, "Button7_Click_1")
+        Dim m = VEL3.My.MyProject.Forms.Modelle_Melde_Fenster
+        Assert.True(m.Visible)
+        Assert.Equal("Kondensator_Solver_Settings", Module_Vars.Welche_Meldung_fuer_Modelle)
+        m.Kondensator_Fit_Iteration_TextBox1.Text = "2000"
+        Module_Modelle.Speicher_Settings_Modelle()
+        m.Kondensator_Fit_Iteration_TextBox1.Text = "1"
+        Module_Modelle.Lade_Settings_File_Modelle()
+        Dim ini = Path.Combine(Tmp, "C_Fit_Settings.ini")
+        c.erzeuge_Fit_Settings(ini)
+        Assert.Equal({"2000", "0.01"}, File.ReadAllLines(ini).Take(2))
+    End Sub
+
+    Private Shared Function Induktor_Import(c As Container_Modelle, name As String) As My_Modelle_Node
+        Dim datei = Path.Combine(Tmp, name & ".txt")
+        Dim zeilen As New Text.StringBuilder("# MHz DA=25 DI=15 H=10" & vbLf)
+        For k = 0 To 39 ' ferrite with a relaxation at 3 MHz, 0.1..100 MHz
+            Dim f = 0.1 * 10 ^ (k / 13), u = f / 3
+            zeilen.AppendLine(String.Format(Globalization.CultureInfo.InvariantCulture, "{0:G6} {1:G6} {2:G6}", f, 2000 / (1 + u * u), 2000 * u / (1 + u * u)))
+        Next
+        File.WriteAllText(datei, zeilen.ToString())
+        Antworte(c.OpenFileDialog1, datei)
+        Rufe(c, "ToolStripButton_open_XY_Data_File_Induktivitaet_Click")
+        Return c.TreeView_Modelle_parameter.Nodes(1).LastNode
+    End Function
+
+    Private Shared Function Kind(n As My_Modelle_Node, text As String) As My_Modelle_Node
+        Return n.Nodes.Cast(Of My_Modelle_Node).Single(Function(k) k.Text = text)
+    End Function
+
+    <Fact>
+    Public Sub Induktor_komplexes_Mue_Stadler_Olbrich_und_Kerngeometrie()
+        Dim c = Modelle()
+        Dim ring = Induktor_Import(c, "Ring")
+        Assert.Equal({"complex mue", "analytical impedance Stadler", "analytical impedance Olbrich"}, ring.Nodes.Cast(Of TreeNode).Select(Function(k) k.Text))
+        Assert.Equal({12.5, 7.5, 10.0}, {ring.Modell_Kern_Radius_aussen, ring.Modell_Kern_Radius_innen, ring.Modell_Kern_Laenge})
+        ' Olbrich: the same Z = omega*(mu''+j*mu')*p as the core search computes for DA=25, DI=15, H=10
+        Dim mue = Kind(ring, "complex mue")
+        Dim f() As Double = mue.x_data_Node.Cast(Of Decimal).Select(Function(v) CDbl(v)).ToArray()
+        Dim R(), L() As Double
+        VEL3.My.MyProject.Forms.Suche_Induktor_Kern.Berechne_R_L_Werte_aus_Daten_nach_Olbrich(25, 15, 10, f, mue.y_data_Node_RE.Cast(Of Decimal).Select(Function(v) CDbl(v)).ToArray(), mue.y_data_Node_IM.Cast(Of Decimal).Select(Function(v) CDbl(v)).ToArray(), R, L, 100)
+        Dim olbrich = Kind(ring, "analytical impedance Olbrich")
+        Assert.Equal(R(20), CDbl(olbrich.y_data_Node_RE(20)), 9)
+        Assert.Equal(L(20) * 2 * Math.PI * f(20) * 1000000.0, CDbl(olbrich.y_data_Node_IM(20)), 9)
+        Assert.Equal(2 * Math.PI * f(0) * 1000000.0 * 0.0000004 * Math.PI * 0.01 / (2 * Math.PI) * Math.Log(12.5 / 7.5) * CDbl(mue.y_data_Node_RE(0)), CDbl(Kind(ring, "analytical impedance Stadler").y_data_Node_IM(0)), 6)
+
+        ' new geometry (radii 20/12.5 mm, 15 mm long) and "preview for impedance": Olbrich scales with (ra-ri)*h/(ra+ri)
+        Klick(c, ring)
+        c.Induktor_Outer_radius_TextBox_1.Text = "20"
+        c.Induktor_Inner_radius_TextBox_1.Text = "12.5"
+        c.Induktor_Core_Lenght_TextBox_1.Text = "15"
+        Rufe(c, "inductor_preview_impedanz_Button7_Click")
+        Assert.Equal(R(20) * (7.5 * 15 / 32.5) / (5 * 10 / 20), CDbl(olbrich.y_data_Node_RE(20)), 9)
+    End Sub
+
+    <Fact>
+    Public Sub Induktor_aus_Materialdatenbank_und_Kernsuche()
+        Dim c = Modelle()
+        Dim md = VEL3.My.MyProject.Forms.Material_Data
+        md.Show()
+        md.Lese_Material_Daten()
+        Module_Vars.Material_Datenbank_Aufruf = "Container_Modelle_Induktivität"
+        md.Material_Filter_TextBox1.Text = "ferr"
+        Rufe(md, "Material_Filter_TextBox1_KeyUp", New KeyEventArgs(Keys.R))
+        Rufe(md, "Material_Selected_ok_Button1_Click")
+        Dim ferrit = c.TreeView_Modelle_parameter.Nodes(1).LastNode
+        Assert.Equal("Ferrit_Beispiel", ferrit.Text)
+        Assert.Equal(3, ferrit.Nodes.Count)
+
+        c.Nehme_Daten_aus_der_Suche_und_schreibe_in_tree({Path.Combine(Application.StartupPath, "data", "Ferrit_Beispiel.dat"), Nothing}, "40", "25", "15")
+        Dim kern As My_Modelle_Node = c.TreeView_Modelle_parameter.Nodes(1).LastNode
+        Assert.Equal("Ferrit_Beispiel_1", kern.Text)
+        Assert.Equal({20.0, 12.5, 15.0}, {kern.Modell_Kern_Radius_aussen, kern.Modell_Kern_Radius_innen, kern.Modell_Kern_Laenge})
+    End Sub
+
+    <Fact>
+    Public Sub Induktor_z1p_speichern_lesen_und_RL_Spice_Modell()
+        Dim c = Modelle()
+        Dim ring = Induktor_Import(c, "Ring_z")
+        Dim olbrich = Kind(ring, "analytical impedance Olbrich")
+        Klick(c, olbrich)
+        Dim z1p = Path.Combine(Tmp, "Ring_z.z1p")
+        Antworte(c.SaveFileDialog1, z1p)
+        Rufe(c, "Induktor_save_analytical_impedance_to_z1p_ToolStripMenuItem_Click")
+        Assert.Contains("# Hz Z RI R 1", File.ReadAllText(z1p))
+
+        Dim fehler = "no"
+        c.Lese_Daten_Z1P_in_den_Tree(File.ReadAllLines(z1p), "Ring_z_mess", fehler)
+        Dim mess = Kind(c.TreeView_Modelle_parameter.Nodes(1).LastNode, "impedance from Z1P file")
+        Assert.Equal(olbrich.x_data_Node, mess.x_data_Node)
+        Assert.Equal(CDbl(olbrich.y_data_Node_RE(20)), CDbl(mess.y_data_Node_RE(20)), 9)
+        Assert.Equal(CDbl(olbrich.y_data_Node_IM(20)), CDbl(mess.y_data_Node_IM(20)), 9)
+
+        ' RL ladder spice model of the Olbrich impedance
+        Klick(c, olbrich)
+        Antworte(c.SaveFileDialog_induktor, Path.Combine(Tmp, "Ring_z.lib"))
+        Rufe(c, "create_Spice_Modell_Button_Click")
+        Assert.Contains(".SUBCKT", File.ReadAllText(Path.Combine(Tmp, "Ring_z.lib")))
+        Assert.True(File.Exists(Path.Combine(Tmp, "Ring_z.asy")))
+    End Sub
+
+    <Fact>
+    Public Sub IGBT_Bruecke_und_E_Motor_speichern()
+        Dim c = Modelle()
+        c.TextBox_IGBT_name.Text = "IGBT_T"
+        Antworte(c.SaveFileDialog_Diode, Path.Combine(Tmp, "IGBT_T.cir"))
+        Rufe(c, "IGBT_save_6x_Bruecke_IGBT_Model_Click")
+        Assert.Contains(".SUBCKT", File.ReadAllText(Path.Combine(Tmp, "IGBT_T.cir")))
+
+        Antworte(c.SaveFileDialog1, Path.Combine(Tmp, "Motor.asc"))
+        Rufe(c, "ToolStripButton3_Click")
+        Assert.StartsWith("Version 4", File.ReadAllText(Path.Combine(Tmp, "Motor.asc")))
+        Assert.Contains("SYMATTR", File.ReadAllText(Path.Combine(Tmp, "Motor.asy")))
+    End Sub
+
+    <Fact>
+    Public Sub Materialdatenbank_lesen_filtern_bearbeiten_speichern_und_Er_waehlen()
+        Modelle()
+        Dim datei = Path.Combine(Application.StartupPath, "data", "VEL3_Material.dat")
+        Dim original = File.ReadAllBytes(datei)
+        Try
+            Dim md = VEL3.My.MyProject.Forms.Material_Data
+            md.Show()
+            md.Lese_Material_Daten()
+            Assert.Equal(4, md.MaterialList.Items.Count)
+            md.Material_Filter_TextBox1.Text = "fr"
+            Rufe(md, "Material_Filter_TextBox1_KeyUp", New KeyEventArgs(Keys.R))
+            Dim fr4 = md.MaterialList.SelectedItems(0)
+            Assert.Equal("FR4", fr4.SubItems(1).Text)
+            fr4.SubItems(6).Text = "4.4"
+            Rufe(md, "Material_Daten_speichern_Button3_Click")
+            md.Lese_Material_Daten()
+            Assert.Contains(vbTab & "FR4" & vbTab & "0" & vbTab & "--" & vbTab & "1" & vbTab & "--" & vbTab & "4.4" & vbTab, File.ReadAllText(datei))
+
+            Module_Vars.Material_Datenbank_Aufruf = "Container_Modelle_Kondensator"
+            Rufe(md, "Material_Filter_TextBox1_KeyUp", New KeyEventArgs(Keys.R))
+            Rufe(md, "Material_Selected_ok_Button1_Click")
+            Assert.Equal("4.4", VEL3.My.MyProject.Forms.Modelle_Melde_Fenster.Kondensator_Fit_Er_TextBox3.Text)
+        Finally
+            File.WriteAllBytes(datei, original)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub IBIS_oeffnen_und_speichern()
+        Dim c = Modelle()
+        Dim ibs = Path.Combine(Tmp, "t.ibs")
+        File.WriteAllText(ibs, String.Join(vbLf, "[IBIS Ver] 3.2", "[File Name] t.ibs", "[Component] TEST", "[Manufacturer] none", "[Package]",
+            "| variable typ min max", "R_pkg 0.1 0.05 0.2", "L_pkg 2nH 1nH 3nH", "C_pkg 1pF 0.5pF 2pF",
+            "[Pin] signal_name model_name R_pin L_pin C_pin", "1 OUT buf", "2 GND GND",
+            "[Model] buf", "Model_type Output", "C_comp 2pF 1pF 3pF", "[Voltage Range] 3.3 3.0 3.6",
+            "[Pulldown]", "-3.3 -0.1 -0.1 -0.1", "0 0 0 0", "3.3 0.1 0.1 0.1",
+            "[Pullup]", "-3.3 0.1 0.1 0.1", "0 0 0 0", "3.3 -0.1 -0.1 -0.1",
+            "[Ramp]", "dV/dt_r 1.0/0.5n 0.9/0.6n 1.1/0.4n", "dV/dt_f 1.0/0.5n 0.9/0.6n 1.1/0.4n", "[End]", ""))
+        c.Lese_IBIS_Daten(ibs)
+        Dim datei As My_Modelle_Node = c.TreeView_Modelle_parameter.Nodes(7).Nodes(0)
+        Assert.Equal({"Main", "Component", "Model"}, datei.Nodes.Cast(Of TreeNode).Select(Function(k) k.Text))
+        Assert.Equal(2, datei.Nodes(1).Nodes.Count)
+        Dim kopie = Path.Combine(Tmp, "t_kopie.ibs")
+        c.Speicher_IBIS_Daten(kopie)
+        Dim text = File.ReadAllText(kopie)
+        Assert.Contains("[Model] buf", text)
+        Assert.Contains("3.3 0.1 0.1 0.1", text)
+    End Sub
+
+    ' a small IBIS file: one 3.3 V output buffer with I/V tables and two rising/falling waveforms (fixture to GND and to VCC)
+    Friend Shared Function IBIS_Datei(ordner As String) As String
+        Dim w = Function(kopf As String, v_fixture As String, v() As String) String.Join(vbLf, {kopf, "R_fixture = 50", "V_fixture = " & v_fixture,
+            "| time V(typ) V(min) V(max)", "0.0ns " & v(0), "0.5ns " & v(1), "1.0ns " & v(2), "2.0ns " & v(3)})
+        Dim datei = Path.Combine(ordner, "treiber.ibs")
+        File.WriteAllText(datei, String.Join(vbLf, "[IBIS Ver] 3.2", "[File Name] treiber.ibs", "[Component] TREIBER", "[Manufacturer] none", "[Package]",
+            "| variable typ min max", "R_pkg 0.2 0.1 0.3", "L_pkg 2nH 1nH 3nH", "C_pkg 1pF 0.5pF 2pF",
+            "[Pin] signal_name model_name R_pin L_pin C_pin", "1 OUT buf", "2 GND GND",
+            "[Model] buf", "Model_type Output", "C_comp 2pF 1pF 3pF", "[Voltage Range] 3.3 3.0 3.6",
+            "[Pulldown]", "-3.3 -0.13 -0.13 -0.13", "0 0 0 0", "1.65 0.066 0.066 0.066", "3.3 0.1 0.1 0.1", "6.6 0.12 0.12 0.12",
+            "[Pullup]", "-3.3 0.11 0.11 0.11", "0 0 0 0", "1.65 -0.055 -0.055 -0.055", "3.3 -0.09 -0.09 -0.09", "6.6 -0.1 -0.1 -0.1",
+            "[GND Clamp]", "-3.3 -0.5 -0.5 -0.5", "-1.0 -0.05 -0.05 -0.05", "-0.5 0 0 0", "0 0 0 0", "3.3 0 0 0",
+            "[POWER Clamp]", "-3.3 0.5 0.5 0.5", "-1.0 0.05 0.05 0.05", "-0.5 0 0 0", "0 0 0 0", "3.3 0 0 0",
+            "[Ramp]", "dV/dt_r 1.24/0.6n 1.1/0.7n 1.4/0.5n", "dV/dt_f 1.24/0.6n 1.1/0.7n 1.4/0.5n", "R_load = 50",
+            w("[Rising Waveform]", "0", {"0 0 0", "1.0 1.0 1.0", "1.9 1.9 1.9", "2.06 2.06 2.06"}),
+            w("[Rising Waveform]", "3.3", {"1.1 1.1 1.1", "2.2 2.2 2.2", "3.2 3.2 3.2", "3.3 3.3 3.3"}),
+            w("[Falling Waveform]", "0", {"2.06 2.06 2.06", "1.0 1.0 1.0", "0.1 0.1 0.1", "0 0 0"}),
+            w("[Falling Waveform]", "3.3", {"3.3 3.3 3.3", "2.2 2.2 2.2", "1.2 1.2 1.2", "1.1 1.1 1.1"}),
+            "[End]", ""))
+        Return datei
+    End Function
+
+    ' a left click on a pin or model node of the IBIS tree, after the tree routing's licence check
+    Friend Shared Sub IBIS_Klick(c As Container_Modelle, n As My_Modelle_Node)
+        Antworte()
+        c.Navigation_durch_den_Modell_Tree(n, MouseButtons.Left, 0, 0)
+        c.IBIS_Menue_Aufbauen(n, MouseButtons.Left, 0, 0)
+    End Sub
+
+    <Fact>
+    Public Sub IBIS_Kurven_und_Spice_Modelle()
+        Dim c = Modelle()
+        c.Lese_IBIS_Daten(IBIS_Datei(Tmp))
+        Dim datei As My_Modelle_Node = c.TreeView_Modelle_parameter.Nodes(7).Nodes(0)
+        IBIS_Klick(c, datei.Nodes(1).Nodes(0))
+        Assert.Equal({"0.2", "2n", "1p"}, {c.Pin_Info_R_Typ_TXB.Text, c.Pin_Info_L_Typ_TXB.Text, c.Pin_Info_C_Typ_TXB.Text})
+        ' the model: both waveform headers with their fixtures, the supply from V_fixture, the curves on the node
+        Dim modell As My_Modelle_Node = datei.Nodes(2).Nodes(0)
+        IBIS_Klick(c, modell)
+        Assert.Equal({"R_fixture=50_V_fixture=0_", "R_fixture=50_V_fixture=3.3_"}, c.ComboBox_Rising.Items.Cast(Of String))
+        Assert.Equal(2, c.ComboBox_Faling.Items.Count)
+        Assert.Equal({"3.3", "50"}, {c.TextBox_IBIS_Modell_PWR_Supply.Text, c.TextBox_IBIS_Modell_R_load.Text})
+        Assert.Equal(2.06, modell.Modelle_IBIS_Rising_Waveform_down(1, 3))
+        Assert.Equal(1.1, modell.Modelle_IBIS_Faling_Waveform_up(1, 3))
+
+        ' simple model (drawn only) and the pull-up/down model saved from the Spice model tab
+        c.TabControl_IBIS_Kurven.SelectedIndex = 8
+        c.ComboBox_IBIS_2_spice_ModelArt.SelectedIndex = 0
+        Rufe(c, "ToolStripButton_save_IBIS_or_SpiceModel_Click")
+        Assert.NotNull(c.PictureBox_IBIS_2_Spice.Image)
+        c.ComboBox_IBIS_2_spice_ModelArt.SelectedIndex = 1
+        Antworte(c.SaveFileDialog1, Path.Combine(Tmp, "treiber_pud.lib"))
+        Rufe(c, "ToolStripButton_save_IBIS_or_SpiceModel_Click")
+        Dim lib_Text = File.ReadAllText(Path.Combine(Tmp, "treiber_pud.lib"))
+        Assert.Contains(".SUBCKT treiber_pud PWR_Plus PWR_GND Pin_out", lib_Text)
+        Assert.Contains("L_pkg N001 out 2e-9 Rser=1e-9", lib_Text)
+        Assert.Contains("C_pkg Pin_out PWR_GND 1e-12", lib_Text)
+        Assert.Contains("+ -3.300000E+000 -1.300000E-001,", lib_Text)
+        Assert.Contains("SYMATTR ModelFile treiber_pud.lib", File.ReadAllText(Path.Combine(Tmp, "treiber_pud.asy")))
+    End Sub
+
+End Class

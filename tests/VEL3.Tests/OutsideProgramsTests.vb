@@ -1,0 +1,148 @@
+Imports System.IO
+Imports System.Reflection
+Imports VEL3
+
+' Jobs that run the outside programs (stand-ins in stubs/): vector fit + RLC synthesis + LTspice error check
+' of the S-parameter container, and a NEC deck through VEL3D. Each begins behind the licence check: the forms are created and their routines called as the
+' program does.
+Public Class OutsideProgramsTests
+
+    Public Sub New()
+        Vorbereiten()
+    End Sub
+
+    Private Shared Sub Rufe(c As Object, handler As String)
+        c.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {Nothing, EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub RLC_Modell_eines_Eintors_durch_Vektor_Fit()
+        ' series R-L-C (2 Ohm, 100 nH, 1 nF) as S11 at 50 Ohm, 1..100 MHz
+        Dim sb As New Text.StringBuilder("# MHz S RI R 50" & vbLf)
+        For i = 0 To 40
+            Dim f = 10 ^ (i / 20.0), w = 2 * Math.PI * f * 1000000.0
+            Dim z As New Numerics.Complex(2, w * 0.0000001 - 1 / (w * 0.000000001))
+            Dim s = (z - 50) / (z + 50)
+            sb.AppendLine(String.Format(Globalization.CultureInfo.InvariantCulture, "{0:R} {1:R} {2:R}", f, s.Real, s.Imaginary))
+        Next
+        Dim datei = Path.Combine(Path.GetTempPath(), "rlc_serie.s1p")
+        File.WriteAllText(datei, sb.ToString())
+
+        Directory.CreateDirectory(Path.Combine(Application.StartupPath, "ini"))
+        VEL3.My.MyProject.Forms.Container_S_Parameter = Nothing
+        Dim c = VEL3.My.MyProject.Forms.Container_S_Parameter
+        c.Show()
+        Dim fehler As String = ""
+        c.lese_sNp_file_neu(datei, fehler)
+        Dim knoten = c.TreeView_S_parameter.Nodes(c.TreeView_S_parameter.Nodes.Count - 1)
+        ' right click on the data node, "RLC Model", 2 poles, 5 iterations, keep the vector-fit data, Start
+        knoten.EnsureVisible()
+        Dim tv = c.TreeView_S_parameter
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tv, {New MouseEventArgs(MouseButtons.Right, 1, knoten.Bounds.X + 3, knoten.Bounds.Y + 3, 0)})
+        Rufe(c, "RLCModelToolStripMenuItem_Click")
+        c.TextBox_F_Start.Text = "1"
+        c.TextBox_F_Ende.Text = "100"
+        c.Anzahl_der_Pole_TextBox.Text = "2"
+        c.RLC_VektorFit_Max_Iteration_TextBox.Text = "5"
+        VEL3.My.MyProject.Forms.S_Parameter_Solver_Settings.show_all_VectorFit_data_CheckBox.Checked = True
+        Rufe(c, "Start_RLC_VektorFit_Click")
+
+        ' fit and synthesis per pole count; the error check meets the FREQ-table source model, which ngspice lacks
+        Dim meldungen = String.Join("", c.Nachrichten_ListView_S_Par.Items.Cast(Of ListViewItem).Select(Function(x) x.SubItems(1).Text))
+        Assert.Contains("RLC model create pole number : 2", meldungen)
+        Assert.Contains("frequency-table source (FREQ)", meldungen)
+        Dim rlc = c.TreeView_S_parameter.Nodes(c.TreeView_S_parameter.Nodes.Count - 1)
+        Assert.Equal("RLC_rlc_serie", rlc.Text)
+        Dim z_orginal = rlc.Nodes(0).Nodes(0)
+        Assert.Equal({"Z_orginal", "FitData_pole_1", "FitData_pole_2"}, rlc.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(x) x.Text).ToArray())
+
+        ' "show VecFit data" on the Z node: the synthesized network, R0 = 2 Ohm, L1 = 100 nH in series
+        z_orginal.EnsureVisible()
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tv, {New MouseEventArgs(MouseButtons.Right, 1, z_orginal.Bounds.X + 3, z_orginal.Bounds.Y + 3, 0)})
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               VEL3.My.MyProject.Forms.S_parameter_Zeige_Information.Close()
+                           End Sub
+        t.Start()
+        Rufe(c, "ShowVecFitDataToolStripMenuItem_Click")
+        Dim netz = VEL3.My.MyProject.Forms.S_parameter_Zeige_Information.S_parameter_Zeige_Information_TextBox.Lines
+        Assert.Contains(".subckt impedance_model 1 2", netz)
+        Dim Wert = Function(name As String) Double.Parse(netz.First(Function(z) z.StartsWith(name & " ")).Split(" "c)(3), Globalization.CultureInfo.InvariantCulture)
+        Assert.Equal(2.0, Wert("R0"), 2)
+        Assert.Equal(0.0000001, Wert("L1"), 9)
+    End Sub
+
+    <Fact>
+    Public Sub Dipol_durch_VEL3D_und_Stromtabelle()
+        ' deck as erzeuge_Input_Files_zur_Simulation writes it: two wire halves, a 50 Ohm load wire (tag 200)
+        ' fed by a 1 V source in the middle, free space, 140 MHz
+        Dim ordner = Path.Combine(Application.StartupPath, "tmp3D")
+        Directory.CreateDirectory(ordner)
+        File.WriteAllLines(Path.Combine(ordner, "140_000.nec"), {"CM automatisch erstellt VEL3", "CE",
+            "GW 1 10 0 0 -0.5 0 0 -0.01 0.001", "GW 200 3 0 0 -0.01 0 0 0.01 0.001", "GW 1 10 0 0 0.01 0 0 0.5 0.001",
+            "GE 0", "LD 0 200 2 2 50 0 0", "GN -1", "EK", "EX 0 200 2 2 1 0 0 0", "FR 0 0 0 0 140.000 0",
+            "RP 0 19 73 1003 -90 0 5 5", "EN"})
+        ' started as starte_Prozesse_Nacheinander does; "Start", numbers and "ENDE" only (other lines are errors)
+        Dim p As New Process
+        p.StartInfo.FileName = Path.Combine(Application.StartupPath, "Solver", "VEL3D.exe")
+        p.StartInfo.Arguments = "-i " & Path.Combine(ordner, "140_000.nec") & " -o " & Path.Combine(ordner, "140_000")
+        p.StartInfo.UseShellExecute = False
+        p.StartInfo.RedirectStandardOutput = True
+        p.Start()
+        Dim zeilen = p.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(z) z.Trim()).ToArray()
+        p.WaitForExit()
+        Assert.Equal("Start", zeilen.First())
+        Assert.Equal("ENDE", zeilen.Last())
+        Assert.All(zeilen.Skip(1).Take(zeilen.Length - 2), Sub(z) Assert.True(IsNumeric(z)))
+
+        Dim liste(0, 6, 0) As String
+        liste(0, 0, 0) = "200"
+        Container_3D_Module.lese_Strom_Daten(Path.Combine(ordner, "140_000.out"), 0, liste)
+        ' feed current of the half-wave dipole: about 1 V / (73 Ohm + 50 Ohm)
+        Assert.InRange(Double.Parse(liste(0, 4, 0), Globalization.CultureInfo.InvariantCulture), 0.006, 0.012)
+    End Sub
+
+    <Fact>
+    Public Sub IBIS_K_Faktoren_durch_LTspice()
+        Dim ordner = Path.Combine(Path.GetTempPath(), "vel3_k_" & Process.GetCurrentProcess().Id)
+        Directory.CreateDirectory(ordner)
+        Dim c = ModelleTests.Modelle()
+        c.Lese_IBIS_Daten(ModelleTests.IBIS_Datei(ordner))
+        Dim datei As My_Modelle_Node = c.TreeView_Modelle_parameter.Nodes(7).Nodes(0)
+        ModelleTests.IBIS_Klick(c, datei.Nodes(1).Nodes(0))
+        ModelleTests.IBIS_Klick(c, datei.Nodes(2).Nodes(0))
+        ' full 2-waveform model from the Spice model tab: LT_K.in through LTspice, K factors into the .lib
+        c.TabControl_IBIS_Kurven.SelectedIndex = 8
+        c.ComboBox_IBIS_2_spice_ModelArt.SelectedIndex = 2
+        Dim lib_Datei = Path.Combine(ordner, "treiber_k.lib")
+        File.Delete(lib_Datei) ' an old file would make the save dialog ask "replace ?"
+        ModelleTests.Antworte(c.SaveFileDialog1, lib_Datei)
+        ' any modal left standing (a message box of an error path) is closed and named, so the test can't hang
+        Dim offen As New List(Of String)
+        Dim w As New Timer With {.Interval = 3000}
+        AddHandler w.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToArray()
+                                   offen.Add(f.Text)
+                                   f.DialogResult = DialogResult.Cancel
+                               Next
+                           End Sub
+        w.Start()
+        Rufe(c, "ToolStripButton_save_IBIS_or_SpiceModel_Click")
+        w.Stop()
+        Assert.Empty(offen)
+        Assert.DoesNotContain("error", c.Modelle__TextBox_Status.Text)
+        Dim zeilen = File.ReadAllLines(lib_Datei).Select(Function(z) z.Trim()).ToList()
+        Assert.Contains("V_pu in_H 0 PWL(repeat forever", zeilen)
+        Assert.Contains("V_pd in_L 0 PWL(repeat forever", zeilen)
+        ' K factor of a PWL source at the first point at or after t: low at t = 0 (pull-down on), high after the 2 ns rise
+        Dim inv = Globalization.CultureInfo.InvariantCulture
+        Dim K = Function(quelle As String, t As Double) Double.Parse(zeilen.Skip(zeilen.IndexOf(quelle & " PWL(repeat forever") + 1) _
+            .Select(Function(z) z.Trim("+"c, ","c, " "c).Split(" "c)).First(Function(p) Double.Parse(p(0), inv) >= t)(1), inv)
+        Assert.InRange(K("V_pu in_H 0", 0), -0.1, 0.1)
+        Assert.InRange(K("V_pd in_L 0", 0), 0.9, 1.1)
+        Assert.InRange(K("V_pu in_H 0", 0.000000005), 0.9, 1.1)
+        Assert.InRange(K("V_pd in_L 0", 0.000000005), -0.1, 0.1)
+    End Sub
+
+End Class

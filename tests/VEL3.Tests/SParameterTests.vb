@@ -1,0 +1,407 @@
+Imports System.IO
+Imports System.Reflection
+Imports VEL3
+
+' S-Parameter Fenster (Container_S_Parameter): jede Prüfung beginnt hinter der Lizenzprüfung, erzeugt das Fenster
+' wie Hauptfenster und ruft die Routinen des Fensters so auf, wie Menü, Maus und Dialoge es tun.
+Public Class SParameterTests
+
+    Public Sub New()
+        Vorbereiten()
+    End Sub
+
+    Private Shared Ordner As String = Path.Combine(Path.GetTempPath(), "vel3_spar")
+
+    Private Shared Function Fenster() As Container_S_Parameter
+        Directory.CreateDirectory(Ordner)
+        ' das Programm liest und schreibt seine ini Dateien im Ordner ini neben der exe
+        Directory.CreateDirectory(Path.Combine(Application.StartupPath, "ini"))
+        VEL3.My.MyProject.Forms.Container_S_Parameter = Nothing
+        Dim c = VEL3.My.MyProject.Forms.Container_S_Parameter
+        c.Show()
+        Return c
+    End Function
+
+    ' eine Datei schreiben und wie "open sNp file" laden
+    Private Shared Function Lade(c As Container_S_Parameter, name As String, inhalt As String) As My_S_Parameter_Node
+        Dim p = Path.Combine(Ordner, name)
+        File.WriteAllText(p, inhalt)
+        Dim fehler As String = ""
+        c.lese_sNp_file_neu(p, fehler)
+        Assert.Equal("", fehler)
+        Return c.TreeView_S_parameter.Nodes(c.TreeView_S_parameter.Nodes.Count - 1)
+    End Function
+
+    Private Shared Sub Ereignis(ctl As Control, name As String, e As EventArgs)
+        GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {e})
+    End Sub
+
+    ' Mausklick (mit Strg) auf einen Knoten des Baums
+    Private Shared Sub Klick(c As Container_S_Parameter, n As TreeNode, Optional strg As Boolean = False)
+        Ereignis(c.TreeView_S_parameter, "OnKeyDown", New KeyEventArgs(If(strg, Keys.ControlKey Or Keys.Control, Keys.None)))
+        n.EnsureVisible()
+        Ereignis(c.TreeView_S_parameter, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, n.Bounds.X + 3, n.Bounds.Y + 3, 0))
+    End Sub
+
+    ' beantwortet den nächsten modalen Dialog; der Timer läuft in dessen Nachrichtenschleife
+    Private Shared Sub Antworte(aktion As Action(Of Form))
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim oben As Form = Nothing
+                               For Each f As Form In Application.OpenForms
+                                   If f.Modal Then oben = f
+                               Next
+                               If oben Is Nothing Then Return
+                               t.Stop()
+                               aktion(oben)
+                           End Sub
+        t.Start()
+    End Sub
+
+    ' Text der offenen MessageBox lesen und sie schließen
+    Private Shared Function Meldung(f As Form) As String
+        f.Close()
+        Return f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+    End Function
+
+    ' im offenen Datei-Dialog den Namen eingeben und bestätigen
+    Private Shared Sub Datei(dlg As FileDialog, name As String)
+        If TypeOf dlg Is SaveFileDialog Then File.Delete(name)
+        Dim t = GetType(FileDialog)
+        CType(t.GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), Control).Text = name
+        CType(t.GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), Button).PerformClick()
+    End Sub
+
+    Private Shared Function Kind(root As TreeNode, text As String) As My_S_Parameter_Node
+        For Each k As My_S_Parameter_Node In root.Nodes
+            If k.Text = text Then Return k
+        Next
+        Throw New Exception("kein Knoten " & text)
+    End Function
+
+    <Fact>
+    Public Sub Touchstone_laden_und_zeichnen()
+        Dim c = Fenster()
+        Dim z = Lade(c, "z1.z1p", "! 10 Ohm + 1 uH" & vbLf & "# MHz Z RI R 1" & vbLf & "1 10 6.283" & vbLf & "10 10 62.83" & vbLf)
+        Assert.Equal("Z", z.Tag)
+        Assert.Equal(1, z.Nodes.Count)
+        Dim z11 = CType(z.Nodes(0), My_S_Parameter_Node)
+        Assert.Equal(10.0, CDbl(z11.x_data_Node(1)))
+        Assert.Equal(62.83, CDbl(z11.y_data_Node_IM(1)), 6)
+
+        ' 2-Port DB: S11 S21 S12 S22 je Zeile
+        Dim s = Lade(c, "a.s2p", "# GHz S DB R 50" & vbLf & "0.1 -20 0 -6 -90 -40 180 -10 45" & vbLf & "0.2 -20 0 -6 -90 -40 180 -10 45" & vbLf)
+        Assert.Equal(4, s.Nodes.Count)
+        Assert.Equal(100.0, CDbl(Kind(s, "S1,1").x_data_Node(0)))
+        Assert.Equal(-6.0, CDbl(Kind(s, "S2,1").y_data_Node_MAG_LOG(0)))
+        Assert.Equal(-40.0, CDbl(Kind(s, "S1,2").y_data_Node_MAG_LOG(0)))
+        ' MA: 0.5 / 90° -> 0 + 0.5j
+        Dim m = Lade(c, "b.s2p", "# MHz S MA R 50" & vbLf & "1 0.1 0 0.5 90 0.5 90 0.1 0" & vbLf)
+        Assert.Equal(0.5, CDbl(Kind(m, "S2,1").y_data_Node_IM(0)), 6)
+        Assert.Equal(0.0, CDbl(Kind(m, "S2,1").y_data_Node_RE(0)), 6)
+        Assert.Equal(3, c.TreeView_S_parameter.Nodes.Count)
+
+        Klick(c, s)
+        Assert.True(Kind(s, "S2,2").BackColor = Color.FromArgb(51, 153, 255))
+    End Sub
+
+    Private Shared Function Wert(x As Double) As String
+        Return x.ToString("R", Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ' 1-Port S (RI) einer Impedanz z bei 10 MHz
+    Private Shared Function S1p(z As Numerics.Complex) As String
+        Dim s = (z - 50) / (z + 50)
+        Return "# MHz S RI R 50" & vbLf & "10 " & Wert(s.Real) & " " & Wert(s.Imaginary) & vbLf
+    End Function
+
+    Private Shared Function Letzter(c As Container_S_Parameter) As TreeNode
+        Return c.TreeView_S_parameter.Nodes(c.TreeView_S_parameter.Nodes.Count - 1)
+    End Function
+
+    <Fact>
+    Public Sub S_nach_Z_Y_und_zurueck()
+        Dim c = Fenster()
+        ' S11=0.2 S21=0.5 S12=0.1 S22=0.3; von Hand: Z = 50 (I-S)^-1 (I+S), Y = (1/50)(I+S)^-1 (I-S)
+        Dim s = Lade(c, "t.s2p", "# MHz S RI R 50" & vbLf & "1 0.2 0 0.5 0 0.1 0 0.3 0" & vbLf)
+        Klick(c, s)
+        c.Berechne_Z_ParameterToolStripMenuItem.PerformClick()
+        Dim z = Letzter(c)
+        Assert.Equal("Z", z.Tag)
+        Assert.Equal(50 / 0.51 * 0.89, CDbl(Kind(z, "Z1,1").y_data_Node_RE(0)), 3)
+        Assert.Equal(50 / 0.51 * 0.2, CDbl(Kind(z, "Z1,2").y_data_Node_RE(0)), 3)
+        Assert.Equal(50 / 0.51 * 1.0, CDbl(Kind(z, "Z2,1").y_data_Node_RE(0)), 3)
+        Assert.Equal(50 / 0.51 * 1.09, CDbl(Kind(z, "Z2,2").y_data_Node_RE(0)), 3)
+        Klick(c, s)
+        c.Berechne_Y_ParameterToolStripMenuItem.PerformClick()
+        Dim y = Letzter(c)
+        Assert.Equal(1.09 / 75.5, CDbl(Kind(y, "Y1,1").y_data_Node_RE(0)), 5)
+        Assert.Equal(-0.2 / 75.5, CDbl(Kind(y, "Y1,2").y_data_Node_RE(0)), 5)
+        Assert.Equal(-1.0 / 75.5, CDbl(Kind(y, "Y2,1").y_data_Node_RE(0)), 5)
+        ' Z -> S und Y -> S geben die Ausgangsdaten zurück
+        For Each zy In {z, y}
+            Klick(c, zy)
+            c.Berechne_S_ParameterToolStripMenuItem.PerformClick()
+            Dim s2 = Letzter(c)
+            Assert.Equal("S", s2.Tag)
+            Assert.Equal(0.1, CDbl(Kind(s2, "S1,2").y_data_Node_RE(0)), 4)
+            Assert.Equal(0.5, CDbl(Kind(s2, "S2,1").y_data_Node_RE(0)), 4)
+            Assert.Equal(0.3, CDbl(Kind(s2, "S2,2").y_data_Node_RE(0)), 4)
+        Next
+    End Sub
+
+    ' R/L und R/C: Spalte 0 (MAG_LOG) = R, Spalte 1 (Phase) = L bzw. C
+    <Fact>
+    Public Sub R_L_und_R_C_aus_Z_und_Y()
+        Dim c = Fenster()
+        Dim w = 2 * Math.PI * 10000000.0
+        Dim zl As New Numerics.Complex(10, w * 0.000001)          ' 10 Ohm + 1 uH
+        Dim zc As New Numerics.Complex(10, -1 / (w * 0.000000001)) ' 10 Ohm + 1 nF
+        Dim l = Lade(c, "l.s1p", S1p(zl))
+        Dim k = Lade(c, "k.s1p", S1p(zc))
+        Dim Pruefe = Sub(root As TreeNode, menu As ToolStripMenuItem, r As Double, x As Double)
+                         Klick(c, root)
+                         menu.PerformClick()
+                         Dim n = CType(Letzter(c).Nodes(0), My_S_Parameter_Node)
+                         Assert.Equal(r, CDbl(n.y_data_Node_MAG_LOG(0)), 2)
+                         Assert.Equal(1.0, CDbl(n.y_data_Node_Phase(0)) / x, 3)
+                     End Sub
+        ' Reihenschaltung aus Z, Parallelschaltung aus Y (Rp = |Z|^2/R, Lp = |Z|^2/(w X), Cp = -X/(w |Z|^2))
+        Pruefe(l, c.FromZParameterToolStripMenuItem, 10, 0.000001)
+        Pruefe(l, c.FromYParameterToolStripMenuItem, zl.Magnitude ^ 2 / 10, zl.Magnitude ^ 2 / (w * zl.Imaginary))
+        Pruefe(k, c.FromZParameterToolStripMenuItem1, 10, 0.000000001)
+        Pruefe(k, c.FromYParameterToolStripMenuItem1, zc.Magnitude ^ 2 / 10, -zc.Imaginary / (w * zc.Magnitude ^ 2))
+    End Sub
+
+    <Fact>
+    Public Sub Shunt_2_Port_in_1_Port()
+        Dim c = Fenster()
+        ' Z parallel zur Leitung: S11 = S22 = -50/(2Z+50), S21 = S12 = 2Z/(2Z+50); Ergebnis ist S11 des 1-Port Z
+        Dim z As New Numerics.Complex(10, 62.83)
+        Dim s11 = -50 / (2 * z + 50), s21 = 2 * z / (2 * z + 50)
+        Dim a = " " & Wert(s11.Real) & " " & Wert(s11.Imaginary), b = " " & Wert(s21.Real) & " " & Wert(s21.Imaginary)
+        Dim s = Lade(c, "shunt.s2p", "# MHz S RI R 50" & vbLf & "10" & a & b & b & a & vbLf)
+        Klick(c, s)
+        c.Berechne_2_Port_Shunt_in_1_Port_ToolStripMenuItem.PerformClick()
+        Dim r = Letzter(c)
+        Assert.Equal("S1P_shunt_from_shunt", r.Text)
+        Dim erwartet = (z - 50) / (z + 50)
+        Assert.Equal(erwartet.Real, CDbl(Kind(r, "S1,1").y_data_Node_RE(0)), 4)
+        Assert.Equal(erwartet.Imaginary, CDbl(Kind(r, "S1,1").y_data_Node_IM(0)), 4)
+    End Sub
+
+    <Fact>
+    Public Sub Mathe_mit_zwei_Datensaetzen()
+        Dim c = Fenster()
+        Dim a = Lade(c, "a.z1p", "# MHz Z RI R 1" & vbLf & "1 10 2" & vbLf & "2 10 4" & vbLf)
+        Dim b = Lade(c, "b.z1p", "# MHz Z RI R 1" & vbLf & "1 4 1" & vbLf & "2 4 2" & vbLf)
+        ' nur ein Datensatz gewählt: Hinweis, nichts wird berechnet
+        Klick(c, a)
+        Dim text As String = Nothing
+        Antworte(Sub(f) text = Meldung(f))
+        c.ToolStripMenuItem_Math.PerformClick()
+        Assert.Equal("please, select 2 data !", text)
+        Assert.Equal(2, c.TreeView_S_parameter.Nodes.Count)
+
+        For Each op In {"A-B", "A*B"}
+            Klick(c, a)
+            Klick(c, b, True)
+            Antworte(Sub(f)
+                         Dim m = CType(f, S_Z_Y_Data_Mathe)
+                         m.ComboBox1.SelectedItem = op
+                         m.calculate_Button.PerformClick()
+                     End Sub)
+            c.ToolStripMenuItem_Math.PerformClick()
+        Next
+        Dim d = CType(c.TreeView_S_parameter.Nodes(2).Nodes(0), My_S_Parameter_Node)
+        Dim p = CType(c.TreeView_S_parameter.Nodes(3).Nodes(0), My_S_Parameter_Node)
+        Assert.Equal("Z", c.TreeView_S_parameter.Nodes(2).Tag)
+        Assert.Equal(6.0, CDbl(d.y_data_Node_RE(1)), 4)
+        Assert.Equal(2.0, CDbl(d.y_data_Node_IM(1)), 4)
+        ' (10+4j)(4+2j) = 32+36j
+        Assert.Equal(32.0, CDbl(p.y_data_Node_RE(1)), 3)
+        Assert.Equal(36.0, CDbl(p.y_data_Node_IM(1)), 3)
+    End Sub
+
+    <Fact>
+    Public Sub Touchstone_speichern_laden_und_loeschen()
+        Dim c = Fenster()
+        Dim s = Lade(c, "orig.s2p", "# MHz S DB R 50" & vbLf & "1 -20 30 -6 -90 -40 180 -10 45" & vbLf & "2 -21 31 -7 -91 -41 170 -11 46" & vbLf)
+        Klick(c, s)
+        Dim p = Path.Combine(Ordner, "kopie.s2p")
+        c.Speicher_in_Touchstone(p)
+        Dim fehler As String = ""
+        c.lese_sNp_file_neu(p, fehler)
+        Dim k = Letzter(c)
+        For Each n As My_S_Parameter_Node In s.Nodes
+            Assert.Equal(CDbl(n.x_data_Node(1)), CDbl(Kind(k, n.Text).x_data_Node(1)), 6)
+            Assert.Equal(CDbl(n.y_data_Node_RE(1)), CDbl(Kind(k, n.Text).y_data_Node_RE(1)), 6)
+            Assert.Equal(CDbl(n.y_data_Node_IM(1)), CDbl(Kind(k, n.Text).y_data_Node_IM(1)), 6)
+        Next
+
+        ' löschen: beide markierte Datensätze gehen, dann bleibt "no data"
+        Klick(c, s)
+        Klick(c, k, True)
+        c.DeleteSParameterToolStripMenuItem.PerformClick()
+        Assert.Equal(1, c.TreeView_S_parameter.Nodes.Count)
+        Assert.Equal("no data", c.TreeView_S_parameter.Nodes(0).Text)
+    End Sub
+
+    ' LTspice "Export data as text" (.net S-Parameter), Gradzeichen als ANSI Byte 0xB0, Frequenz in Hz
+    <Fact>
+    Public Sub LTspice_AC_Export_laden()
+        Dim c = Fenster()
+        Dim ansi = Text.Encoding.GetEncoding(28591)
+        Dim p = Path.Combine(Ordner, "lt2.txt")
+        File.WriteAllText(p, "Freq." & vbTab & "S11(v1)" & vbTab & "S12(v1)" & vbTab & "S21(v1)" & vbTab & "S22(v1)" & vbCrLf &
+                          "1.0e+006" & vbTab & "(-20dB,10°)" & vbTab & "(-40dB,20°)" & vbTab & "(-6dB,30°)" & vbTab & "(-10dB,40°)" & vbCrLf, ansi)
+        Dim fehler As String = ""
+        c.lese_sNp_file_neu(p, fehler)
+        Dim s = Letzter(c)
+        Assert.Equal("S", s.Tag)
+        Assert.Equal(1.0, CDbl(Kind(s, "S1,1").x_data_Node(0)), 6)
+        Assert.Equal(-40.0, CDbl(Kind(s, "S1,2").y_data_Node_MAG_LOG(0)), 6)
+        Assert.Equal(30.0, CDbl(Kind(s, "S2,1").y_data_Node_Phase(0)), 6)
+        ' kartesisch, 1-Port
+        p = Path.Combine(Ordner, "lt1.txt")
+        File.WriteAllText(p, "Freq." & vbTab & "V(n001)" & vbCrLf & "1.0e+006" & vbTab & "0.5,-0.25" & vbCrLf, ansi)
+        c.lese_sNp_file_neu(p, fehler)
+        Assert.Equal(-0.25, CDbl(Kind(Letzter(c), "S1,1").y_data_Node_IM(0)), 6)
+    End Sub
+
+    ' CST ASCII Export (Blöcke aus Kopf, Trennlinie, f mag phase) "just for view", dann als CSV
+    <Fact>
+    Public Sub CST_Import_und_CSV_Export()
+        Dim c = Fenster()
+        Dim p = Path.Combine(Ordner, "cst.txt")
+        Dim t = ""
+        For Each kurve In {"S1,1", "S2,1"}
+            t &= "#Parameters = {a=1}" & vbLf & "#""Frequency / MHz""" & vbTab & """" & kurve & """" & vbLf & "#" & New String("-"c, 40) & vbLf
+            t &= "1" & vbTab & "0.5" & vbTab & "10" & vbLf & "2" & vbTab & If(kurve = "S1,1", "0.6", "0.8") & vbTab & "20" & vbLf
+        Next
+        File.WriteAllText(p, t)
+        Antworte(Sub(f) Datei(c.OpenFileDialog1, p))
+        c.Import_CST_Spezial_DalvoTra_just_for_view()
+        Dim v = Letzter(c)
+        Assert.Equal("just for view", v.Tag)
+        Assert.Equal(2, v.Nodes.Count)
+        Assert.Equal(0.8, CDbl(CType(v.Nodes(1), My_S_Parameter_Node).y_data_Node_MAG_LOG(1)), 6)
+
+        Klick(c, v)
+        Dim csv = Path.Combine(Ordner, "cst.csv")
+        Antworte(Sub(f) Datei(c.SaveFileDialog1, csv))
+        c.ToCSVDataFreqMAGPhaseToolStripMenuItem.PerformClick()
+        Dim zeilen = File.ReadAllLines(csv)
+        Assert.StartsWith("Frequency[Hz];Mag:", zeilen(0))
+        Assert.Equal("2000000;0.6;20;2000000;0.8;20", zeilen(2))
+    End Sub
+
+    ' Quellenmodell: LTspice .lib (E-Quelle mit FREQ Tabelle) und .asy Symbol
+    <Fact>
+    Public Sub Quellenmodell_lib_und_asy()
+        Dim c = Fenster()
+        Dim s = Lade(c, "quelle.s2p", "# MHz S DB R 50" & vbLf & "1 -20 30 -6 -90 -40 180 -10 45" & vbLf & "2 -21 31 -7 -91 -41 170 -11 46" & vbLf)
+        Klick(c, s)
+        c.EQuelleToolStripMenuItem.PerformClick()
+        Assert.Equal("1", c.AC_fStart_TextBox.Text)
+        Dim p = Path.Combine(Ordner, "AC_quelle.lib")
+        Antworte(Sub(f) Datei(c.SaveFileDialog1, p))
+        c.Speicher_AC_Model_E_Quellen.PerformClick()
+        Dim bib = File.ReadAllText(p)
+        Dim asy = File.ReadAllLines(Path.ChangeExtension(p, ".asy"))
+        Assert.StartsWith(".SUBCKT AC_quelle Port_1_p Port_1_m Port_2_p Port_2_m", bib)
+        Assert.Contains("( 2000000 , -7 , -91)", bib)
+        Assert.Contains("SYMATTR ModelFile AC_quelle.lib", asy)
+        Assert.Contains("PIN -160 80 LEFT 8", asy)
+        Assert.Contains("PIN 160 80 RIGHT 8", asy)
+    End Sub
+
+    ' sNp aus 2-Port Messungen je Pin-Paar (Container_S_Parameter_Eingaben): 3 Pins aus 1-2, 2-3, 1-3
+    <Fact>
+    Public Sub N_Port_aus_2_Port_Dateien()
+        Dim c = Fenster()
+        Dim paare As New Dictionary(Of String, String)
+        For Each pp In {"12", "23", "13"}
+            ' S11 S21 S12 S22 = 0.<paar>1 .. 0.<paar>4 (reell)
+            Dim p = Path.Combine(Ordner, "p" & pp & ".s2p")
+            File.WriteAllText(p, "! Paar " & pp & vbLf & "# MHz S RI R 50" & vbLf & "1 0." & pp & "1 0 0." & pp & "2 0 0." & pp & "3 0 0." & pp & "4 0" & vbLf)
+            paare("Pin " & pp(0) & "  nach  Pin " & pp(1)) = p
+        Next
+        Dim ziel = Path.Combine(Ordner, "drei.s3p")
+        Antworte(Sub(f)
+                     Dim e = CType(f, Container_S_Parameter_Eingaben)
+                     e.TextBox_Anzahl_Pins.Text = "3"
+                     e.Button1.PerformClick()
+                     For Each b In e.Container_fuer_Eingabe_sNp_Daten_Panel1.Controls.OfType(Of Button)().ToList()
+                         Dim datei = paare(b.Text.Replace("open file ", ""))
+                         Antworte(Sub(d) SParameterTests.Datei(e.OpenFileDialog1, datei))
+                         b.PerformClick()
+                     Next
+                     Antworte(Sub(d) SParameterTests.Datei(e.SaveFileDialog1, ziel))
+                     e.Button2.PerformClick()
+                 End Sub)
+        c.erzeuge_sNp_daten_aus_s2p_daten_ToolStripMenuItem1.PerformClick()
+        Dim n = Letzter(c)
+        Assert.Equal("drei", n.Text)
+        Assert.Equal(9, n.Nodes.Count)
+        ' Diagonalblöcke aus 1-2 und 2-3, S13/S31 aus 1-3
+        For Each erwartet In {"S1,1=0.121", "S2,1=0.122", "S1,2=0.123", "S2,2=0.231", "S3,2=0.232", "S2,3=0.233", "S3,3=0.234", "S3,1=0.132", "S1,3=0.133"}
+            Dim t = erwartet.Split("="c)
+            Assert.Equal(CDbl(t(1)), CDbl(Kind(n, t(0)).y_data_Node_RE(0)), 6)
+        Next
+    End Sub
+
+    ' Ringkernsuche: Dateien mit "#" Kopf (DA DI H) suchen, nach H filtern, gewählte Zeile geht an Container_Modelle
+    <Fact>
+    Public Sub Kernsuche_uebergibt_Auswahl_an_Modelle()
+        Dim ordner_kern = Path.Combine(Ordner, "kern")
+        Directory.CreateDirectory(ordner_kern)
+        File.WriteAllText(Path.Combine(ordner_kern, "ring_a.dat"), "# DA=10 DI=5 H=3 MHz" & vbLf & "1 1000 10" & vbLf & "10 900 300" & vbLf)
+        File.WriteAllText(Path.Combine(ordner_kern, "ring_b.dat"), "# DA=20 DI=10 H=6 MHz" & vbLf & "1 2000 10" & vbLf & "10 1800 600" & vbLf)
+        File.WriteAllText(Path.Combine(ordner_kern, "liesmich.txt"), "kein Kern" & vbLf)
+        Fenster()   ' wie beim Programmstart: das S-Parameter Fenster lädt die Linientabellen, die Container_Modelle mitbenutzt
+        Dim m = VEL3.My.MyProject.Forms.Container_Modelle
+        If Not m.Visible Then m.Show()
+        Dim k = VEL3.My.MyProject.Forms.Suche_Induktor_Kern
+        k.Show()
+        Dim pfade() As String = Nothing, namen() As String = Nothing, fehler As String = ""
+        k.Induktor_Suche_alle_Dateien_im_Folder_DATA(ordner_kern, pfade, namen)
+        k.Induktor_Filter_gueltigen_Daten(pfade, namen, fehler)
+        Assert.Equal(2, pfade.Length)
+        k.H_TextBox.Text = "3"
+        k.Suche_Kern_mit_Dimension("H", "3", "10", pfade, namen)
+        Assert.Equal("ring_a", k.Ring_Kerne_Results(1, 0).Value)
+        k.Ring_Kerne_Results.ClearSelection()
+        k.Ring_Kerne_Results(8, 0).Selected = True
+        k.Button2.PerformClick()
+        Assert.Contains(m.TreeView_Modelle_parameter.Nodes(1).Nodes.Cast(Of TreeNode)(), Function(n) n.Text.Contains("ring_a"))
+    End Sub
+
+    ' Filteranzeige (x,y = Nebendiagonale) und Autoscale der Achsen, Anzeige RE/IM
+    <Fact>
+    Public Sub Filter_und_Autoscale()
+        Dim c = Fenster()
+        ' "open sNp file" über den Dialog; danach steht das Filterfeld offen
+        Dim p = Path.Combine(Ordner, "f.s2p")
+        File.WriteAllText(p, "# MHz S DB R 50" & vbLf & "2 -20 0 -6 -90 -40 180 -10 45" & vbLf & "50 -22 0 -7 -90 -41 170 -12 45" & vbLf)
+        Antworte(Sub(f) Datei(c.OpenFileDialog1, p))
+        c.open_file_ToolStripMenuItem1.PerformClick()
+        Dim s = Letzter(c)
+        Assert.Equal("f", s.Text)
+        c.X_filter_S_Parameter_TextBox.Text = "x"
+        c.Y_filter_S_Parameter_TextBox.Text = "y"
+        c.S_Parameter_Show_Filter_Parameter_Button.PerformClick()
+        Dim blau = Color.FromArgb(51, 153, 255)
+        Assert.True(Kind(s, "S1,2").BackColor = blau AndAlso Kind(s, "S2,1").BackColor = blau)
+        Assert.False(Kind(s, "S1,1").BackColor = blau)
+
+        Klick(c, s)
+        c.autoscale_x_y_ToolStripMenuItem.PerformClick()
+        Assert.Equal({"2", "50", "-50", "-6"}, {c.TextBox_Frequenz_Min_S_Parameter.Text, c.TextBox_Frequenz_Max_S_Parameter.Text, c.TextBox_Mag_Min_S_Parameter.Text, c.TextBox_Mag_Max_S_Parameter.Text})
+        c.Anzeige_RE_IM_ToolStripButton.PerformClick()
+        c.autoscale_x_y_ToolStripMenuItem.PerformClick()
+        ' RE/IM: oben Realteil (S12 = -0.01 ... S22 = 0.22), unten Imaginärteil
+        Assert.Equal({"-0.01", "0.3"}, {c.TextBox_Mag_Min_S_Parameter.Text, c.TextBox_Mag_Max_S_Parameter.Text})
+    End Sub
+
+End Class
