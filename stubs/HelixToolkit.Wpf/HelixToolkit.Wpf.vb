@@ -1,13 +1,6 @@
 ' Stand-in for the HelixToolkit.Wpf 3D library (not served by any package registry here).
 ' A plain renderer stand-in: only the types and members VEL3's UserControl1/2/4 use, drawing
 ' through WPF's own Viewport3D. Under Mono there is no WPF, so it only serves the build.
-Imports System.Collections.ObjectModel
-Imports System.IO
-Imports System.Windows
-Imports System.Windows.Controls
-Imports System.Windows.Markup
-Imports System.Windows.Media
-Imports System.Windows.Media.Media3D
 
 <Assembly: XmlnsDefinition("http://helix-toolkit.org/wpf", "HelixToolkit.Wpf")>
 

@@ -6,9 +6,6 @@
 ' by ProgId. So this module sits in namespace VEL3, where the compiler binds VEL3's unqualified GetObject call before the
 ' imported Microsoft.VisualBasic one. It hands every call on to Interaction.GetObject first (real WMI on Windows) and
 ' answers "winmgmts:" itself only when that fails: Win32_Processor (DeviceID, Name, MaxClockSpeed) from /proc/cpuinfo.
-Imports System.Collections.Generic
-Imports System.IO
-Imports System.Text.RegularExpressions
 
 Namespace Global.VEL3
 

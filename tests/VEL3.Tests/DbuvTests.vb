@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-Imports VEL3
-
 ' dBuV receiver (Container_dBuV): each test starts behind the licence check, creates the container
 ' as Hauptfenster does and runs its own menus, buttons and routines; file dialogs and message
 ' boxes are answered by a timer, as a user would.

@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-Imports VEL3
-
 ' Jobs of Container_Modelle / Material_Data, run as the program runs them after the licence check:
 ' the forms are created (as Hauptfenster_Load does) and the container's own routines are called.
 Public Class ModelleTests

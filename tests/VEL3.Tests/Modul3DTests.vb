@@ -1,6 +1,3 @@
-Imports System.IO
-Imports VEL3
-
 ' 3D wire-antenna container (Container_3D_Module): the plain-VB pieces the container calls, run on
 ' made input without creating Container_3D (its WPF view does not load under Mono).
 Public Class Modul3DTests

@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-Imports VEL3
-
 ' Jobs that run the outside programs (stand-ins in stubs/): vector fit + RLC synthesis + LTspice error check
 ' of the S-parameter container, and a NEC deck through VEL3D. Each begins behind the licence check: the forms are created and their routines called as the
 ' program does.

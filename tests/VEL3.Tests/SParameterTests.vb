@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-Imports VEL3
-
 ' S-Parameter Fenster (Container_S_Parameter): jede Prüfung beginnt hinter der Lizenzprüfung, erzeugt das Fenster
 ' wie Hauptfenster und ruft die Routinen des Fensters so auf, wie Menü, Maus und Dialoge es tun.
 Public Class SParameterTests

@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-Imports VEL3
-
 ' Start of VEL3 (Hauptfenster_Load) with its licence check in force: no licence file exists, so the check must end
 ' in "no license file !", the licence form with this machine's data and all six module buttons disabled; and the
 ' licence reader's own error paths. No licence file, key or user name is used.

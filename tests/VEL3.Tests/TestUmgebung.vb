@@ -1,6 +1,3 @@
-Imports System.IO
-Imports VEL3
-
 ' the forms are the program's default instances, shared by all test classes: no two classes run at once
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
