@@ -2,9 +2,20 @@
 ' as Hauptfenster does and runs its own menus, buttons and routines; file dialogs and message
 ' boxes are answered by a timer, as a user would.
 Public Class DbuvTests
+    Implements IDisposable
+
+    ' the dialog-answering timers of a test end with it, so later tests answer their own dialogs
+    Private Shared ReadOnly Zeitgeber As New List(Of Timer)
 
     Public Sub New()
         Vorbereiten()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each t In Zeitgeber
+            t.Dispose()
+        Next
+        Zeitgeber.Clear()
     End Sub
 
     Private Shared Ordner As String = Path.Combine(Path.GetTempPath(), "vel3_dbuv")
@@ -28,6 +39,7 @@ Public Class DbuvTests
     Private Shared Sub Antworte(ParamArray namen() As String)
         Dim offen As New Queue(Of String)(namen)
         Dim t As New Timer With {.Interval = 100}
+        Zeitgeber.Add(t)
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
                                    Dim n = f.GetType().Name
@@ -51,6 +63,7 @@ Public Class DbuvTests
     ' runs the action on the modal dialog of type T once it is shown
     Private Shared Sub Im_Dialog(Of T As Form)(aktion As Action(Of T))
         Dim z As New Timer With {.Interval = 100}
+        Zeitgeber.Add(z)
         AddHandler z.Tick, Sub()
                                For Each f As Form In Application.OpenForms
                                    If TypeOf f Is T AndAlso f.Visible Then
