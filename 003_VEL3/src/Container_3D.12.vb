@@ -225,9 +225,9 @@ Partial Public Class Container_3D
             '----------------------------------------------------------------------------------------
             Dim myProcess As New Process
             myProcess.StartInfo.FileName = Exe_Filename
-            ' The solver reads the .nec file from tmp3d and writes its output under the same base
+            ' The solver reads the .nec file from tmp3D and writes its output under the same base
             ' name in that folder.
-            myProcess.StartInfo.Arguments = ("-i " & exe_path & "\tmp3d\" & file_input_Name(j + aufrufe) & ".nec" & " -o " & exe_path & "\tmp3d\" & file_input_Name(j + aufrufe))
+            myProcess.StartInfo.Arguments = ("-i """ & exe_path & "\tmp3D\" & file_input_Name(j + aufrufe) & ".nec"" -o """ & exe_path & "\tmp3D\" & file_input_Name(j + aufrufe) & """")
             myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Normal
             myProcess.StartInfo.UseShellExecute = False
             myProcess.StartInfo.RedirectStandardOutput = True
@@ -278,7 +278,7 @@ Partial Public Class Container_3D
         Dim myProcess As New Process
 
         myProcess.StartInfo.FileName = Exe_Filename
-        myProcess.StartInfo.Arguments = ("-i " & exe_path & "\tmp3d\" & file_input_Name(aufrufe) & ".nec" & " -o " & exe_path & "\tmp3d\" & file_input_Name(aufrufe))
+        myProcess.StartInfo.Arguments = ("-i """ & exe_path & "\tmp3D\" & file_input_Name(aufrufe) & ".nec"" -o """ & exe_path & "\tmp3D\" & file_input_Name(aufrufe) & """")
         myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Normal
         myProcess.StartInfo.UseShellExecute = False
         myProcess.StartInfo.RedirectStandardOutput = True

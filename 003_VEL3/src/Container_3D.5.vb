@@ -30,12 +30,8 @@ Partial Public Class Container_3D
         Dim MODEL As New ArrayList
 
         For Each m In Me.TreeView_3D.Nodes.Item(Treeview_3D_Modelle).Nodes
-            ' Top-level nodes named "Modell_Gruppe" and everything below them are left out of the
-            ' deck.
-            If m.Name <> "Modell_Gruppe" Then
-                MODEL.Add(m.Name)
-                TreeView_3D_Modell_Liste_für_NEC_Input(m, MODEL)
-            End If
+            MODEL.Add(m.Name)
+            TreeView_3D_Modell_Liste_für_NEC_Input(m, MODEL)
         Next
         'RLC
         Dim Modell_GeometrieData As New ArrayList
@@ -251,13 +247,12 @@ Partial Public Class Container_3D
         Dim L As String
         Dim C As String
 
-        ' The LD and EX cards get their tags by counting up from 200 again, not from the stored
-        ' text. These loops must visit entries in the same order the tags were handed out above.
-        itag = 200
+        ' The LD and EX cards take the tag the GW pass gave, from the text after the last ":".
         For Each t In Modell_GeometrieData
 
 
             geoParams = Split(t, "geometrieData", , CompareMethod.Binary)
+            itag = Mid(geoParams(0), InStrRev(geoParams(0), ":") + 1)
             Dim geoParams0 = geoParams(0).Split(",")
             ' LD type 0 is a series RLC load and 1 is parallel. The series part of a voltage
             ' source also takes this branch.
@@ -361,11 +356,11 @@ Partial Public Class Container_3D
         For Each t In Modell_GeometrieData_Quellen
 
             geoParams = Split(t, "geometrieData", , CompareMethod.Binary)
+            itag = Mid(geoParams(0), InStrRev(geoParams(0), ":") + 1)
             Dim geoParams0 = geoParams(0).Split(",")
             If geoParams0(1) = "Spannung" Then
 
                 quell_Typ = "0"
-                ' The source tag continues from where the LD loop stopped.
                 itagCA = itag
                 NS_CA = "1"
                 NS_alt_CA = "1"

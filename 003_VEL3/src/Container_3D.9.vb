@@ -282,10 +282,10 @@ Partial Public Class Container_3D
                         ' current is joined as magnitude "i" phase and converted to real and
                         ' imaginary parts.
                         I_Re_Im = Mag_lin_Phase_in_re_im_complex(Liste_Segmente(x, 4, y) + "i" + Liste_Segmente(x, 5, y))
-                        X_L = 2 * Math.PI * freq * L
+                        X_L = 2 * Math.PI * freq * 1000000.0 * L
                         ' X_C holds 2·π·f·C, not the reactance. The capacitive reactance is
                         ' therefore -1/X_C in the sums below.
-                        X_C = 2 * Math.PI * freq * C
+                        X_C = 2 * Math.PI * freq * 1000000.0 * C
 
                         ' If R, L and C are all zero, none of the cases match, and the voltage
                         ' equals the current times 1.
@@ -343,8 +343,8 @@ Partial Public Class Container_3D
                     For y = 0 To UBound(Liste_Segmente, 3)
                         freq = CDbl(verschiedene_Frequenz_3D_Simulation(y))
                         I_Re_Im = Mag_lin_Phase_in_re_im_complex(Liste_Segmente(x, 4, y) + "i" + Liste_Segmente(x, 5, y))
-                        X_L = 2 * Math.PI * freq * L
-                        X_C = 2 * Math.PI * freq * C
+                        X_L = 2 * Math.PI * freq * 1000000.0 * L
+                        X_C = 2 * Math.PI * freq * 1000000.0 * C
 
                         ' For the parallel part, Z_ges holds the admittance Y = 1/R + j(ωC -
                         ' 1/(ωL)), so the voltage is I / Y. Zero terms are left out of Y.

@@ -6,13 +6,13 @@ Module VEL3D
 
     Function Main(args() As String) As Integer
         Dim Ein As String = "", Aus As String = "", Ziel As String = ""
-        For Each a As String In args                    ' paths may hold blanks (VEL3 does not quote them)
+        For Each a As String In args                    ' VEL3 quotes the paths
             If a = "-i" Or a = "-o" Then
                 Ziel = a
             ElseIf Ziel = "-i" Then
-                Ein = (Ein & " " & a).Trim()
+                Ein = a
             ElseIf Ziel = "-o" Then
-                Aus = (Aus & " " & a).Trim()
+                Aus = a
             End If
         Next
         If Path.DirectorySeparatorChar = "/"c Then
