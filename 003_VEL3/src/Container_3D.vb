@@ -70,10 +70,6 @@ Partial Public Class Container_3D
     Dim Maus_Over_Farbe As Color
     Dim Knoten_Selektiert_Back_Farbe As Color
     Dim Knoten_Selektiert_Fore_Farbe As Color
-    ''' <summary>
-    ''' String fields start as Nothing, so calling a string method on them before assignment throws
-    ''' a NullReferenceException.
-    ''' </summary>
     Dim Eltern_Knoten As String
     Dim GND_Plane_Hash_Code As String = "0/0" ' freespace before any ground deletes nothing
 

@@ -186,9 +186,9 @@ Public Class Hauptfenster
             Form_Wird_geladen = True
 
             If WPF_vorhanden Then
-            Container_3D.MdiParent = Me
-            Container_3D.Show()
-            Container_3D.Visible = False
+                Container_3D.MdiParent = Me
+                Container_3D.Show()
+                Container_3D.Visible = False
             End If
 
             Container_dBuV.MdiParent = Me
@@ -196,9 +196,9 @@ Public Class Hauptfenster
             Container_dBuV.Visible = False
 
             If WPF_vorhanden Then
-            Container_Kabel.MdiParent = Me
-            Container_Kabel.Show()
-            Container_Kabel.Visible = False
+                Container_Kabel.MdiParent = Me
+                Container_Kabel.Show()
+                Container_Kabel.Visible = False
             End If
 
             Container_S_Parameter.MdiParent = Me
@@ -594,9 +594,9 @@ Public Class Hauptfenster
         Dim Rahmen_im_client_Height As Int32 = 5
 
         If WPF_vorhanden Then
-        Container_3D.Left = 0
-        Container_3D.Top = 0
-        Container_3D.Size = New System.Drawing.Size(Me.ClientSize.Width - Rahmen_im_client_Width, Me.ClientSize.Height - (Panel1.Height + Hauptfenster_MenuStrip.Height + Rahmen_im_client_Height))
+            Container_3D.Left = 0
+            Container_3D.Top = 0
+            Container_3D.Size = New System.Drawing.Size(Me.ClientSize.Width - Rahmen_im_client_Width, Me.ClientSize.Height - (Panel1.Height + Hauptfenster_MenuStrip.Height + Rahmen_im_client_Height))
         End If
 
         Container_dBuV.Left = 0
@@ -604,9 +604,9 @@ Public Class Hauptfenster
         Container_dBuV.Size = New System.Drawing.Size(Me.ClientSize.Width - Rahmen_im_client_Width, Me.ClientSize.Height - (Panel1.Height + Hauptfenster_MenuStrip.Height + Rahmen_im_client_Height))
 
         If WPF_vorhanden Then
-        Container_Kabel.Left = 0
-        Container_Kabel.Top = 0
-        Container_Kabel.Size = New System.Drawing.Size(Me.ClientSize.Width - Rahmen_im_client_Width, Me.ClientSize.Height - (Panel1.Height + Hauptfenster_MenuStrip.Height + Rahmen_im_client_Height))
+            Container_Kabel.Left = 0
+            Container_Kabel.Top = 0
+            Container_Kabel.Size = New System.Drawing.Size(Me.ClientSize.Width - Rahmen_im_client_Width, Me.ClientSize.Height - (Panel1.Height + Hauptfenster_MenuStrip.Height + Rahmen_im_client_Height))
         End If
 
         Container_S_Parameter.Left = 0

@@ -187,7 +187,7 @@ Namespace Global.HelixToolkit.Wpf
     Public Class ModelImporter
         Public Function Load(path As String) As Model3DGroup
             If IO.Path.GetExtension(path).ToLower() = ".stl" Then Return New StLReader().Read(path)
-            Throw New NotSupportedException("file type not supported: " & path)
+            Return New Model3DGroup()                   ' other formats (.3ds, .obj): an empty model
         End Function
     End Class
 

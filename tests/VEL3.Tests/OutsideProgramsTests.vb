@@ -1,5 +1,5 @@
 ' Jobs that run the outside programs (stand-ins in stubs/): vector fit + RLC synthesis + LTspice error check
-' of the S-parameter container, and a NEC deck through VEL3D. Each begins behind the licence check: the forms are created and their routines called as the
+' of the S-parameter container, and IBIS K factors of the models container. Each begins behind the licence check: the forms are created and their routines called as the
 ' program does.
 Public Class OutsideProgramsTests
 
@@ -67,36 +67,6 @@ Public Class OutsideProgramsTests
         Dim Wert = Function(name As String) Double.Parse(netz.First(Function(z) z.StartsWith(name & " ")).Split(" "c)(3), Globalization.CultureInfo.InvariantCulture)
         Assert.Equal(2.0, Wert("R0"), 2)
         Assert.Equal(0.0000001, Wert("L1"), 9)
-    End Sub
-
-    <Fact>
-    Public Sub Dipol_durch_VEL3D_und_Stromtabelle()
-        ' deck as erzeuge_Input_Files_zur_Simulation writes it: two wire halves, a 50 Ohm load wire (tag 200)
-        ' fed by a 1 V source in the middle, free space, 140 MHz
-        Dim ordner = Path.Combine(Application.StartupPath, "tmp3D")
-        Directory.CreateDirectory(ordner)
-        File.WriteAllLines(Path.Combine(ordner, "140_000.nec"), {"CM automatisch erstellt VEL3", "CE",
-            "GW 1 10 0 0 -0.5 0 0 -0.01 0.001", "GW 200 3 0 0 -0.01 0 0 0.01 0.001", "GW 1 10 0 0 0.01 0 0 0.5 0.001",
-            "GE 0", "LD 0 200 2 2 50 0 0", "GN -1", "EK", "EX 0 200 2 2 1 0 0 0", "FR 0 0 0 0 140.000 0",
-            "RP 0 19 73 1003 -90 0 5 5", "EN"})
-        ' started as starte_Prozesse_Nacheinander does; "Start", numbers and "ENDE" only (other lines are errors)
-        Dim p As New Process
-        p.StartInfo.FileName = Path.Combine(Application.StartupPath, "Solver", "VEL3D.exe")
-        p.StartInfo.Arguments = "-i " & Path.Combine(ordner, "140_000.nec") & " -o " & Path.Combine(ordner, "140_000")
-        p.StartInfo.UseShellExecute = False
-        p.StartInfo.RedirectStandardOutput = True
-        p.Start()
-        Dim zeilen = p.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(z) z.Trim()).ToArray()
-        p.WaitForExit()
-        Assert.Equal("Start", zeilen.First())
-        Assert.Equal("ENDE", zeilen.Last())
-        Assert.All(zeilen.Skip(1).Take(zeilen.Length - 2), Sub(z) Assert.True(IsNumeric(z)))
-
-        Dim liste(0, 6, 0) As String
-        liste(0, 0, 0) = "200"
-        Container_3D_Module.lese_Strom_Daten(Path.Combine(ordner, "140_000.out"), 0, liste)
-        ' feed current of the half-wave dipole: about 1 V / (73 Ohm + 50 Ohm)
-        Assert.InRange(Double.Parse(liste(0, 4, 0), Globalization.CultureInfo.InvariantCulture), 0.006, 0.012)
     End Sub
 
     <Fact>

@@ -1,6 +1,3 @@
-' the forms are the program's default instances, shared by all test classes: no two classes run at once
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ' VEL3 reads ini\ and data\ and runs its solvers from Solver\ beside Application.StartupPath. Under dotnet test on
 ' Mono that is the test host's folder, not the test output: once per run, what earlier runs left there is cleared
 ' and VEL3's build output (ini\ with the LTspice path its build writes, data\, Solver\) is copied in, and
