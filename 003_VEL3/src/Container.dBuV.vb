@@ -526,6 +526,7 @@ Partial Public Class Container_dBuV
                 Dim Spalte_Trennzeichen As Object
                 Dim Faktor_Achse_X As Double = 1 ' umrechnungsfaktor in MHz
                 Dim Faktor_Achse_Y As Double = 1 ' umrechnungsfaktor in dBuV
+                Dim Faktor_V_nach_uV As Double = 1 ' Werte in V --> uV vor der Umrechnung in dBuV
                 Dim Einheit_Phase As String = ""
                 Dim j_anfang_Daten As Integer = 0
 
@@ -569,10 +570,10 @@ Partial Public Class Container_dBuV
                         Faktor_Achse_X = 1000
                         Exit For
                     ElseIf InStr(Splitter(j), "MHZ") <> 0 Then
-                        Faktor_Achse_X = 0.001
+                        Faktor_Achse_X = 1
                         Exit For
                     ElseIf InStr(Splitter(j), "KHZ") <> 0 Then
-                        Faktor_Achse_X = 0.000001
+                        Faktor_Achse_X = 0.001
                         Exit For
                     ElseIf InStr(Splitter(j), "HZ") <> 0 Then
                         Faktor_Achse_X = 0.000001
@@ -583,11 +584,11 @@ Partial Public Class Container_dBuV
                 ' welche einheit liegt auf der y- Achse
                 For j = 0 To UBound(Splitter)
                     Splitter(j) = Splitter(j).ToUpper
-                    If InStr(Splitter(j), "V") <> 0 Then
+                    If InStr(Splitter(j), "DBUV") <> 0 Then
                         Faktor_Achse_Y = 1000
                         Exit For
-                    ElseIf InStr(Splitter(j), "DBUV") <> 0 Then
-                        Faktor_Achse_Y = 1
+                    ElseIf InStr(Splitter(j), "V") <> 0 Then
+                        Faktor_V_nach_uV = 1000000
                         Exit For
                     End If
                 Next
@@ -607,13 +608,12 @@ Partial Public Class Container_dBuV
 
                 ' Anzahl der Datenzeilen ermitteln
 
-                ReDim data_x(UBound(Text) - j_anfang_Daten)
-                ' The five arrays get one slot per line after the header line. Slots the loop does
-                ' not fill stay zero.
-                ReDim data_y1(UBound(Text) - j_anfang_Daten)
-                ReDim data_y2(UBound(Text) - j_anfang_Daten)
-                ReDim data_y3(UBound(Text) - j_anfang_Daten)
-                ReDim data_y4(UBound(Text) - j_anfang_Daten)
+                ReDim data_x(UBound(Text) - j_anfang_Daten - 1)
+                ' The five arrays get one slot per line after the header line.
+                ReDim data_y1(UBound(Text) - j_anfang_Daten - 1)
+                ReDim data_y2(UBound(Text) - j_anfang_Daten - 1)
+                ReDim data_y3(UBound(Text) - j_anfang_Daten - 1)
+                ReDim data_y4(UBound(Text) - j_anfang_Daten - 1)
                 l = 0
 
                 ' analysiere Datenstruktur
@@ -654,9 +654,10 @@ Partial Public Class Container_dBuV
 
                                 ' management y-achse 
                                 If Faktor_Achse_Y = 1 Then
-                                    ' This turns a linear value into dB with 20·log10. For
-                                    ' example, 1000 becomes 60 and 1 becomes 0.
-                                    data_y1(i - l) = 20 * Math.Log10(Spalte(1))
+                                    ' This turns a linear value into dB with 20·log10, a value
+                                    ' in V into dBuV. For example, 1000 becomes 60, and 0.001 V
+                                    ' becomes 60 dBuV.
+                                    data_y1(i - l) = 20 * Math.Log10(Spalte(1) * Faktor_V_nach_uV)
 
                                 Else
                                     ' automatisch angenommen, dass die Daten in dBuV vorliegen
@@ -695,7 +696,7 @@ Partial Public Class Container_dBuV
                                 ' management y-achse 
                                 If Faktor_Achse_Y = 1 Then
                                     ' in dB
-                                    data_y1(i - l) = 20 * Math.Log10(Spalte(1))
+                                    data_y1(i - l) = 20 * Math.Log10(Spalte(1) * Faktor_V_nach_uV)
 
                                 Else
                                     ' in IEC
@@ -712,7 +713,7 @@ Partial Public Class Container_dBuV
                                     ' linear-to-dB handling as column 1.
                                     If Faktor_Achse_Y = 1 Then
                                         ' in dB
-                                        data_y2(i - l) = 20 * Math.Log10(Spalte(2))
+                                        data_y2(i - l) = 20 * Math.Log10(Spalte(2) * Faktor_V_nach_uV)
 
                                     Else
                                         ' in IEC
@@ -752,7 +753,7 @@ Partial Public Class Container_dBuV
                                 ' management y-achse 
                                 If Faktor_Achse_Y = 1 Then
                                     ' in dB
-                                    data_y1(i - l) = 20 * Math.Log10(Spalte(1))
+                                    data_y1(i - l) = 20 * Math.Log10(Spalte(1) * Faktor_V_nach_uV)
 
                                 Else
                                     ' in IEC
@@ -766,7 +767,7 @@ Partial Public Class Container_dBuV
                                     data_y2(i - l) = CDec(0)
                                     If Faktor_Achse_Y = 1 Then
                                         ' in dB
-                                        data_y2(i - l) = 20 * Math.Log10(Spalte(2))
+                                        data_y2(i - l) = 20 * Math.Log10(Spalte(2) * Faktor_V_nach_uV)
 
                                     Else
                                         ' in IEC
@@ -783,7 +784,7 @@ Partial Public Class Container_dBuV
                                 ' managment of average data
                                 If Faktor_Achse_Y = 1 Then
                                     ' in dB
-                                    data_y3(i - l) = 20 * Math.Log10(Spalte(3))
+                                    data_y3(i - l) = 20 * Math.Log10(Spalte(3) * Faktor_V_nach_uV)
 
                                 Else
                                     ' in IEC
@@ -818,7 +819,7 @@ Partial Public Class Container_dBuV
                                 ' management y-achse 
                                 If Faktor_Achse_Y = 1 Then
                                     ' in dB
-                                    data_y1(i - l) = 20 * Math.Log10(Spalte(1))
+                                    data_y1(i - l) = 20 * Math.Log10(Spalte(1) * Faktor_V_nach_uV)
 
                                 Else
                                     ' in IEC
@@ -832,7 +833,7 @@ Partial Public Class Container_dBuV
                                     data_y2(i - l) = CDec(0)
                                     If Faktor_Achse_Y = 1 Then
                                         ' in dB
-                                        data_y2(i - l) = 20 * Math.Log10(Spalte(2))
+                                        data_y2(i - l) = 20 * Math.Log10(Spalte(2) * Faktor_V_nach_uV)
 
                                     Else
                                         ' in IEC
@@ -850,7 +851,7 @@ Partial Public Class Container_dBuV
                                 ' management of average data
                                 If Faktor_Achse_Y = 1 Then
                                     ' in dB
-                                    data_y3(i - l) = 20 * Math.Log10(Spalte(3))
+                                    data_y3(i - l) = 20 * Math.Log10(Spalte(3) * Faktor_V_nach_uV)
 
                                 Else
                                     ' in IEC
@@ -861,7 +862,7 @@ Partial Public Class Container_dBuV
                                 ' dB conversion.
                                 If Faktor_Achse_Y = 1 Then
                                     ' in dB
-                                    data_y4(i - l) = 20 * Math.Log10(Spalte(4))
+                                    data_y4(i - l) = 20 * Math.Log10(Spalte(4) * Faktor_V_nach_uV)
 
                                 Else
                                     ' in IEC

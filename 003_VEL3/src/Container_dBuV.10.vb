@@ -303,12 +303,12 @@ Partial Public Class Container_dBuV
 
             System.Threading.Thread.Sleep(500)
             Label2_dBuV.Text = "check number of files.... settings"
-            Anzahl_soll = (TreeView_dBuV.Nodes(1).GetNodeCount(False))
+            Anzahl_soll = (TreeView_dBuV.Nodes(1).GetNodeCount(True))
             Anzahl_file_Ordner = My.Computer.FileSystem.GetFiles(Save_Data & "\Data\Settings\").Count
             ' The settings check passes when the folder holds one file fewer than the Settings
-            ' node has direct children. For example, 4 children and 3 files gives 3 + 1 = 4. The
-            ' envoiroment_dB.ini written above is already in the folder at this point, so it is
-            ' part of the file count.
+            ' node has nodes below it (a loaded transducer file node adds tra.tra). For example, 4
+            ' children and 3 files gives 3 + 1 = 4. The envoiroment_dB.ini written above is already
+            ' in the folder at this point, so it is part of the file count.
             Anzahl_file_Ordner = Anzahl_file_Ordner + 1
             If Anzahl_soll <> Anzahl_file_Ordner Then
                 Nachricht_error_tmp = Nachricht_error_tmp & "error in settings ... soll : " & CStr(Anzahl_soll) & " ist : " & CStr(Anzahl_file_Ordner)

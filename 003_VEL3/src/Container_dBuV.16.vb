@@ -491,8 +491,9 @@ Partial Public Class Container_dBuV
 
         ' Unlike the menu handler, which stops at the first match, this cuts every child that has
         ' the selection colour, and each one gets its own new node.
+        Dim ausgewaehlte_Knoten = TreeView_dBuV.Nodes(0).Nodes.Cast(Of TreeNode).Where(Function(k) k.BackColor = Knoten_Selektiert_Back_Farbe_dBuV).ToArray()
         For Each MyBase_Zeit_dBuV_Knoten In TreeView_dBuV.Nodes(0).Nodes.Cast(Of TreeNode).ToArray()
-            If MyBase_Zeit_dBuV_Knoten.BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then
+            If ausgewaehlte_Knoten.Contains(MyBase_Zeit_dBuV_Knoten) Then
                 Dim x_data_array_out() As Decimal = Nothing
                 Dim y_data_array_out() As Decimal = Nothing
 

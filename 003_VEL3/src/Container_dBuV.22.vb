@@ -121,8 +121,8 @@ Partial Public Class Container_dBuV
                     time_file_array = oeffne_zeit_signal(OpenFileDialog1.FileNames(files_aktuelles_limit))
                     Me.Cursor = Cursors.Default
 
-                    If time_file_array Is Nothing Then
-                        ' An unreadable file is only reported, as info. The loop goes on with the
+                    If time_file_array Is Nothing OrElse time_file_array.Length = 0 Then
+                        ' An unreadable or empty file is only reported, as info. The loop goes on with the
                         ' next selected file.
                         Nachricht_short_text_dBuv = " can´t read, file in use : " & OpenFileDialog1.FileNames(files_aktuelles_limit)
                         Nachricht_full_text_dBuv = " daten konnten nicht gelesen werden ! Datei in Benutzung !" & OpenFileDialog1.FileNames(files_aktuelles_limit)

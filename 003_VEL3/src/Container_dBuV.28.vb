@@ -166,25 +166,7 @@ Partial Public Class Container_dBuV
                 parameters(25) = "f[MHz]" & vbTab & vbTab & vbTab & vbTab & vbTab _
                                 & "peak        avg     qp      xxx"
 
-                Dim Results_Path_name As String = n_colect(index1).Text
-
-                ' If neither radio button is checked, the name is the bare signal name. The file
-                ' branch runs second, so when both are checked it decides the name.
-                If Transducer_const_RadioButton.Checked Then
-                    Results_Path_name = n_colect(index1).Text & "const" & "_" & Transduce_const_Wert_TextBox.Text
-                End If
-
-                If Transducer_file_RadioButton.Checked Then
-
-                    ' This reads the second child of the second top-level tree node, so the tree
-                    ' needs at least that depth. Its text is used only when that node has exactly
-                    ' one direct child. Otherwise the name ends in "unbekannt".
-                    If TreeView_dBuV.Nodes(1).Nodes(1).GetNodeCount(False) = 1 Then
-                        Results_Path_name = n_colect(index1).Text & "data" & "_" & TreeView_dBuV.Nodes(1).Nodes(1).Text
-                    Else
-                        Results_Path_name = n_colect(index1).Text & "data" & "_" & "unbekannt"
-                    End If
-                End If
+                Dim Results_Path_name As String = Ergebnis_Name(n_colect(index1).Text)
 
                 Dim operation_mode As String = "avg"
 
@@ -481,6 +463,31 @@ Partial Public Class Container_dBuV
         DataGridView1.Enabled = True 'wegen dem datenlock !
 
     End Sub
+
+    ''' <summary>
+    ''' Name of a result node: the signal name, followed by the transducer that was applied.
+    ''' </summary>
+    Private Function Ergebnis_Name(ByVal Signal_Name As String) As String
+        Ergebnis_Name = Signal_Name
+
+        ' If neither radio button is checked, the name is the bare signal name. The file
+        ' branch runs second, so when both are checked it decides the name.
+        If Transducer_const_RadioButton.Checked Then
+            Ergebnis_Name = Signal_Name & "const" & "_" & Transduce_const_Wert_TextBox.Text
+        End If
+
+        If Transducer_file_RadioButton.Checked Then
+
+            ' This reads the second child of the second top-level tree node, so the tree
+            ' needs at least that depth. Its text is used only when that node has exactly
+            ' one direct child. Otherwise the name ends in "unbekannt".
+            If TreeView_dBuV.Nodes(1).Nodes(1).GetNodeCount(False) = 1 Then
+                Ergebnis_Name = Signal_Name & "data" & "_" & TreeView_dBuV.Nodes(1).Nodes(1).Text
+            Else
+                Ergebnis_Name = Signal_Name & "data" & "_" & "unbekannt"
+            End If
+        End If
+    End Function
 
     ''' <summary>
     ''' Each click flips the display between rms values and narrow-band values. Both menu items get

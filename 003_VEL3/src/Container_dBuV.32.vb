@@ -419,17 +419,7 @@ Partial Public Class Container_dBuV
 
             RE_load_sim_results_Neu(output_file(index1), "fdd3", fr1, peak1, avg1, qp1, an, parameters, Lese_Fehler, False)
 
-            Dim Results_Path_name As String = n_colect(index1).Text
-            If Transducer_const_RadioButton.Checked Then
-                Results_Path_name = n_colect(index1).Text & "const" & "_" & Transduce_const_Wert_TextBox.Text
-            End If
-            If Transducer_file_RadioButton.Checked Then
-                If TreeView_dBuV.Nodes(1).Nodes(1).GetNodeCount(False) = 1 Then
-                    Results_Path_name = n_colect(index1).Text & "data" & "_" & TreeView_dBuV.Nodes(1).Nodes(1).Text
-                Else
-                    Results_Path_name = n_colect(index1).Text & "data" & "_" & "unbekannt"
-                End If
-            End If
+            Dim Results_Path_name As String = Ergebnis_Name(n_colect(index1).Text)
 
             erzeuge_einen_Knoten_Ergebnis_dBuV(Results_Path_name, "FFT slow algo", "Settings noch hinzufügen", _
                                            fr1, peak1, 1000000000000000000D, -1000000000000000000D, _

@@ -74,9 +74,10 @@ weiter_1:
         ' Only the direct children of the first root node are scanned. A node counts as selected
         ' when its background colour matches the selection colour, so one click can repeat several
         ' nodes.
+        Dim ausgewaehlte_Knoten = TreeView_dBuV.Nodes(0).Nodes.Cast(Of TreeNode).Where(Function(k) k.BackColor = Knoten_Selektiert_Back_Farbe_dBuV).ToArray()
         For Each repeat_knoten In TreeView_dBuV.Nodes(0).Nodes.Cast(Of TreeNode).ToArray()
 
-            If repeat_knoten.BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then
+            If ausgewaehlte_Knoten.Contains(repeat_knoten) Then
 
                 Dim repeat_x_data() As Decimal = Nothing
                 Dim repeat_y_data() As Decimal = Nothing

@@ -215,8 +215,7 @@ Module Container_dBuV_Module
             ' Walks each window point once. Abtastzeitpunkt is the next sample time relative to
             ' Fenster_Startzeit, k times the increment.
             For Anzahl_getastete_Punkte = 0 To UBound(SignalTimeArray_x_data)
-                My.Application.DoEvents()
-                Container_dBuV.ProgressBar1_dBuV.Value = Anzahl_getastete_Punkte
+                If Anzahl_getastete_Punkte Mod 1000 = 0 Then My.Application.DoEvents() : Container_dBuV.ProgressBar1_dBuV.Value = Anzahl_getastete_Punkte
                 ' Prüfung, ob Wert innerhalb der n-ten Abtastung liegt
                 Abtastzeitpunkt = x_interval_start * Zeitinkrement_resample
                 ' Prüfung, ob bei diesem Abtastpunkt der n-te Wert ermittelt wurde
@@ -306,8 +305,7 @@ Module Container_dBuV_Module
             ' interpolates between that point and the one before it. One original interval can
             ' yield several samples.
             Do
-                My.Application.DoEvents()
-                Container_dBuV.ProgressBar1_dBuV.Value = x_interval_start
+                If count_SignalTimeNewSample_Array_positions Mod 1000 = 0 Then My.Application.DoEvents() : Container_dBuV.ProgressBar1_dBuV.Value = x_interval_start
                 If count_SignalTimeNewSample_Array_positions = 0 Then
                     SignalTimeNewSample_Array_x(count_SignalTimeNewSample_Array_positions) = Abtastzeitpunkt
                     SignalTimeNewSample_Array_y(count_SignalTimeNewSample_Array_positions) = SignalTimeArray_y_data(x_interval_start)

@@ -1027,11 +1027,11 @@ Module Module_Berechne_FFT
 
                 End If
 2001:
-                Fenster_Nummer = Fenster_Nummer + 1
 
                 ' A window that would reach the last sample is not computed, so any partial tail
                 ' is dropped.
                 If t_F_e >= UBound(SignalTimeNewSample_Array_Sampling) Then Exit For
+                Fenster_Nummer = Fenster_Nummer + 1
                 'zeit lesen an stelle t_F_s Amplitude lesen an stelle t_F_s
 
                 Container_dBuV.Label2_dBuV.Text = "berechne Filter- Fenster, " & Fenster_Nummer.ToString

@@ -89,6 +89,10 @@ Public Class DbuvTests
         Ereignis(c.TreeView_dBuV, "OnKeyUp", New KeyEventArgs(Keys.None))
     End Sub
 
+    Private Shared Function Meldungen(c As Container_dBuV) As IEnumerable(Of String)
+        Return c.Nachrichten_ListView_dBuV.Items.Cast(Of ListViewItem).Select(Function(m) m.SubItems(1).Text)
+    End Function
+
     Private Shared Function Knoten(c As Container_dBuV, root As Integer, text As String) As Object
         For Each k As TreeNode In c.TreeView_dBuV.Nodes(root).Nodes
             If k.Text = text Then Return k
@@ -117,24 +121,31 @@ Public Class DbuvTests
         Assert.Equal(2D, CDec(Knoten(c, 0, "sig_ch2").y1_data_Node(1)))
         Assert.Equal(3, Lade(c, Datei("lt.txt", "time" & vbTab & "V(out)" & vbLf & "0.000000000000000e+000" & vbTab & "1.000000e-003" & vbLf & "1.000000000000000e-009" & vbTab & "2.000000e-003" & vbLf)))
         Assert.Equal(4, Lade(c, Datei("plain.txt", "0 0.1" & vbLf & "1e-9 0.2" & vbLf)))
+        ' an empty file is refused with a message
+        Assert.Equal(4, Lade(c, Datei("leer.txt", "")))
+        Assert.Contains(Meldungen(c), Function(m) m.Contains("can´t read"))
         Dim lt = Knoten(c, 0, "lt_V_out")
         Assert.Equal(0.002D, CDec(lt.y1_data_Node(1)))
         Assert.Equal(0.000000001D, CDec(lt.x_data_Node(1)))
-        ' right click on a signal opens its menu; left click draws it
+        ' right click on a signal opens its menu; left click selects it alone and shows its properties
         Klick(c, lt, taste:=MouseButtons.Right)
         Assert.True(c.lösche_Zeit_Daten_ToolStripMenuItem.Available Or c.lösche_Zeit_Daten_ToolStripMenuItem.Visible)
         c.Zeitsignale_dBuV_ContextMenuStrip.Close()
         Klick(c, lt)
-        c.PictureBox_dBuV_Zeitdaten.Refresh()
+        Assert.Equal({lt}, c.TreeView_dBuV.Nodes(0).Nodes.Cast(Of TreeNode).Where(Function(x) x.BackColor = Sel))
+        Assert.Equal("Curve Style : lt_V_out", c.Lbl_Ausgewaehlter_Knoten_dBuV_Zeit.Text)
     End Sub
 
-    ' one selected signal: cut, repeat, resample, noise and filter each add a new node
+    ' cut and repeat each add a new node per selected signal (two here); resample, noise and
+    ' filter one for the one selected signal
     <Fact>
     Public Sub Zeitsignal_bearbeiten()
         Dim c = Fenster()
         Lade(c, Sinus("s.txt", 1000000.0, 1, 0.00000001, 200))
-        Dim s = Knoten(c, 0, "s")
+        Lade(c, Sinus("d.txt", 2000000.0, 1, 0.00000001, 101))
+        Dim s = Knoten(c, 0, "s"), d = Knoten(c, 0, "d")
         Klick(c, s)
+        Klick(c, d, True)
         c.schneide_Zeit_Daten_ToolStripMenuItem.PerformClick()
         c.schneide_Zeit_Signal_inside_RadioButton1.Checked = True
         c.schneide_Zeit_Signal_start_Zeit_TextBox3.Text = "0.5u"
@@ -143,6 +154,7 @@ Public Class DbuvTests
         Dim cut = Knoten(c, 0, "s_cut_in")
         Assert.Equal(0.0000005D, CDec(cut.x_data_Node(UBound(cut.x_data_Node))))
         Klick(c, s)
+        Klick(c, d, True)
         c.erstelle_Zeit_Daten_ToolStripMenuItem.PerformClick()
         c.repeat_Zeitsignal_TextBox.Text = "2"
         c.Repeat_Zeit_Signal_Button1.PerformClick()
@@ -160,7 +172,7 @@ Public Class DbuvTests
         c.filter_Signal_TextBox2.Text = "100k"
         c.filter_Signal_Button1.PerformClick()
         Dim namen = String.Join(" ", c.TreeView_dBuV.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(x) x.Text & ":" & CType(x, My_dBuV_Node).x_data_Node.Length))
-        Assert.Equal("s:200 s_cut_in:51 s_repeat_2:598 s_resample:101 s_offset_noise:300 s_low_pass_filter_1st_with_f_100k:199", namen)
+        Assert.Equal("s:200 d:101 s_cut_in:51 d_cut_in:51 s_repeat_2:598 d_repeat_2:301 s_resample:101 s_offset_noise:300 s_low_pass_filter_1st_with_f_100k:199", namen)
     End Sub
 
     ' math on one time signal (factor) and on two (A op B); no operation gives a message
@@ -201,27 +213,47 @@ Public Class DbuvTests
         Return p
     End Function
 
+    ' spectrum of the signal file with one scan table row, by the given algorithm
+    Private Shared Sub Spektrum(c As Container_dBuV, signal As String, zeile As String, algo As RadioButton)
+        Lade(c, signal)
+        Scan(c, zeile)
+        Klick(c, Knoten(c, 0, Path.GetFileNameWithoutExtension(signal)))
+        Klick(c, Knoten(c, 1, "Scan Tabelle"))
+        algo.Checked = True
+        c.Start_FFT_Button.PerformClick()
+    End Sub
+
     Private Shared Function Spitze(n As My_dBuV_Node) As Tuple(Of Double, Double)
         Dim i = Array.IndexOf(n.y1_data_Node, CType(n.y1_data_Node, Decimal()).Max())
         Return Tuple.Create(CDbl(n.x_data_Node(i)), CDbl(n.y1_data_Node(i)))
     End Function
 
     ' 1 MHz, 1 V sine (117 dBuV rms), fast algorithm with scan table and a constant transducer
-    ' of 10 dB: result node with its peak at 1 MHz and about 107 dBuV
+    ' of 10 dB: result node with its peak at 1 MHz and about 107 dBuV; avg and rms of the steady
+    ' sine read as its peak
     <Fact>
     Public Sub Spektrum_berechnen()
         Dim c = Fenster()
-        Lade(c, Sinus("sin.txt", 1000000.0, 1, 0.00000001, 4000))
-        Scan(c, "0.5|2|200|100|Kaiser a = 6|0|0|res|res|res|")
-        Klick(c, Knoten(c, 0, "sin"))
-        Klick(c, Knoten(c, 1, "Scan Tabelle"))
-        c.use_fast_algo_RadioButton.Checked = True
         c.Transducer_const_RadioButton.Checked = True
         c.Transduce_const_Wert_TextBox.Text = "10"
-        c.Start_FFT_Button.PerformClick()
-        Dim f = Spitze(Knoten(c, 3, "sinconst_10"))
+        Spektrum(c, Sinus("sin.txt", 1000000.0, 1, 0.00000001, 4000), "0.5|2|200|100|Kaiser a = 6|0|0|res|res|res|", c.use_fast_algo_RadioButton)
+        Dim r = Knoten(c, 3, "sinconst_10"), f = Spitze(r)
         Assert.InRange(f.Item1, 0.99, 1.01)
         Assert.InRange(f.Item2, 104.0, 108.0)
+        Dim i = Array.IndexOf(r.x_data_Node, CDec(f.Item1))
+        Assert.Equal(f.Item2, CDbl(r.y2_data_Node(i)), 1)
+        Assert.Equal(f.Item2, CDbl(r.y4_data_Node(i)), 1)
+    End Sub
+
+    ' slow algorithm on a short signal (4 us of the 1 MHz, 1 V sine): two windows of 2 us, whose
+    ' bins lie 500 kHz apart, as the scan step (BW/2)
+    <Fact>
+    Public Sub Spektrum_langsamer_Algorithmus()
+        Dim c = Fenster()
+        Spektrum(c, Sinus("sl.txt", 1000000.0, 1, 0.00000001, 401), "0.5|10|1000|500|Kaiser a = 6|0|0|res|res|res|", c.use_slow_algo_RadioButton)
+        Dim f = Spitze(Knoten(c, 3, "sl"))
+        Assert.Equal(1.0, f.Item1)
+        Assert.InRange(f.Item2, 114.0, 116.0)
     End Sub
 
     ' fdd3 result file: 26 header lines, then f [MHz] and peak/avg/qp/rms [dBuV]
@@ -274,6 +306,22 @@ Public Class DbuvTests
         Assert.Equal(4, c.TreeView_dBuV.Nodes(3).Nodes.Count)
     End Sub
 
+    ' CSV results: frequencies in MHz, kHz or Hz, levels in dBuV or in V (as the Pk[V] export writes them)
+    <Fact>
+    Public Sub Ergebnisse_CSV_importieren()
+        Dim c = Fenster()
+        Antworte(Datei("mhz.csv", "# MHz Pk[dBuV]" & vbLf & "0.15,60" & vbLf & "30,40" & vbLf),
+                 Datei("khz.csv", "# kHz Pk[dBuV]" & vbLf & "150,60" & vbLf & "30000,40" & vbLf),
+                 Datei("v.csv", "! warnings : 0" & vbLf & "#    Hz  Pk[V]  Phase[deg]" & vbLf & "150000,0.001,0" & vbLf & "30000000,0.0001,0" & vbLf))
+        c.FromCSVDataFreqMAGPeakToolStripMenuItem.PerformClick()
+        c.FromCSVDataFreqMAGPeakToolStripMenuItem.PerformClick()
+        c.import_Freq_MAG_Phase_DataToolStripMenuItem.PerformClick()
+        For Each n In {"mhz", "khz", "v"}
+            Assert.Equal({0.15D, 30D}, CType(Knoten(c, 3, n).x_data_Node, Decimal()))
+            Assert.Equal({60D, 40D}, CType(Knoten(c, 3, n).y1_data_Node, Decimal()))
+        Next
+    End Sub
+
     ' limit lines: open two .lim files, min of both, save one and read it back, delete
     <Fact>
     Public Sub Grenzwerte()
@@ -300,24 +348,28 @@ Public Class DbuvTests
         Assert.Equal(2, c.TreeView_dBuV.Nodes(2).Nodes.Count)
     End Sub
 
-    ' project: save time signal, result and limit line as .3dm, clear all, open it again
+    ' project: save time signal, result and transducer file as .3dm (its file check passes), clear
+    ' all, open it again
     <Fact>
     Public Sub Projekt_speichern_oeffnen()
         Dim c = Fenster()
         Lade(c, Datei("p.txt", "0 1" & vbLf & "1e-9 2" & vbLf & "2e-9 3" & vbLf))
-        Antworte(Fdd("pr.fdd", 50, 60, 40))
+        Antworte(Fdd("pr.fdd", 50, 60, 40), Datei("tr.cfd", "#f[MHz]" & vbTab & "corr[dB]" & vbLf & "0.1" & vbTab & "10" & vbLf & "100" & vbTab & "12" & vbLf))
         c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        Ereignis(c.open_Transducer_file_PictureBox, "OnClick", EventArgs.Empty)
         Dim pj = Path.Combine(Ordner, "proj.3dm")
         If Directory.Exists(Path.Combine(Ordner, "proj_VEL3DData")) Then Directory.Delete(Path.Combine(Ordner, "proj_VEL3DData"), True)
         File.Delete(pj)
         Antworte(pj)
         c.speicher_File_ToolStripButton1.PerformClick()
+        Assert.Contains("number of settings expected : 5 number in project folder is : 5", Meldungen(c))
         c.new_ToolStripButton1.PerformClick()
         Assert.Equal(0, c.TreeView_dBuV.Nodes(0).Nodes.Count + c.TreeView_dBuV.Nodes(3).Nodes.Count)
         Antworte(pj)
         c.open_File_ToolStripButton1.PerformClick()
         Assert.Equal({1D, 2D, 3D}, CType(Knoten(c, 0, "p").y1_data_Node, Decimal()).Select(Function(x) Math.Round(x, 6)).ToArray())
         Assert.Equal({50D, 60D, 40D}, CType(Knoten(c, 3, "pr").y1_data_Node, Decimal()))
+        Assert.Equal({10D, 12D}, CType(CType(c.TreeView_dBuV.Nodes(1).Nodes(1).Nodes(0), My_dBuV_Node).y1_data_Node, Decimal()))
     End Sub
 
     ' single shot of a sine on an FFT bin (2.34 MHz, 1 V = 117 dBuV rms), then the inverse FFT of
