@@ -213,7 +213,7 @@ Partial Public Class Container_S_Parameter
                         If SI_Parameter = "Z" Then
                             '** extrahiere RE und IM
                             y_data_Node_MAG_Lin(x_data_Node_loop_dummy) = nur_Mag(re_im_nach_Mag_Lin_Phase_Complex(y1_d0_MAG_oder_dB(x_data_Node_loop_dummy) & "i" & y1_d0_Phase(x_data_Node_loop_dummy)))
-                            y_data_Node_Phase(x_data_Node_loop_dummy) = nur_phase(re_im_nach_Mag_dB_Phase_Complex(y1_d0_MAG_oder_dB(x_data_Node_loop_dummy) & "i" & y1_d0_Phase(x_data_Node_loop_dummy)))
+                            y_data_Node_Phase(x_data_Node_loop_dummy) = re_im_nach_Phase_Complex(y1_d0_MAG_oder_dB(x_data_Node_loop_dummy) & "i" & y1_d0_Phase(x_data_Node_loop_dummy))
 
                             y_data_Node_RE(x_data_Node_loop_dummy) = y1_d0_MAG_oder_dB(x_data_Node_loop_dummy)
                             y_data_Node_IM(x_data_Node_loop_dummy) = y1_d0_Phase(x_data_Node_loop_dummy)
@@ -223,7 +223,7 @@ Partial Public Class Container_S_Parameter
                         If SI_Parameter = "Y" Then
                             '** extrahiere RE und IM
                             y_data_Node_MAG_Lin(x_data_Node_loop_dummy) = nur_Mag(re_im_nach_Mag_Lin_Phase_Complex(y1_d0_MAG_oder_dB(x_data_Node_loop_dummy) & "i" & y1_d0_Phase(x_data_Node_loop_dummy)))
-                            y_data_Node_Phase(x_data_Node_loop_dummy) = nur_phase(re_im_nach_Mag_dB_Phase_Complex(y1_d0_MAG_oder_dB(x_data_Node_loop_dummy) & "i" & y1_d0_Phase(x_data_Node_loop_dummy)))
+                            y_data_Node_Phase(x_data_Node_loop_dummy) = re_im_nach_Phase_Complex(y1_d0_MAG_oder_dB(x_data_Node_loop_dummy) & "i" & y1_d0_Phase(x_data_Node_loop_dummy))
 
                             y_data_Node_RE(x_data_Node_loop_dummy) = y1_d0_MAG_oder_dB(x_data_Node_loop_dummy)
                             y_data_Node_IM(x_data_Node_loop_dummy) = y1_d0_Phase(x_data_Node_loop_dummy)

@@ -196,13 +196,12 @@ Partial Public Class Container_S_Parameter
 
         ' ist ein S-Parameter Node selektiert ?
         Dim Knoten As My_S_Parameter_Node = Nothing
-        ' For this command the mark is read from the first child's BackColor, not from the parent.
-        ' The loop stops at the first parent whose first child is marked.
+        ' The loop stops at the first marked parent.
         For Each Knoten In TreeView_S_parameter.Nodes
             If Knoten.Text = "no data" Then
                 Exit Sub
             End If
-            If Knoten.FirstNode.BackColor = Knoten_Selektiert_Back_Farbe Then
+            If Knoten.BackColor = Knoten_Selektiert_Back_Farbe Then
                 Exit For
             End If
         Next

@@ -407,7 +407,8 @@ Partial Public Class Container_S_Parameter
             ReDim Preserve Start_Zeilen_Nummer(UBound(Start_Zeilen_Nummer) + 1)
         Next
         ' The last block has no following separator, so it takes the length of the block before
-        ' it. All blocks are assumed to have equal length.
+        ' it. All blocks are assumed to have equal length. A single block runs to the end of the file.
+        If UBound(Zeilen_Trenner_nummer) = 0 Then Laeng_freq_punkt = UBound(datei_inhalt_myArray) - Zeilen_Trenner_nummer(0) + 3
         Start_Zeilen_Nummer(UBound(Start_Zeilen_Nummer)) = Zeilen_Trenner_nummer(UBound(Zeilen_Trenner_nummer)) + Laeng_freq_punkt - 3
 
         Laeng_freq_punkt = Laeng_freq_punkt - 1

@@ -489,7 +489,7 @@ Partial Public Class Container_S_Parameter
                                 S_Parameter_ContextMenu.Items(25).Visible = False
                                 S_Parameter_ContextMenu.Items(26).Visible = False
 
-                                S_Parameter_ContextMenu.Items(27).Visible = False
+                                S_Parameter_ContextMenu.Items(27).Visible = True
                                 S_Parameter_ContextMenu.Items(28).Visible = False
                                 S_Parameter_ContextMenu.Items(29).Visible = False
                                 S_Parameter_ContextMenu.Items(30).Visible = False

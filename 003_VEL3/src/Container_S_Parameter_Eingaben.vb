@@ -579,9 +579,9 @@ Public Class Container_S_Parameter_Eingaben
             Container_S_Parameter.ProgressBar_S_Parameter.Visible = False
             Container_S_Parameter.lbl_Fortschritt_S_Parameter.Text = ""
 
-            ' The form is only hidden, so its fields keep their values. A new run resets the
+            ' A closed modal form is only hidden, so its fields keep their values. A new run resets the
             ' header and data arrays before using them.
-            Me.Visible = False
+            Me.Close()
         End If
 
     End Sub

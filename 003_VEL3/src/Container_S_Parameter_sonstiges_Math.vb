@@ -110,14 +110,14 @@ Partial Public Class Container_S_Parameter
                 Dim Komplex_im As New Numerics.Complex(Daten_im(x, y, 0), Daten_im(x, y, 1))
                 Matrix_re(Zeile, Spalte) = CType(Komplex_RE, MathNet.Numerics.Complex32)
                 Matrix_im(Zeile, Spalte) = CType(Komplex_im, MathNet.Numerics.Complex32)
-                ' Children fill the matrix column by column: with 2 ports, y = 0, 1, 2, 3 land at
-                ' (0,0), (1,0), (0,1), (1,1). The read-back loop below walks the same way, so each
+                ' Children fill the matrix row by row: with 2 ports, y = 0, 1, 2, 3 land at
+                ' (0,0), (0,1), (1,0), (1,1). The read-back loop below walks the same way, so each
                 ' result is stored at the y it was read from.
                 If (y + 1) Mod Port_Anzahl_1 = 0 Then
-                    Zeile = 0
-                    Spalte += 1
-                Else
+                    Spalte = 0
                     Zeile += 1
+                Else
+                    Spalte += 1
                 End If
             Next
 
@@ -165,10 +165,10 @@ Partial Public Class Container_S_Parameter
                         Berechnete_Daten(x, y, 4) = Komplex.Imaginary
                     End If
                     If (y + 1) Mod Port_Anzahl_1 = 0 Then
-                        Zeile = 0
-                        Spalte += 1
-                    Else
+                        Spalte = 0
                         Zeile += 1
+                    Else
+                        Spalte += 1
                     End If
 
                 Next

@@ -48,9 +48,6 @@ Public Class Suche_Induktor_Kern
         max = Wert + (Wert * Tol1)
         min = Wert + (Wert * Tol2)
 
-        Dim WTagesspeicher_akt_H As Double = 0.0
-        Dim WTagesspeicher_akt_DA As Double = 0.0
-        Dim WTagesspeicher_akt_DI As Double = 0.0
         Dim Raus As Integer
 
         Raus = 1
@@ -62,12 +59,15 @@ Public Class Suche_Induktor_Kern
             ' Only the first line of each file is read. It is uppercased and split on single
             ' spaces, so entries look like "DA=40".
             A = UCase(lese_erste_zeile(Alle_Daten_Pfad(i))).Split(" ")
+            Dim WTagesspeicher_akt_H As Double = 0.0
+            Dim WTagesspeicher_akt_DA As Double = 0.0
+            Dim WTagesspeicher_akt_DI As Double = 0.0
 
 
             For j = 0 To UBound(A)
-                ' Tokens containing "MHZ" are skipped, because the "H" test below would otherwise
-                ' match them.
-                If InStr(A(j), "MHZ") = 0 Then
+                ' Unit tokens (HZ, KHZ, MHZ, GHZ) are skipped, because the "H" test below would
+                ' otherwise match them.
+                If InStr(A(j), "HZ") = 0 Then
                     ' The tests run in the order DA, DI, H on the same token. Once "DA=" is
                     ' stripped, the remaining number no longer contains "DI" or "H", so one token
                     ' feeds one dimension.

@@ -68,6 +68,12 @@ Public Class SParameterTests
         CType(t.GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg), Button).PerformClick()
     End Sub
 
+    ' Rechtsklick auf einen Knoten (markiert ihn und öffnet sein Kontextmenü)
+    Private Shared Sub Rechts(c As Container_S_Parameter, n As TreeNode)
+        n.EnsureVisible()
+        Ereignis(c.TreeView_S_parameter, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, n.Bounds.X + 3, n.Bounds.Y + 3, 0))
+    End Sub
+
     Private Shared Function Kind(root As TreeNode, text As String) As My_S_Parameter_Node
         For Each k As My_S_Parameter_Node In root.Nodes
             If k.Text = text Then Return k
@@ -96,6 +102,12 @@ Public Class SParameterTests
         Assert.Equal(0.5, CDbl(Kind(m, "S2,1").y_data_Node_IM(0)), 6)
         Assert.Equal(0.0, CDbl(Kind(m, "S2,1").y_data_Node_RE(0)), 6)
         Assert.Equal(3, c.TreeView_S_parameter.Nodes.Count)
+        ' Z und Y mit exakt 0 (Z12 = Z21 = 0): Betrag auf -1e15 dB begrenzt, alle vier Kurven da
+        For Each zy In {"Z", "Y"}
+            Dim n = Lade(c, "null." & zy & "2p", "# MHz " & zy & " RI R 1" & vbLf & "1 10 2 0 0 0 0 20 3" & vbLf)
+            Assert.Equal(4, n.Nodes.Count)
+            Assert.Equal(-1.0E+15, CDbl(Kind(n, zy & "1,2").y_data_Node_MAG_LOG(0)))
+        Next
 
         Klick(c, s)
         Assert.True(Kind(s, "S2,2").BackColor = Color.FromArgb(51, 153, 255))
@@ -177,7 +189,9 @@ Public Class SParameterTests
         Dim s11 = -50 / (2 * z + 50), s21 = 2 * z / (2 * z + 50)
         Dim a = " " & Wert(s11.Real) & " " & Wert(s11.Imaginary), b = " " & Wert(s21.Real) & " " & Wert(s21.Imaginary)
         Dim s = Lade(c, "shunt.s2p", "# MHz S RI R 50" & vbLf & "10" & a & b & b & a & vbLf)
-        Klick(c, s)
+        Lade(c, "anderer.s2p", "# MHz S RI R 50" & vbLf & "10 0.1 0 0.9 0 0.9 0 0.1 0" & vbLf)
+        ' über das Kontextmenü des angeklickten Datensatzes, nicht des letzten
+        Rechts(c, s)
         c.Berechne_2_Port_Shunt_in_1_Port_ToolStripMenuItem.PerformClick()
         Dim r = Letzter(c)
         Assert.Equal("S1P_shunt_from_shunt", r.Text)
@@ -189,8 +203,9 @@ Public Class SParameterTests
     <Fact>
     Public Sub Mathe_mit_zwei_Datensaetzen()
         Dim c = Fenster()
-        Dim a = Lade(c, "a.z1p", "# MHz Z RI R 1" & vbLf & "1 10 2" & vbLf & "2 10 4" & vbLf)
-        Dim b = Lade(c, "b.z1p", "# MHz Z RI R 1" & vbLf & "1 4 1" & vbLf & "2 4 2" & vbLf)
+        ' A = [[1, 2j], [3, 4]], B = [[5, 6], [7j, 8]] (2-Port: Z11 Z21 Z12 Z22)
+        Dim a = Lade(c, "a.z2p", "# MHz Z RI R 1" & vbLf & "1 1 0 3 0 0 2 4 0" & vbLf)
+        Dim b = Lade(c, "b.z2p", "# MHz Z RI R 1" & vbLf & "1 5 0 0 7 6 0 8 0" & vbLf)
         ' nur ein Datensatz gewählt: Hinweis, nichts wird berechnet
         Klick(c, a)
         Dim text As String = Nothing
@@ -199,7 +214,7 @@ Public Class SParameterTests
         Assert.Equal("please, select 2 data !", text)
         Assert.Equal(2, c.TreeView_S_parameter.Nodes.Count)
 
-        For Each op In {"A-B", "A*B"}
+        For Each op In {"A-B", "A*B", "A*B.inverse"}
             Klick(c, a)
             Klick(c, b, True)
             Antworte(Sub(f)
@@ -209,14 +224,14 @@ Public Class SParameterTests
                      End Sub)
             c.ToolStripMenuItem_Math.PerformClick()
         Next
-        Dim d = CType(c.TreeView_S_parameter.Nodes(2).Nodes(0), My_S_Parameter_Node)
-        Dim p = CType(c.TreeView_S_parameter.Nodes(3).Nodes(0), My_S_Parameter_Node)
         Assert.Equal("Z", c.TreeView_S_parameter.Nodes(2).Tag)
-        Assert.Equal(6.0, CDbl(d.y_data_Node_RE(1)), 4)
-        Assert.Equal(2.0, CDbl(d.y_data_Node_IM(1)), 4)
-        ' (10+4j)(4+2j) = 32+36j
-        Assert.Equal(32.0, CDbl(p.y_data_Node_RE(1)), 3)
-        Assert.Equal(36.0, CDbl(p.y_data_Node_IM(1)), 3)
+        ' Z1,2 von A-B = -6+2j, von A·B = 6+16j, von A·B^-1 = (-6+10j)/(40-42j); Z2,1 von A·B = 15+28j
+        Dim Z12 = Function(i As Integer) New Numerics.Complex(CDbl(Kind(c.TreeView_S_parameter.Nodes(i), "Z1,2").y_data_Node_RE(0)), CDbl(Kind(c.TreeView_S_parameter.Nodes(i), "Z1,2").y_data_Node_IM(0)))
+        Dim erwartet = {New Numerics.Complex(-6, 2), New Numerics.Complex(6, 16), New Numerics.Complex(-6, 10) / New Numerics.Complex(40, -42)}
+        For i = 0 To 2
+            Assert.Equal(0.0, (Z12(i + 2) - erwartet(i)).Magnitude, 4)
+        Next
+        Assert.Equal(28.0, CDbl(Kind(c.TreeView_S_parameter.Nodes(3), "Z2,1").y_data_Node_IM(0)), 3)
     End Sub
 
     <Fact>
@@ -290,6 +305,14 @@ Public Class SParameterTests
         Dim zeilen = File.ReadAllLines(csv)
         Assert.StartsWith("Frequency[Hz];Mag:", zeilen(0))
         Assert.Equal("2000000;0.6;20;2000000;0.8;20", zeilen(2))
+
+        ' eine Datei mit nur einem Block (eine Kurve)
+        File.WriteAllText(p, t.Substring(0, t.IndexOf("#Parameters", 1)))
+        Antworte(Sub(f) Datei(c.OpenFileDialog1, p))
+        c.Import_CST_Spezial_DalvoTra_just_for_view()
+        Dim eins = CType(Letzter(c).Nodes.Cast(Of TreeNode).Single(), My_S_Parameter_Node)
+        Assert.Equal(2, eins.x_data_Node.Length)
+        Assert.Equal(0.6, CDbl(eins.y_data_Node_MAG_LOG(1)), 6)
     End Sub
 
     ' Quellenmodell: LTspice .lib (E-Quelle mit FREQ Tabelle) und .asy Symbol
@@ -310,6 +333,18 @@ Public Class SParameterTests
         Assert.Contains("SYMATTR ModelFile AC_quelle.lib", asy)
         Assert.Contains("PIN -160 80 LEFT 8", asy)
         Assert.Contains("PIN 160 80 RIGHT 8", asy)
+
+        ' Stromquellenmodell aus Y-Daten: im Kontextmenü der Y-Daten, G-Quellen
+        Klick(c, s)
+        c.Berechne_Y_ParameterToolStripMenuItem.PerformClick()
+        Klick(c, Letzter(c))
+        Rechts(c, Letzter(c))
+        Assert.True(c.QuellenModelFürSpiceToolStripMenuItem.Visible)
+        c.HQuelleToolStripMenuItem.PerformClick()
+        p = Path.Combine(Ordner, "G_quelle.lib")
+        Antworte(Sub(f) Datei(c.SaveFileDialog1, p))
+        c.Speicher_AC_Model_E_Quellen.PerformClick()
+        Assert.Contains("G12 Port_1_p Port_1_m FREQ {V(Port_2_p,Port_2_m)}=", File.ReadAllText(p))
     End Sub
 
     ' sNp aus 2-Port Messungen je Pin-Paar (Container_S_Parameter_Eingaben): 3 Pins aus 1-2, 2-3, 1-3
@@ -337,6 +372,9 @@ Public Class SParameterTests
                      e.Button2.PerformClick()
                  End Sub)
         c.erzeuge_sNp_daten_aus_s2p_daten_ToolStripMenuItem1.PerformClick()
+        ' nach dem modalen Dialog nimmt das Fenster wieder Eingaben an
+        Dim x11 = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI")
+        Assert.True(x11.GetMethod("IsEnabled", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, {c.Handle}))
         Dim n = Letzter(c)
         Assert.Equal("drei", n.Text)
         Assert.Equal(9, n.Nodes.Count)
@@ -355,6 +393,9 @@ Public Class SParameterTests
         File.WriteAllText(Path.Combine(ordner_kern, "ring_a.dat"), "# DA=10 DI=5 H=3 MHz" & vbLf & "1 1000 10" & vbLf & "10 900 300" & vbLf)
         File.WriteAllText(Path.Combine(ordner_kern, "ring_b.dat"), "# DA=20 DI=10 H=6 MHz" & vbLf & "1 2000 10" & vbLf & "10 1800 600" & vbLf)
         File.WriteAllText(Path.Combine(ordner_kern, "liesmich.txt"), "kein Kern" & vbLf)
+        ' ohne Maße nach einem passenden Kern; Frequenzen in kHz
+        File.WriteAllText(Path.Combine(ordner_kern, "ring_a2.dat"), "# Kern MHz" & vbLf & "1 1000 10" & vbLf)
+        File.WriteAllText(Path.Combine(ordner_kern, "ring_k.dat"), "# DA=12 DI=6 H=3 kHz" & vbLf & "1000 1000 10" & vbLf)
         Fenster()   ' wie beim Programmstart: das S-Parameter Fenster lädt die Linientabellen, die Container_Modelle mitbenutzt
         Dim m = VEL3.My.MyProject.Forms.Container_Modelle
         If Not m.Visible Then m.Show()
@@ -363,10 +404,11 @@ Public Class SParameterTests
         Dim pfade() As String = Nothing, namen() As String = Nothing, fehler As String = ""
         k.Induktor_Suche_alle_Dateien_im_Folder_DATA(ordner_kern, pfade, namen)
         k.Induktor_Filter_gueltigen_Daten(pfade, namen, fehler)
-        Assert.Equal(2, pfade.Length)
+        Assert.Equal(4, pfade.Length)
+        Array.Sort(namen, pfade, StringComparer.Ordinal)   ' in Namensfolge, wie Windows die Dateien liefert
         k.H_TextBox.Text = "3"
         k.Suche_Kern_mit_Dimension("H", "3", "10", pfade, namen)
-        Assert.Equal("ring_a", k.Ring_Kerne_Results(1, 0).Value)
+        Assert.Equal({"ring_a", "ring_k"}, k.Ring_Kerne_Results.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(1).Value)))
         k.Ring_Kerne_Results.ClearSelection()
         k.Ring_Kerne_Results(8, 0).Selected = True
         k.Button2.PerformClick()
