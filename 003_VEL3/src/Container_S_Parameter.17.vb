@@ -137,18 +137,13 @@ Partial Public Class Container_S_Parameter
 
         'Lesen den Error_sim.raw
         Dim Error_Raw_File As String = Daten_Pfad & "\" & "error_sim.raw"
-        ' F_Punkte is cleared so the reader fills it. If it stays Nothing, UBound below throws.
+        ' F_Punkte is cleared so the reader fills it.
         F_Punkte = Nothing
         Dim Z_E() As Double = Nothing
         Dim Z_E_IM() As Double = Nothing
         Dim Z_RLC() As Double = Nothing
         Dim Z_RLC_IM() As Double = Nothing
         Analog_Simulation.lese_LT_Daten_nach_Vektor_Fit_Fortran(Error_Raw_File, F_Punkte, Z_E, Z_E_IM, Z_RLC, Z_RLC_IM)
-        If IsNothing(F_Punkte) Then
-            Error_Status = "error simulation gave no result"
-            If IO.File.Exists(Daten_Pfad & "\error_sim.log") Then Error_Status &= " : " & IO.File.ReadAllText(Daten_Pfad & "\error_sim.log").Trim()
-            Exit Sub
-        End If
 
         'Fehler ermitteln  -> Differenz der Kurven berechnen Z_E / Z_RLC 
         Dim fehler_Komplex_Operator As Complex
@@ -290,7 +285,7 @@ Partial Public Class Container_S_Parameter
 
         For i As Integer = 1 To Anzahl_der_Pins Step 1
             'Positive Pins
-            Me.TBox_RLC_ASY_File.AppendText("PIN -160 " & 80 * (i - 1) & "LEFT 8" & vbNewLine)
+            Me.TBox_RLC_ASY_File.AppendText("PIN -160 " & 80 * (i - 1) & " LEFT 8" & vbNewLine)
             Me.TBox_RLC_ASY_File.AppendText("PINATTR PinName Port_" & i & "_p" & vbNewLine)
             ' The left pin gets SpiceOrder 1 and the right pin gets 2. This matches the node order
             ' of the X line: the driven node comes first and ground second.
@@ -298,7 +293,7 @@ Partial Public Class Container_S_Parameter
             SPICE_Order_ID = SPICE_Order_ID + 1
 
             'Negative Pins
-            Me.TBox_RLC_ASY_File.AppendText("PIN 160 " & 80 * (i - 1) & "RIGHT 8" & vbNewLine)
+            Me.TBox_RLC_ASY_File.AppendText("PIN 160 " & 80 * (i - 1) & " RIGHT 8" & vbNewLine)
             Me.TBox_RLC_ASY_File.AppendText("PINATTR PinName Port_" & i & "_m" & vbNewLine)
             Me.TBox_RLC_ASY_File.AppendText("PINATTR SpiceOrder " & SPICE_Order_ID & vbNewLine)
             SPICE_Order_ID = SPICE_Order_ID + 1

@@ -434,10 +434,6 @@ Partial Public Class Container_S_Parameter
                 Berechne_den_Fehler_nach_Fortran_Fit(Knoten_mit_orginal_Daten, neu_erstellter_Folder_Knoten, folder_name & sub_folder_name, max_pole, freq_para, z_re_para, z_im_para, z_phase_para, z_mag_para, z_db_para, _
                                             RLC_Model_re, RLC_Model_im, RLC_Model_phase, RLC_Model_mag, RLC_Model_db, _
                                             fehler_info_text, grafik_fromFrequency, grafik_toFrequency)
-                If fehler_info_text <> "" Then
-                    Meine_Nachricht_S_Par(Nachrichten_ListView_S_Par, 4, fehler_info_text, fehler_info_text)
-                    Continue For
-                End If
 
                 ' erstelle Node with diff data .. phase & mag
 

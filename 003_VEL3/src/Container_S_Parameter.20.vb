@@ -22,9 +22,8 @@ Partial Public Class Container_S_Parameter
         Dim RLC_Typ As String
         RLC_Typ = aktueller_Node.Simulation_Setting
         hauptknotenname = data_node.Parent.Text
-        ' The node text needs at least three underscore-separated parts with an integer third
-        ' part, or this throws.
-        Hauptknoten_Nummer = CType(aktueller_Node.Text.Split("_")(2), Integer)
+        ' The node text is RLC_calc_<pole number>, or RLC_calc (automatic mode, which gives 0).
+        Hauptknoten_Nummer = Val(Replace(aktueller_Node.Text, "RLC_calc_", ""))
         SaveFileDialog1.FileName = "RLC_" & Replace(hauptknotenname, " ", "_")
         SaveFileDialog1.Filter = "RLC model (*.lib)|*.lib"
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then

@@ -495,7 +495,7 @@ Partial Public Class Container_S_Parameter
 
             End If
 
-            speicher_TxTBox_in_Datei(path_daten & "\tmp_S_Par \run.txt", TextBox_S_Parameter_TMP)
+            speicher_TxTBox_in_Datei(path_daten & "\tmp_S_Par\run.txt", TextBox_S_Parameter_TMP)
 
         Else
             child_Node.Parent.Remove()

@@ -1,14 +1,10 @@
 ' Stand-in for LTspice (a Windows program, not to be had here), in batch mode only.
 ' VEL3 runs "<LTSpice_Path> -b <netlist> -ascii". This program reads the netlist and the .lib/.include
 ' files it names, rewrites the LTspice forms that ngspice writes otherwise (inductor Rser=, E/G
-' "table=(..)" sources, one-value .tran, .backanno), hands the result to Debian's ngspice in its
-' LTspice-compatible mode (ngbehavior=lt) and leaves <netlist base>.raw (ASCII, LTspice layout
+' "table=(..)" and "FREQ" sources, one-value .tran, .backanno), hands the result to Debian's ngspice in
+' its LTspice-compatible mode (ngbehavior=lt) and leaves <netlist base>.raw (ASCII, LTspice layout
 ' "Variables:" / "Values:") and <netlist base>.log beside the netlist.
-' Constructs ngspice has no equivalent for (FREQ-table E/G sources) are named in the .log; then no .raw
-' is written.
 Module LTspice
-
-    Dim Fehlt As New List(Of String)
 
     Function Main(args() As String) As Integer
         ' the netlist is every argument that is no flag (VEL3 does not quote it)
@@ -29,13 +25,6 @@ Module LTspice
             File.WriteAllText(Basis & ".log", Log.ToString)
             Return 1
         End Try
-        If Fehlt.Count > 0 Then
-            For Each f As String In Fehlt
-                Log.AppendLine("Error: ngspice has no equivalent of this LTspice construct, no .raw written: " & f)
-            Next
-            File.WriteAllText(Basis & ".log", Log.ToString)
-            Return 1
-        End If
 
         ' ngspice reads ~/.spiceinit: a private HOME gives it the LTspice-compatible mode
         Dim Tmp As String = Path.Combine(Path.GetTempPath(), "ltspice_" & Guid.NewGuid.ToString("N"))
@@ -113,7 +102,23 @@ Module LTspice
                 Dim t As String = w(1).Trim("{"c, "}"c)
                 Aus.Add(".tran {(" & t & ")/1000} {" & t & "}")      ' LTspice: .tran Tstop
             ElseIf (k.StartsWith("e") Or k.StartsWith("g")) And Regex.IsMatch(z, "\sfreq\s", RegexOptions.IgnoreCase) Then
-                Fehlt.Add("frequency-table source (FREQ): " & w(0))
+                ' LTspice "E n+ n- FREQ {V(c,d)}= (Hz, dB, deg) .." gives H(f)·V(c,d) in AC. ngspice: B sources over
+                ' pwl(hertz, ..), Re H·V(c,d) and j·Im H·V(c,d) = I(1 F fed by V(c,d))·Im H/(2πf), in series (E: V =)
+                ' or side by side (G: I =)
+                Dim m As Match = Regex.Match(z, "freq\s*\{(.*)\}\s*=(.*)$", RegexOptions.IgnoreCase)
+                Dim Inv = Globalization.CultureInfo.InvariantCulture
+                Dim Re_H As String = "", Im_H As String = ""
+                For Each p As Match In Regex.Matches(m.Groups(2).Value, "\(([^,()]+),([^,()]+),([^,()]+)\)")
+                    Dim f As Double = Val(p.Groups(1).Value), Betrag As Double = 10 ^ (Val(p.Groups(2).Value) / 20), Phi As Double = Val(p.Groups(3).Value) * Math.PI / 180
+                    Re_H &= ", " & f.ToString("R", Inv) & ", " & (Betrag * Math.Cos(Phi)).ToString("R", Inv)
+                    Im_H &= ", " & f.ToString("R", Inv) & ", " & (Betrag * Math.Sin(Phi) / (2 * Math.PI * f)).ToString("R", Inv)
+                Next
+                Dim E As Boolean = k.StartsWith("e"), Art As String = If(E, " V = ", " I = ")
+                Aus.Add("B" & w(0) & "_re " & w(1) & " " & If(E, w(0) & "_m", w(2)) & Art & m.Groups(1).Value & "*pwl(hertz" & Re_H & ")")
+                Aus.Add("B" & w(0) & "_im " & If(E, w(0) & "_m", w(1)) & " " & w(2) & Art & "I(V" & w(0) & "_q)*pwl(hertz" & Im_H & ")")
+                Aus.Add("E" & w(0) & "_q " & w(0) & "_v 0 " & Regex.Replace(m.Groups(1).Value, "^\s*V\(([^,]+),([^)]+)\)\s*$", "$1 $2", RegexOptions.IgnoreCase) & " 1")
+                Aus.Add("V" & w(0) & "_q " & w(0) & "_v " & w(0) & "_c 0")
+                Aus.Add("C" & w(0) & "_q " & w(0) & "_c 0 1")
             ElseIf (k.StartsWith("e") Or k.StartsWith("g")) And w.Length > 5 AndAlso w(5).ToLowerInvariant().StartsWith("table") Then
                 ' LTspice "G n+ n- nc+ nc- table=(x y, x y ..)" = ngspice "G n+ n- TABLE {V(nc+,nc-)} = (x,y) .."
                 Dim Werte() As String = z.Substring(z.IndexOf("("c) + 1).Split({" "c, ","c, vbTab, "("c, ")"c}, StringSplitOptions.RemoveEmptyEntries)

@@ -1,5 +1,5 @@
 ' Jobs that run the outside programs (stand-ins in stubs/): vector fit + RLC synthesis + LTspice error check
-' of the S-parameter container, and a NEC deck through VEL3D. Each begins behind the licence check: the forms are created and their routines called as the
+' and saved RLC model of the S-parameter container, and a NEC deck through VEL3D. Each begins behind the licence check: the forms are created and their routines called as the
 ' program does.
 Public Class OutsideProgramsTests
 
@@ -31,30 +31,37 @@ Public Class OutsideProgramsTests
         Dim fehler As String = ""
         c.lese_sNp_file_neu(datei, fehler)
         Dim knoten = c.TreeView_S_parameter.Nodes(c.TreeView_S_parameter.Nodes.Count - 1)
-        ' right click on the data node, "RLC Model", 2 poles, 5 iterations, keep the vector-fit data, Start
-        knoten.EnsureVisible()
         Dim tv = c.TreeView_S_parameter
-        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tv, {New MouseEventArgs(MouseButtons.Right, 1, knoten.Bounds.X + 3, knoten.Bounds.Y + 3, 0)})
+        Dim Rechts = Sub(n As TreeNode)
+                         n.EnsureVisible()
+                         GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tv, {New MouseEventArgs(MouseButtons.Right, 1, n.Bounds.X + 3, n.Bounds.Y + 3, 0)})
+                     End Sub
+        ' right click on the data node, "RLC Model", 2 poles, 5 iterations, keep the vector-fit data, Start
+        Rechts(knoten)
         Rufe(c, "RLCModelToolStripMenuItem_Click")
         c.TextBox_F_Start.Text = "1"
         c.TextBox_F_Ende.Text = "100"
         c.Anzahl_der_Pole_TextBox.Text = "2"
         c.RLC_VektorFit_Max_Iteration_TextBox.Text = "5"
-        VEL3.My.MyProject.Forms.S_Parameter_Solver_Settings.show_all_VectorFit_data_CheckBox.Checked = True
+        Dim einstellung = VEL3.My.MyProject.Forms.S_Parameter_Solver_Settings
+        einstellung.show_all_VectorFit_data_CheckBox.Checked = True
         Rufe(c, "Start_RLC_VektorFit_Click")
 
-        ' fit and synthesis per pole count; the error check meets the FREQ-table source model, which ngspice lacks
+        ' fit, synthesis and LTspice error check (S model against the RLC network) per pole count
         Dim meldungen = String.Join("", c.Nachrichten_ListView_S_Par.Items.Cast(Of ListViewItem).Select(Function(x) x.SubItems(1).Text))
         Assert.Contains("RLC model create pole number : 2", meldungen)
-        Assert.Contains("frequency-table source (FREQ)", meldungen)
         Dim rlc = c.TreeView_S_parameter.Nodes(c.TreeView_S_parameter.Nodes.Count - 1)
         Assert.Equal("RLC_rlc_serie", rlc.Text)
         Dim z_orginal = rlc.Nodes(0).Nodes(0)
-        Assert.Equal({"Z_orginal", "FitData_pole_1", "FitData_pole_2"}, rlc.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(x) x.Text).ToArray())
+        Assert.Equal({"Z_orginal", "FitData_pole_1", "RLC_calc_1", "error_calc_1", "FitData_pole_2", "RLC_calc_2", "error_calc_2", "error_calc"}, rlc.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(x) x.Text).ToArray())
+        ' the simulated network at 1 MHz: 2 Ohm, 2 pi f 100 nH - 1/(2 pi f 1 nF); error against the S model in percent
+        Dim rlc_calc As My_S_Parameter_Node = rlc.Nodes(0).Nodes(5)
+        Assert.Equal(2.0, CDbl(rlc_calc.y_data_Node_RE(0)), 2)
+        Assert.Equal(2 * Math.PI * 0.1 - 1000 / (2 * Math.PI), CDbl(rlc_calc.y_data_Node_IM(0)), 1)
+        Assert.InRange(CDbl(CType(rlc.Nodes(0).Nodes(6), My_S_Parameter_Node).y_data_Node_MAG_Lin(0)), 0, 0.01)
 
         ' "show VecFit data" on the Z node: the synthesized network, R0 = 2 Ohm, L1 = 100 nH in series
-        z_orginal.EnsureVisible()
-        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tv, {New MouseEventArgs(MouseButtons.Right, 1, z_orginal.Bounds.X + 3, z_orginal.Bounds.Y + 3, 0)})
+        Rechts(z_orginal)
         Dim t As New Timer With {.Interval = 300}
         AddHandler t.Tick, Sub()
                                t.Stop()
@@ -67,6 +74,29 @@ Public Class OutsideProgramsTests
         Dim Wert = Function(name As String) Double.Parse(netz.First(Function(z) z.StartsWith(name & " ")).Split(" "c)(3), Globalization.CultureInfo.InvariantCulture)
         Assert.Equal(2.0, Wert("R0"), 2)
         Assert.Equal(0.0000001, Wert("L1"), 9)
+
+        ' "save RLC" on the RLC_calc node of each mode: LTspice .lib and .asy; the automatic mode first asks for its own .lib
+        Dim Speichern = Sub(n As TreeNode, lib_Datei As String)
+                            Rechts(n)
+                            Assert.True(c.SpeicherRLCToolStripMenuItem.Visible)
+                            File.Delete(lib_Datei)
+                            ModelleTests.Antworte(c.SaveFileDialog1, lib_Datei)
+                            Rufe(c, "SpeicherRLCToolStripMenuItem_Click")
+                            Dim name = Path.GetFileNameWithoutExtension(lib_Datei)
+                            Assert.Contains(".subckt " & name & " 1 2", File.ReadAllLines(lib_Datei))
+                            Assert.Contains("PIN -160 0 LEFT 8", File.ReadAllLines(Path.ChangeExtension(lib_Datei, ".asy")))
+                        End Sub
+        Speichern(rlc_calc, Path.Combine(Path.GetTempPath(), "rlc_hand.lib"))
+        Rechts(knoten)
+        Rufe(c, "RLCModelToolStripMenuItem_Click")
+        einstellung.RadioButton_calculate_automatic_finish_when_first_solution_found.Checked = True
+        Dim auto_lib = Path.Combine(Path.GetTempPath(), "rlc_auto.lib")
+        File.Delete(auto_lib)
+        ModelleTests.Antworte(c.SaveFileDialog1, auto_lib)
+        Rufe(c, "Start_RLC_VektorFit_Click")
+        einstellung.RadioButton_calculate_with_max_number_for_pole_from_user.Checked = True
+        Assert.Contains("SYMATTR ModelFile rlc_auto.lib", File.ReadAllLines(Path.ChangeExtension(auto_lib, ".asy")))
+        Speichern(c.TreeView_S_parameter.Nodes(c.TreeView_S_parameter.Nodes.Count - 1).Nodes(1), Path.Combine(Path.GetTempPath(), "rlc_auto_knoten.lib"))
     End Sub
 
     <Fact>
