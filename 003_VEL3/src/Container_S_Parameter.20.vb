@@ -245,6 +245,35 @@ Partial Public Class Container_S_Parameter
 
     End Sub
 
+    ''' <summary>
+    ''' Copies the magnitude chart with its legend, drawn at the size set in S_parameter_Melde_Fenster
+    ''' (ini\S_Parameter_all.ini): legend at the place chosen there ("user define") or centred below.
+    ''' </summary>
+    Private Sub CopyToClipboardToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CopyToClipboardToolStripMenuItem.Click
+        S_parameter_Melde_Fenster.Lade_ini_File_S_Parameter_settings()
+        PictureBox_S_Parameter_clipboard.Height = S_parameter_Melde_Fenster.S_Parameter_clipboard_size_y_TextBox.Text
+        PictureBox_S_Parameter_clipboard.Width = S_parameter_Melde_Fenster.S_Parameter_clipboard_size_x_TextBox.Text
+        Me.Cursor = Cursors.WaitCursor
+        alle_zeichnen_S_Parameter_Daten(PictureBox_S_Parameter_clipboard, False)
+        Dim Bild As Bitmap = PictureBox_S_Parameter_clipboard.Image
+        Dim legende_image As Bitmap = PictureBox_S_Parameter_Legende.Image
+        If S_parameter_Melde_Fenster.S_Parameter_clipboard_benutzer_RadioButton.Checked = True Then
+            ' The preview position is scaled from the preview panel to the output size.
+            Dim align_x As Integer = S_parameter_Melde_Fenster.S_Parameter_clipboard_dummy_PictureBox.Left * Bild.Width / S_parameter_Melde_Fenster.S_Parameter_clipboard_dummy_Panel.Width
+            Dim align_y As Integer = S_parameter_Melde_Fenster.S_Parameter_clipboard_dummy_PictureBox.Top * Bild.Height / S_parameter_Melde_Fenster.S_Parameter_clipboard_dummy_Panel.Height
+            Graphics.FromImage(Bild).DrawImage(legende_image, align_x, align_y, legende_image.Width, legende_image.Height)
+        Else
+            Bild = New Bitmap(PictureBox_S_Parameter_clipboard.Width, PictureBox_S_Parameter_clipboard.Height + legende_image.Height)
+            Dim g As Graphics = Graphics.FromImage(Bild)
+            g.Clear(Color.White)
+            g.DrawImage(PictureBox_S_Parameter_clipboard.Image, 0, 0)
+            g.DrawImage(legende_image, CInt((Bild.Width - legende_image.Width) / 2), PictureBox_S_Parameter_clipboard.Height)
+        End If
+        Clipboard.Clear()
+        Clipboard.SetImage(Bild)
+        Me.Cursor = Cursors.Default
+    End Sub
+
     Private Sub ToolStripButton6_Click(sender As Object, e As EventArgs) Handles Anzeige_MAG_LOG_PHASE_ToolStripButton.Click
         Anzeige_MAG_LOG_PHASE_ToolStripButton.BackColor = Color.Gainsboro
         Anzeige_MAG_LIN_PHASE_ToolStripButton.BackColor = Color.White

@@ -442,4 +442,20 @@ Public Class SParameterTests
         Assert.Equal({"-0.01", "0.3"}, {c.TextBox_Mag_Min_S_Parameter.Text, c.TextBox_Mag_Max_S_Parameter.Text})
     End Sub
 
+    ' Plot in die Zwischenablage, in der Größe aus den Einstellungen (S_parameter_Melde_Fenster, ini\S_Parameter_all.ini)
+    <Fact>
+    Public Sub Kopie_in_die_Zwischenablage()
+        Dim c = Fenster()
+        Klick(c, Lade(c, "clip.s2p", "# MHz S DB R 50" & vbLf & "1 -20 30 -6 -90 -40 180 -10 45" & vbLf & "2 -21 31 -7 -91 -41 170 -11 46" & vbLf))
+        c.ToolStripButton4.PerformClick()
+        Dim m = VEL3.My.MyProject.Forms.S_parameter_Melde_Fenster
+        m.S_Parameter_clipboard_size_x_TextBox.Text = "400"
+        m.S_Parameter_clipboard_size_y_TextBox.Text = "300"
+        m.Button3.PerformClick()    ' schließen speichert die Einstellungen
+        Clipboard.SetText("leer")
+        c.CopyToClipboardToolStripMenuItem.PerformClick()
+        Assert.True(Clipboard.ContainsImage())
+        Assert.Equal(New Size(400, 300), c.PictureBox_S_Parameter_clipboard.Image.Size)
+    End Sub
+
 End Class
