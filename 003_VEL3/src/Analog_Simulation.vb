@@ -1,6 +1,3 @@
-Option Strict Off
-Option Explicit On
-
 ''' <summary>
 ''' LTspice im Batch-Betrieb starten und die ASCII raw Dateien der AC Analyse lesen.
 ''' </summary>

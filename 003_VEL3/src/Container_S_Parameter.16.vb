@@ -265,9 +265,9 @@ Partial Public Class Container_S_Parameter
                         If b_Complex_y.Imaginary / omega < 0 Then
                             ags_pegel(frequenz, x_zaehler, 1) = 1 / (Math.Abs(b_Complex_y.Imaginary) * omega)
                         Else
-                            ags_pegel(frequenz, x_zaehler, 1) = 10 ^ -21 ' C
+                            ags_pegel(frequenz, x_zaehler, 1) = 10 ^ -21
                         End If
-                        ' Columns 0, 2 and 3 all hold |Re(Y)|, and column 4 copies column 1.
+                        ' Columns 2 and 3 hold |Re(Y)|, and column 4 copies column 1.
                         ags_pegel(frequenz, x_zaehler, 2) = Math.Abs(b_Complex_y.Real) ' RL parallel-> Rv
                         ags_pegel(frequenz, x_zaehler, 3) = Math.Abs(b_Complex_y.Real) ' RL seriell -> Rs
                         ags_pegel(frequenz, x_zaehler, 4) = ags_pegel(frequenz, x_zaehler, 1) ' ser- parallel
@@ -292,7 +292,7 @@ Partial Public Class Container_S_Parameter
                 ' the frequency index. Infinite or very large Double values that fail conversion
                 ' to Decimal end up here.
                 For x_zaehler = 0 To UBound(y_pegel, 2)
-                    ags_pegel(frequenz, x_zaehler, 0) = ags_pegel(frequenz - 1, x_zaehler, 0)  ' Y_RE
+                    ags_pegel(frequenz, x_zaehler, 0) = ags_pegel(frequenz - 1, x_zaehler, 0)  ' Rp
                     ags_pegel(frequenz, x_zaehler, 1) = ags_pegel(frequenz - 1, x_zaehler, 1) ' Y_IM
                     ags_pegel(frequenz, x_zaehler, 2) = ags_pegel(frequenz - 1, x_zaehler, 2) ' RL_include_RP
                     ags_pegel(frequenz, x_zaehler, 3) = ags_pegel(frequenz - 1, x_zaehler, 3) ' RL_seriell
@@ -602,7 +602,7 @@ Partial Public Class Container_S_Parameter
 
                 ' On any exception the whole row is copied from the previous frequency point.
                 For x_zaehler = 0 To UBound(y_pegel, 2)
-                    ags_pegel(frequenz, x_zaehler, 0) = ags_pegel(frequenz - 1, x_zaehler, 0)  ' Y_RE
+                    ags_pegel(frequenz, x_zaehler, 0) = ags_pegel(frequenz - 1, x_zaehler, 0)  ' Rp
                     ags_pegel(frequenz, x_zaehler, 1) = ags_pegel(frequenz - 1, x_zaehler, 1) ' Y_IM
                     ags_pegel(frequenz, x_zaehler, 2) = ags_pegel(frequenz - 1, x_zaehler, 2) ' RL_include_RP
                     ags_pegel(frequenz, x_zaehler, 3) = ags_pegel(frequenz - 1, x_zaehler, 3) ' RL_seriell
