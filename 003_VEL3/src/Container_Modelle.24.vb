@@ -182,6 +182,7 @@ Partial Public Class Container_Modelle
                             komplex_string2 = "no"
 
                             Lese_Daten_Mu_RE_Mu_IM_in_den_Tree(sLines, sName, komplex_string2, False, "", "", "")
+                            If komplex_string2 <> "no" Then MessageBox.Show(sName & " : " & komplex_string2, "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Next
 
                     End If

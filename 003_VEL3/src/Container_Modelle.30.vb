@@ -28,7 +28,6 @@ Partial Public Class Container_Modelle
         Hauptknoten_Modell_Parameter.Name = KnotenName_Mue_Strich_Mue_Strich_Strich
         Hauptknoten_Modell_Parameter.Tag = "Hauptknoten_Mue_Strich_Mue_Strich_Strich"
         Hauptknoten_Modell_Parameter.Modelle_Daten_Typ = "Inductor"
-        TreeView_Modelle_parameter.Nodes.Item(1).Nodes.Add(Hauptknoten_Modell_Parameter)
         Dim DirectorNode_1_Ebene As My_Modelle_Node = Nothing
         For Each DirectorNode_1_Ebene In TreeView_Modelle_parameter.Nodes
             TreeView_Modelle_Suche_alle_Selektierten_Knoten_und_Loesche_Selektierung(DirectorNode_1_Ebene)
@@ -289,8 +288,10 @@ Partial Public Class Container_Modelle
         DatenNode_Mue_RE_Im.Modelle_data_Node_Strich_Art = Linien_Art_S_Parameter(Data_node_Anzahl)
         DatenNode_Mue_RE_Im.SelectedImageIndex = 0
         DatenNode_Mue_RE_Im.ImageIndex = 0
-        ' Add appends at the end, so the newest main node is the last child of the second root
-        ' node.
+        ' The main node joins the tree only here, after every line was read, so a file with a bad
+        ' line leaves no node behind. Add appends at the end, so the newest main node is the last
+        ' child of the second root node.
+        TreeView_Modelle_parameter.Nodes.Item(1).Nodes.Add(Hauptknoten_Modell_Parameter)
         Dim hauptknoten_Nr As Integer = TreeView_Modelle_parameter.Nodes(1).Nodes.Count - 1
         TreeView_Modelle_parameter.Nodes(1).Nodes(hauptknoten_Nr).Nodes.Add(DatenNode_Mue_RE_Im)
         TreeView_Modelle_parameter.Nodes(1).Nodes(hauptknoten_Nr).ExpandAll()
@@ -315,6 +316,7 @@ Partial Public Class Container_Modelle
         Dim Knoten_Name As String = System.IO.Path.GetFileNameWithoutExtension(spath)
         Dim Error_String As String = "no"
         Call Lese_Daten_Mu_RE_Mu_IM_in_den_Tree(Datei, Knoten_Name, Error_String, False)
+        If Error_String <> "no" Then MessageBox.Show(Knoten_Name & " : " & Error_String, "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
     Private Sub create_Spice_Modell_Button_Click(ByVal sender As Object, ByVal e As EventArgs) Handles create_Spice_Modell_Button.Click
         ' Preview nodes are recognised by "PreView_FrequencyPoints" anywhere in their Tag, and

@@ -20,9 +20,8 @@ Partial Public Class Container_Modelle
         Modelle_Kondensator_Panel.Visible = True
         Modelle_Kondensator_Panel.BringToFront()
         Kondensator_Modelle_ContextMenuStrip1.Visible = False
-        ' Only items 0 to 6 are reset here. Items 7 and 8 are set only in the level 1 and level 2
-        ' branches, so for a root node they keep what those branches last set. The level 1 and 2
-        ' branches need at least nine menu items.
+        ' All nine items are reset here, so each branch below shows only what it sets. The level 1
+        ' and 2 branches need at least nine menu items.
         Kondensator_Modelle_ContextMenuStrip1.Items.Item(0).Visible = False
         Kondensator_Modelle_ContextMenuStrip1.Items.Item(1).Visible = False
         Kondensator_Modelle_ContextMenuStrip1.Items.Item(2).Visible = False
@@ -30,6 +29,8 @@ Partial Public Class Container_Modelle
         Kondensator_Modelle_ContextMenuStrip1.Items.Item(4).Visible = False
         Kondensator_Modelle_ContextMenuStrip1.Items.Item(5).Visible = False
         Kondensator_Modelle_ContextMenuStrip1.Items.Item(6).Visible = False
+        Kondensator_Modelle_ContextMenuStrip1.Items.Item(7).Visible = False
+        Kondensator_Modelle_ContextMenuStrip1.Items.Item(8).Visible = False
 
         ' Root node (no parent): a right click shows items 0 and 1 and redraws, and a left click
         ' only highlights and redraws. Both paths leave through Exit Sub, so the level checks

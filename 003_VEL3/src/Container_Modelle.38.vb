@@ -55,9 +55,10 @@ Partial Public Class Container_Modelle
         TreeView_Modelle_parameter.Nodes(1).Nodes.Add(Unterknoten)
         TreeView_Modelle_parameter.Nodes(1).Expand()
 
-        ' The model node is added to the tree before this call, so it is still added even if the
-        ' data turns out to be invalid.
+        ' The model node is added to the tree before this call and taken out again if no data node
+        ' comes of it; the format error is then in the message list.
         Call Berechne_Impedanz_aus_Z1P_und_bei_bedarf_einen_Daten_Knoten(Unterknoten, DatenArray_Z1P, Error_String)
+        If Unterknoten.Nodes.Count = 0 Then Unterknoten.Remove()
 
     End Sub
 

@@ -37,6 +37,7 @@ Partial Public Class Container_Modelle
             Dim Modelle_parameter_Text As String = System.IO.Path.GetFileNameWithoutExtension(Dateiname)
             Dim no_complex_data As String = "no"
             Lese_Daten_Mu_RE_Mu_IM_in_den_Tree(ll_lines, Modelle_parameter_Text, no_complex_data, True, DA, DI, H)
+            If no_complex_data <> "no" Then MessageBox.Show(Modelle_parameter_Text & " : " & no_complex_data, "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Next
     End Sub
 

@@ -313,7 +313,7 @@ Partial Public Class Container_Modelle
 
     Private Sub DeleteToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteToolStripMenuItem.Click
         ' This removes whichever node was last clicked in the tree.
-        TreeView_Modelle_parameter.Nodes.Remove(aktueller_Node_nach_Maus_click_auf_TreeView)
+        aktueller_Node_nach_Maus_click_auf_TreeView.Remove()
 
     End Sub
 

@@ -74,7 +74,7 @@ Public Class Material_Data
                     Material_Datenbank_Aufruf = ""
                     Material_Eigenschaften_selected = Nothing
 
-                    Me.Visible = False
+                    Me.Close()
                 Else
                     ' A non-numeric value falls back to an Er of 3500.
                     MessageBox.Show("selected material no Er !, set to defaulft : 3500", "info", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -83,7 +83,7 @@ Public Class Material_Data
                     Material_Datenbank_Aufruf = ""
                     Material_Eigenschaften_selected = Nothing
 
-                    Me.Visible = False
+                    Me.Close()
 
                 End If
 
@@ -93,7 +93,7 @@ Public Class Material_Data
                 Material_Datenbank_Aufruf = ""
                 Material_Eigenschaften_selected = Nothing
 
-                Me.Visible = False
+                Me.Close()
             End If
 
         End If
@@ -116,7 +116,7 @@ Public Class Material_Data
 
                     Material_Filter_TextBox1.Clear()
 
-                    Me.Visible = False
+                    Me.Close()
                     Container_Modelle.Lese_Complex_mue_Datei(Selected_Material_File)
 
                 End If
@@ -128,7 +128,7 @@ Public Class Material_Data
                 Material_Datenbank_Aufruf = ""
                 Material_Eigenschaften_selected = Nothing
 
-                Me.Visible = False
+                Me.Close()
 
             End If
 
@@ -248,7 +248,7 @@ Public Class Material_Data
     Private Sub Material_Selected_cancel_Button1_Click(sender As Object, e As EventArgs) Handles Material_Selected_cancel_Button1.Click
 
         Material_Eigenschaften_selected = Nothing
-        Me.Visible = False
+        Me.Close()
     End Sub
 
     Private Sub Material_Filter_TextBox1_KeyUp(sender As Object, e As KeyEventArgs) Handles Material_Filter_TextBox1.KeyUp

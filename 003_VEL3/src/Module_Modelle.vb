@@ -160,15 +160,15 @@ Module Module_Modelle
 
                     For Each nodeChild In Container_Modelle.TreeView_Modelle_parameter.Nodes.Item(ii_Counter).Nodes.Item(iii_Counter).Nodes
 
-                        Linien_Farben_S_Parameter(i_Counter) = nodeChild.Modelle_data_Node_Strich_Farbe
+                        Linien_Farben_Modelle(i_Counter) = nodeChild.Modelle_data_Node_Strich_Farbe
 
                         If nodeChild.Modelle_data_Node_Strich_Dicke = 0 Then
-                            Linien_Dicke_S_Parameter(i_Counter) = 1
+                            Linien_Dicke_Modelle(i_Counter) = 1
                         Else
-                            Linien_Dicke_S_Parameter(i_Counter) = nodeChild.Modelle_data_Node_Strich_Dicke
+                            Linien_Dicke_Modelle(i_Counter) = nodeChild.Modelle_data_Node_Strich_Dicke
                         End If
 
-                        Linien_Art_S_Parameter(i_Counter) = nodeChild.Modelle_data_Node_Strich_Art
+                        Linien_Art_Modelle(i_Counter) = nodeChild.Modelle_data_Node_Strich_Art
                         i_Counter = i_Counter + 1
 
 
@@ -194,8 +194,8 @@ Module Module_Modelle
 
         ' Writes every slot of the arrays, not only those filled above. Each line is "colour width
         ' style", the layout Lade_ini_File_Modelle splits on spaces.
-        For i_Counter = 0 To UBound(Linien_Farben_S_Parameter)
-            sw1.WriteLine(Linien_Farben_S_Parameter(i_Counter) & " " & Linien_Dicke_S_Parameter(i_Counter) & " " & Linien_Art_S_Parameter(i_Counter))
+        For i_Counter = 0 To UBound(Linien_Farben_Modelle)
+            sw1.WriteLine(Linien_Farben_Modelle(i_Counter) & " " & Linien_Dicke_Modelle(i_Counter) & " " & Linien_Art_Modelle(i_Counter))
         Next
 
         sw1.Close()

@@ -52,6 +52,38 @@ Public Class ModelleTests
         If c.ermittle_Hauptknoten(n) = "Capacitor" Then c.Kondensator_Menue_Aufbauen(n, MouseButtons.Left, 0, 0) Else c.induktor_Menue_Aufbauen(n, MouseButtons.Left, 0, 0)
     End Sub
 
+    ' a click on a tree node with Funktion_Modelle1..8 set as a valid licence sets them, cleared again after
+    ' (the other tests answer the "no license" message)
+    Private Shared Sub Klick_mit_Lizenz(c As Container_Modelle, n As My_Modelle_Node, Optional taste As MouseButtons = MouseButtons.Left)
+        Dim Lizenz = Sub(an As Boolean)
+                         For i = 1 To 8
+                             GetType(Lizenz_Variablen_Module).GetField("Funktion_Modelle" & i).SetValue(Nothing, an)
+                         Next
+                     End Sub
+        Lizenz(True)
+        Try
+            c.Navigation_durch_den_Modell_Tree(n, taste, 0, 0)
+        Finally
+            Lizenz(False)
+        End Try
+    End Sub
+
+    ' runs a job and gives back the text of the message box it shows, closed as the user would ("" if none)
+    Private Shared Function Meldung(job As Action) As String
+        Dim text = ""
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                               If box Is Nothing Then Return
+                               text = CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)).Trim()
+                               box.Close()
+                           End Sub
+        t.Start()
+        job()
+        t.Stop()
+        Return text
+    End Function
+
     Private Shared Function Kondensator_Import(c As Container_Modelle, name As String, daten As String) As My_Modelle_Node
         Dim datei = Path.Combine(Tmp, name & ".txt")
         File.WriteAllText(datei, daten)
@@ -91,6 +123,24 @@ Public Class ModelleTests
         c.open_Daten_clipboard_Kondensator_Modell()
         Assert.Equal(vorher, c.TreeView_Modelle_parameter.Nodes(0).Nodes.Count)
         Assert.Equal("data from clipboard not valid", c.Nachrichten_ListView_Modelle.Items(c.Nachrichten_ListView_Modelle.Items.Count - 1).SubItems(1).Text)
+    End Sub
+
+    <Fact>
+    Public Sub Kondensator_Kontextmenue_und_Loeschen()
+        Dim c = Modelle()
+        Dim wurzel As My_Modelle_Node = c.TreeView_Modelle_parameter.Nodes(0)
+        Dim n = Kondensator_Import(c, "C_weg", "0 1e-6" & vbLf & "10 8.5e-7" & vbLf & "20 6e-7" & vbLf).Parent
+        Dim menue = c.Kondensator_Modelle_ContextMenuStrip1
+        ' after a capacitor's menu ("delete data"), the root offers only paste and open
+        Klick_mit_Lizenz(c, n, MouseButtons.Right)
+        Klick_mit_Lizenz(c, wurzel, MouseButtons.Right)
+        Assert.Equal({0, 1}, Enumerable.Range(0, menue.Items.Count).Where(Function(i) menue.Items(i).Available))
+        Dim vorher = wurzel.Nodes.Count
+        Klick_mit_Lizenz(c, n, MouseButtons.Right)
+        menue.Items(8).PerformClick()
+        menue.Close()
+        Assert.Equal(vorher - 1, wurzel.Nodes.Count)
+        Assert.Null(n.Parent)
     End Sub
 
     <Fact>
@@ -172,6 +222,21 @@ Public Class ModelleTests
     End Function
 
     <Fact>
+    Public Sub Induktor_Datei_mit_falscher_Zeile_und_z1p_ohne_Optionszeile()
+        Dim c = Modelle()
+        Dim vorher = c.TreeView_Modelle_parameter.Nodes(1).Nodes.Count
+        Dim datei = Path.Combine(Tmp, "Schlecht.txt")
+        File.WriteAllText(datei, "# MHz DA=25 DI=15 H=10" & vbLf & "1 2000 10" & vbLf & "2 1900 x" & vbLf)
+        Antworte(c.OpenFileDialog1, datei)
+        Assert.Equal("Schlecht : no number in line: 1 for imaginary value", Meldung(Sub() Rufe(c, "ToolStripButton_open_XY_Data_File_Induktivitaet_Click")))
+        Dim fehler = "no"
+        c.Lese_Daten_Z1P_in_den_Tree({"! no option line", "1e6 10 20", "2e6 11 21"}, "ohne", fehler)
+        Assert.Equal("error, to many control lines..", c.Nachrichten_ListView_Modelle.Items(c.Nachrichten_ListView_Modelle.Items.Count - 1).SubItems(1).Text)
+        ' neither file leaves a node
+        Assert.Equal(vorher, c.TreeView_Modelle_parameter.Nodes(1).Nodes.Count)
+    End Sub
+
+    <Fact>
     Public Sub Induktor_komplexes_Mue_Stadler_Olbrich_und_Kerngeometrie()
         Dim c = Modelle()
         Dim ring = Induktor_Import(c, "Ring")
@@ -217,6 +282,27 @@ Public Class ModelleTests
     End Sub
 
     <Fact>
+    Public Sub Materialwahl_fuer_Induktor_gibt_die_Fenster_wieder_frei()
+        Dim c = Modelle()
+        Dim vorher = c.TreeView_Modelle_parameter.Nodes(1).Nodes.Count
+        ' in the modal material dialog the user reads the list, filters for the ferrite and takes it with OK
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim md = VEL3.My.MyProject.Forms.Material_Data
+                               If Not md.Visible Then Return
+                               t.Stop()
+                               Rufe(md, "Material_Daten_lesen_Button3_Click")
+                               md.Material_Filter_TextBox1.Text = "ferr"
+                               Rufe(md, "Material_Filter_TextBox1_KeyUp", New KeyEventArgs(Keys.R))
+                               Rufe(md, "Material_Selected_ok_Button1_Click")
+                           End Sub
+        t.Start()
+        Rufe(c, "ToolStripButton_open_XY_Data_clipboard_Induktivitaet_Click")
+        Assert.Equal(vorher + 1, c.TreeView_Modelle_parameter.Nodes(1).Nodes.Count)
+        Assert.True(c.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub Induktor_z1p_speichern_lesen_und_RL_Spice_Modell()
         Dim c = Modelle()
         Dim ring = Induktor_Import(c, "Ring_z")
@@ -254,6 +340,23 @@ Public Class ModelleTests
         Rufe(c, "ToolStripButton3_Click")
         Assert.StartsWith("Version 4", File.ReadAllText(Path.Combine(Tmp, "Motor.asc")))
         Assert.Contains("SYMATTR", File.ReadAllText(Path.Combine(Tmp, "Motor.asy")))
+    End Sub
+
+    <Fact>
+    Public Sub Schliessen_schreibt_die_Linienarten_der_Modelle()
+        Dim c = Modelle()
+        Kondensator_Import(c, "C_Linie", "0 1e-6" & vbLf & "10 8.5e-7" & vbLf & "20 6e-7" & vbLf)
+        Dim erster = c.TreeView_Modelle_parameter.Nodes.Cast(Of TreeNode).SelectMany(Function(w) w.Nodes.Cast(Of TreeNode)).SelectMany(Function(k) k.Nodes.Cast(Of My_Modelle_Node)).First()
+        Dim alt = {Linien_Dicke_S_Parameter(0), Linien_Art_S_Parameter(0)}
+        Linien_Dicke_S_Parameter(0) = 7 : Linien_Art_S_Parameter(0) = 3
+        Try
+            c.Close()
+            Assert.Equal({7, 3}, {Linien_Dicke_S_Parameter(0), Linien_Art_S_Parameter(0)})
+            Assert.Equal(erster.Modelle_data_Node_Strich_Farbe & " " & Math.Max(1, erster.Modelle_data_Node_Strich_Dicke) & " " & erster.Modelle_data_Node_Strich_Art,
+                         File.ReadLines(Path.Combine(Application.StartupPath, "ini", "Modelle_Color.ini")).First())
+        Finally
+            Linien_Dicke_S_Parameter(0) = alt(0) : Linien_Art_S_Parameter(0) = alt(1)
+        End Try
     End Sub
 
     <Fact>
