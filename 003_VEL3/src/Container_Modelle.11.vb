@@ -243,6 +243,14 @@ Partial Public Class Container_Modelle
         Pin_Info_C_Typ_TXB.Text = daten(1)
         Pin_Info_C_Max_TXB.Text = daten(3)
 
+        ' A pin line with its own R_pin, L_pin and C_pin (an "NA" there holds the package typ
+        ' value since reading) gives this pin those values in place of the package ones.
+        If ub = 5 Then
+            Pin_Info_R_Min_TXB.Text = Modelle_IBIS_Pin_Daten(3) : Pin_Info_R_Typ_TXB.Text = Pin_Info_R_Min_TXB.Text : Pin_Info_R_Max_TXB.Text = Pin_Info_R_Min_TXB.Text
+            Pin_Info_L_Min_TXB.Text = Modelle_IBIS_Pin_Daten(4).Replace("H", "") : Pin_Info_L_Typ_TXB.Text = Pin_Info_L_Min_TXB.Text : Pin_Info_L_Max_TXB.Text = Pin_Info_L_Min_TXB.Text
+            Pin_Info_C_Min_TXB.Text = Modelle_IBIS_Pin_Daten(5).Replace("F", "") : Pin_Info_C_Typ_TXB.Text = Pin_Info_C_Min_TXB.Text : Pin_Info_C_Max_TXB.Text = Pin_Info_C_Min_TXB.Text
+        End If
+
 
         Dim gewählter_Node As My_Modelle_Node
 
@@ -310,8 +318,9 @@ Partial Public Class Container_Modelle
             Model_Info_C_Typ_TXB.Text = daten_(1)
             Model_Info_C_Max_TXB.Text = daten_(3)
 
+            ' "[Voltage Range] 3.3 3.0 3.6" splits into two keyword tokens, then typ, min and max.
             For Each s As Object In gewählter_Node.Modelle_Orginal_Daten
-                If InStr(s, "C_comp") = 1 Then
+                If InStr(s, "[Voltage Range]") = 1 Then
                     Model = s
                     Exit For
                 End If
@@ -319,9 +328,9 @@ Partial Public Class Container_Modelle
 
             Dim daten__ As String() = Model.ToString.Split(t, StringSplitOptions.RemoveEmptyEntries)
 
-            Model_Info_V_Min_TXB.Text = daten__(2)
-            Model_Info_V_Typ_TXB.Text = daten__(1)
-            Model_Info_V_Max_TXB.Text = daten__(3)
+            Model_Info_V_Min_TXB.Text = daten__(3)
+            Model_Info_V_Typ_TXB.Text = daten__(2)
+            Model_Info_V_Max_TXB.Text = daten__(4)
 
             TextBox_focus.Focus()
             ' Setting ActiveControl as well as calling Focus moves keyboard focus off the combo
@@ -356,16 +365,16 @@ Partial Public Class Container_Modelle
                     Model_Info_C_Max_TXB.Text = daten_(3)
 
                     For Each s As Object In Node.Modelle_Orginal_Daten
-                        If InStr(s, "C_comp") = 1 Then
+                        If InStr(s, "[Voltage Range]") = 1 Then
                             Model = s
                             Exit For
                         End If
                     Next
 
                     Dim daten__ As String() = Model.ToString.Split(t, StringSplitOptions.RemoveEmptyEntries)
-                    Model_Info_V_Min_TXB.Text = daten__(2)
-                    Model_Info_V_Typ_TXB.Text = daten__(1)
-                    Model_Info_V_Max_TXB.Text = daten__(3)
+                    Model_Info_V_Min_TXB.Text = daten__(3)
+                    Model_Info_V_Typ_TXB.Text = daten__(2)
+                    Model_Info_V_Max_TXB.Text = daten__(4)
 
                     Exit For
                 End If

@@ -536,6 +536,9 @@ Partial Public Class Container_Modelle
                         End If
                     Next
                 End If
+                ' The open view of a model with waveforms is drawn again now that all its values are
+                ' read.
+                If ComboBox_Rising.Items.Count > 0 Then Zeichne_IBIS_Kurven_Selected_Index()
             End If
         End If
 

@@ -299,7 +299,9 @@ Partial Public Class Container_Modelle
                 Case 7
                     PictureBox_Mixed.Width = TabPage_Mixed_Waveform.Width - 10
                     PictureBox_Mixed.Height = TabPage_Mixed_Waveform.Height - 40
-                    show_mixed_signal()
+                    ' "---" marks a model Zeige_IBIS_Kurven is still reading; it draws this view
+                    ' itself once C_comp and both waveforms are read.
+                    If Model_Info_C_comp_Typ_TXB.Text <> "---" Then show_mixed_signal()
             End Select
     End Sub
 

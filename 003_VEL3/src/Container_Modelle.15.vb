@@ -32,7 +32,8 @@ Partial Public Class Container_Modelle
         Next Zeile_Index
 
         For Zeile_Index = 0 To UBound(COMPONENT_DESCRIPTION, 1) - 1 ' last line is allway [End]; don´t need it anymore
-            sw.WriteLine(COMPONENT_DESCRIPTION(Zeile_Index, 1))
+            ' Row 2 is the [Pin] line, which heads the pin lines below.
+            If Zeile_Index <> 2 Then sw.WriteLine(COMPONENT_DESCRIPTION(Zeile_Index, 1))
         Next
         'Component Description is fix: [pin] model setting
 
@@ -192,7 +193,44 @@ Partial Public Class Container_Modelle
 
     End Sub
 
+    ''' <summary>
+    ''' Saves the simple Spice model as the other IBIS models are saved (.lib, and in LTspice mode a
+    ''' .asy symbol): the driver is an ideal source that switches out between PWR_GND and PWR_Plus
+    ''' with the ramp's edge times at the switching frequency, loaded by C_comp and joined to
+    ''' Pin_out by the package R, L and C. Nothing happens if the save dialog is cancelled.
+    ''' </summary>
     Public Sub save_IBIS_2_Spiceeinfach(RPkg, LPkg, CPkg)
+        SaveFileDialog1.Filter = "lib spice files (*.lib)|*.lib"
+        SaveFileDialog1.FileName = ""
+        SaveFileDialog1.RestoreDirectory = True
+        If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+
+        Dim Modell_Name As String = nur_FileName_ohne_Extension(SaveFileDialog1.FileName)
+        ' A zero or non-numeric package value becomes a negligible element, as in the other models.
+        Dim Wert = Function(v As String, klein As String) If(v <> "0" AndAlso IsNumeric(wandle_text_mit_n_p_f_in_ENG(v)), CStr(wandle_text_mit_n_p_f_in_ENG(v)), klein)
+        Dim rise_time As Double = wandle_text_mit_n_p_f_in_ENG(Model_Info_dV_dt_rise_Typ_TXB_100.Text.Split("/")(1))
+        Dim fall_time As Double = wandle_text_mit_n_p_f_in_ENG(Model_Info_dV_dt_fall_Typ_TXB_100.Text.Split("/")(1))
+        Dim f As Double = wandle_text_mit_n_p_f_in_ENG(TextBox_IBIS_Modell_Schaltfrequenz.Text)
+
+        Model_IBIS2Spice_TextBox.Clear()
+        Model_IBIS2Spice_TextBox.AppendText(".SUBCKT " & Modell_Name & " PWR_Plus PWR_GND Pin_out" & vbCrLf)
+        Model_IBIS2Spice_TextBox.AppendText("*Package" & vbCrLf)
+        Model_IBIS2Spice_TextBox.AppendText("R_pkg N001 Pin_out " & Wert(RPkg, "1e-12") & vbCrLf)
+        Model_IBIS2Spice_TextBox.AppendText("L_pkg N001 out " & Wert(LPkg, "1e-21") & " Rser=1e-9" & vbCrLf)
+        Model_IBIS2Spice_TextBox.AppendText("C_pkg Pin_out PWR_GND " & Wert(CPkg, "1e-21") & vbCrLf)
+        Model_IBIS2Spice_TextBox.AppendText("*C_comp" & vbCrLf)
+        Model_IBIS2Spice_TextBox.AppendText("C_comp out PWR_GND " & Wert(Model_Info_C_comp_Typ_TXB.Text, "1e-21") & vbCrLf)
+        ' V(out, PWR_GND) = V(PWR_Plus, PWR_GND) * V(in_H): POLY(2) with coefficients 0 0 0 0 1 is
+        ' the product, and in_H pulses between 0 and 1 as V_pu of the pull-up/down model.
+        Model_IBIS2Spice_TextBox.AppendText("*U Driver" & vbCrLf)
+        Model_IBIS2Spice_TextBox.AppendText("V_drv in_H 0 PULSE(0 1 0 " & rise_time.ToString & " " & fall_time.ToString & " " & (0.5 / f - fall_time).ToString & " " & (1 / f).ToString & ")" & vbCrLf)
+        Model_IBIS2Spice_TextBox.AppendText("E_drv out PWR_GND POLY(2) (PWR_Plus,PWR_GND) (in_H,0) 0 0 0 0 1" & vbCrLf)
+        Model_IBIS2Spice_TextBox.AppendText(".ENDS")
+        speicher_TxTBox_in_Datei(SaveFileDialog1.FileName, Model_IBIS2Spice_TextBox)
+        Modelle__TextBox_Status.AppendText("save model *.lib" & vbCrLf)
+
+        If Not IBIS_Modell_PSpiceformatCheckBox1.Checked Then speicher_IBIS_2_Spice_Symbol(Replace(SaveFileDialog1.FileName, ".lib", ".asy"))
+        Model_IBIS2Spice_TextBox.Clear()
     End Sub
 
     Public Sub erzeuge_Pulsquelle_down(path_for_Lib As String, Show_or_Model As String)

@@ -166,7 +166,8 @@ Partial Public Class Container_Modelle
 
 
     ''' <summary>
-    ''' CComp_up, CComp_down and RSource stay "--", so they are drawn as "NA".
+    ''' CComp_up, CComp_down and RSource stay "--", so they are drawn as "NA". It then saves, after
+    ''' a question when frage_Nach_Speichern is set.
     ''' </summary>
     Sub create_Spice_simple(ByVal frage_Nach_Speichern As Boolean)
 
@@ -188,6 +189,8 @@ Partial Public Class Container_Modelle
         CPkg = Pin_Info_C_Typ_TXB.Text
 
         IBIS_2_Spice_Zeichne_RLC_in_pBox(RPkg, LPkg, CPkg, CComp, CComp_up, CComp_down, RSource, True)
+
+        If Not frage_Nach_Speichern OrElse MessageBox.Show("save spice model", "?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then save_IBIS_2_Spiceeinfach(RPkg, LPkg, CPkg)
 
     End Sub
 

@@ -308,36 +308,42 @@ Partial Public Class Container_Modelle
             speicher_TxTBox_in_Datei(var_Datei_mit_Pfad, Model_IBIS2Spice_TextBox)
             Modelle__TextBox_Status.AppendText("save model *.lib" + vbNewLine)
 
-            Model_IBIS2Spice_TextBox.Clear()
-            If Not spice_mode Then
-                Model_IBIS2Spice_TextBox.AppendText("Version 4" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("SymbolType BLOCK" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("RECTANGLE Normal -161 -32 160 112" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("WINDOW 3 3 -50 Center 2" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("SYMATTR Prefix X" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("SYMATTR Value " + nur_FileName_ohne_Extension(var_Datei_mit_Pfad_asy) + vbNewLine)
-                ' Only the bare file name goes into ModelFile, not the path.
-                Model_IBIS2Spice_TextBox.AppendText("SYMATTR ModelFile " + nur_FileName_ohne_Extension(var_Datei_mit_Pfad_asy) + ".lib" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("LINE Normal 6 -20 0 -20" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("LINE Normal 6 -20 6 -14" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("LINE Normal 6 -14 10 -24" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("LINE Normal 10 -24 20 -24" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("PIN -160 0 LEFT 8" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("PINATTR PinName PWR_Plus" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("PINATTR SpiceOrder 1" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("PIN -160 80 LEFT 8" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("PINATTR PinName PWR_GND" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("PINATTR SpiceOrder 2" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("PIN 160 32 RIGHT 8" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("PINATTR PinName Pin_out" + vbNewLine)
-                Model_IBIS2Spice_TextBox.AppendText("PINATTR SpiceOrder 3" + vbNewLine)
-
-                speicher_TxTBox_in_Datei(var_Datei_mit_Pfad_asy, Model_IBIS2Spice_TextBox)
-                Modelle__TextBox_Status.AppendText("save symbol *.asy" + vbNewLine)
-            End If
+            If Not spice_mode Then speicher_IBIS_2_Spice_Symbol(var_Datei_mit_Pfad_asy)
             ' The buffer box is left empty after both files are written.
             Model_IBIS2Spice_TextBox.Clear()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes the LTspice symbol of an IBIS Spice model (ports PWR_Plus, PWR_GND, Pin_out, named
+    ''' after the file) to the .asy path given, with Model_IBIS2Spice_TextBox as the buffer.
+    ''' </summary>
+    Sub speicher_IBIS_2_Spice_Symbol(ByVal var_Datei_mit_Pfad_asy As String)
+        Model_IBIS2Spice_TextBox.Clear()
+        Model_IBIS2Spice_TextBox.AppendText("Version 4" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("SymbolType BLOCK" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("RECTANGLE Normal -161 -32 160 112" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("WINDOW 3 3 -50 Center 2" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("SYMATTR Prefix X" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("SYMATTR Value " + nur_FileName_ohne_Extension(var_Datei_mit_Pfad_asy) + vbNewLine)
+        ' Only the bare file name goes into ModelFile, not the path.
+        Model_IBIS2Spice_TextBox.AppendText("SYMATTR ModelFile " + nur_FileName_ohne_Extension(var_Datei_mit_Pfad_asy) + ".lib" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("LINE Normal 6 -20 0 -20" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("LINE Normal 6 -20 6 -14" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("LINE Normal 6 -14 10 -24" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("LINE Normal 10 -24 20 -24" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("PIN -160 0 LEFT 8" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("PINATTR PinName PWR_Plus" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("PINATTR SpiceOrder 1" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("PIN -160 80 LEFT 8" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("PINATTR PinName PWR_GND" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("PINATTR SpiceOrder 2" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("PIN 160 32 RIGHT 8" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("PINATTR PinName Pin_out" + vbNewLine)
+        Model_IBIS2Spice_TextBox.AppendText("PINATTR SpiceOrder 3" + vbNewLine)
+
+        speicher_TxTBox_in_Datei(var_Datei_mit_Pfad_asy, Model_IBIS2Spice_TextBox)
+        Modelle__TextBox_Status.AppendText("save symbol *.asy" + vbNewLine)
     End Sub
 
     ''' <summary>

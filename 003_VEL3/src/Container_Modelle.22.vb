@@ -92,7 +92,7 @@ Partial Public Class Container_Modelle
         '########################################
         'File INFO lesen
 
-        ReDim FILE_HEADER_INFORMATION(8, 1)
+        ReDim FILE_HEADER_INFORMATION(9, 1)
         FILE_HEADER_INFORMATION(0, 0) = "[IBIS Ver]"
         FILE_HEADER_INFORMATION(1, 0) = "[Comment Char]"
         FILE_HEADER_INFORMATION(2, 0) = "[File Name]"
@@ -102,6 +102,7 @@ Partial Public Class Container_Modelle
         FILE_HEADER_INFORMATION(6, 0) = "[Notes]"
         FILE_HEADER_INFORMATION(7, 0) = "[Disclaimer]"
         FILE_HEADER_INFORMATION(8, 0) = "[Copyright]"
+        FILE_HEADER_INFORMATION(9, 0) = "[Component]"
 
         Label_IBIS_Modelle_Status.Text = "read : HEADER INFORMATION"
         Label_IBIS_Modelle_Status.Refresh()
@@ -114,7 +115,7 @@ Partial Public Class Container_Modelle
             ProgressBar_IBIS_Modelle_Status.Value = index_1
             For index_2 = 0 To UBound(File_Zeilen)
                 ProgressBar_IBIS_Modelle_Status.Value = index_2
-                If Regex.IsMatch(File_Zeilen(index_2), "\s?" + FILE_HEADER_INFORMATION(index_1, 0) + "\s?=", RegexOptions.IgnoreCase) Then
+                If Regex.IsMatch(File_Zeilen(index_2), "\s?" + Regex.Escape(FILE_HEADER_INFORMATION(index_1, 0)), RegexOptions.IgnoreCase) Then
                     FILE_HEADER_INFORMATION(index_1, 1) = File_Zeilen(index_2)
                     Exit For
                 End If
@@ -181,8 +182,8 @@ Partial Public Class Container_Modelle
                     End If
                     zeilen_pin_description = zeilen_pin_description + 1
                     ' Lines containing "|" anywhere count as comments and are skipped, so a pin
-                    ' line with a trailing comment is dropped as well.
-                    If InStr(File_Zeilen(index2 + zeilen_pin_description), "|") = 0 Then
+                    ' line with a trailing comment is dropped as well. Blank lines are skipped too.
+                    If InStr(File_Zeilen(index2 + zeilen_pin_description), "|") = 0 And File_Zeilen(index2 + zeilen_pin_description).Trim() <> "" Then
                         If InStr(File_Zeilen(index2 + zeilen_pin_description), "[") = 1 Then
                             ende_pin_suche = True
                             Exit Do
@@ -200,7 +201,7 @@ Partial Public Class Container_Modelle
             ReDim Preserve PIN_DESCRIPTION(UBound(PIN_DESCRIPTION) - 1)
         End If
 
-        If PIN_DESCRIPTION.Length <= 0 Then
+        If IsNothing(PIN_DESCRIPTION(0)) Then
             Dim icon_style = MessageBoxIcon.Error
             MessageBox.Show("Es wurden keine Pin's gefunden", "Error", MessageBoxButtons.OK, icon_style)
             TreeView_Modelle_parameter.Nodes(7).Expand()
@@ -268,11 +269,13 @@ Partial Public Class Container_Modelle
                 Do
                     ' At the end of the file the block closes without a terminator line.
                     If index2 + zeilen_pin_description + 1 > UBound(File_Zeilen) Then Exit Do
+                    ' The next [Model] or [End] line closes the block and is not part of it.
+                    If Regex.IsMatch(File_Zeilen(index2 + zeilen_pin_description + 1), "^\[(Model|End)\]", RegexOptions.IgnoreCase) Then Exit Do
                     zeilen_pin_description = zeilen_pin_description + 1
                     Model_Typ_Kontainer(UBound(Model_Typ_Kontainer)) = File_Zeilen(index2 + zeilen_pin_description)
                     ReDim Preserve Model_Typ_Kontainer(UBound(Model_Typ_Kontainer) + 1)
 
-                Loop While (InStr(File_Zeilen(index2 + zeilen_pin_description), "[Model]") = 0 And InStr(File_Zeilen(index2 + zeilen_pin_description), "[END]") = 0)
+                Loop
 
                 Dim neues_Model_Knoten As New My_Modelle_Node
                 neues_Model_Knoten.Text = model_Name
@@ -285,7 +288,7 @@ Partial Public Class Container_Modelle
                 neues_Model_Knoten.ImageIndex = 0
                 neues_Model_Knoten.Modelle_Info_Ebene = 3
                 TreeView_Modelle_parameter.Nodes(7).Nodes(Aktuell_index).Nodes(2).Nodes.Add(neues_Model_Knoten)
-                index2 = index2 + (zeilen_pin_description - 1)
+                index2 = index2 + zeilen_pin_description
 
                 TreeView_Modelle_parameter.Nodes(7).ExpandAll()
                 Label_IBIS_Modelle_Status.Text = "read : " & model_Name & "end"

@@ -407,6 +407,38 @@ Public Class ModelleTests
         Dim text = File.ReadAllText(kopie)
         Assert.Contains("[Model] buf", text)
         Assert.Contains("3.3 0.1 0.1 0.1", text)
+        ' the header and [Component] as read, [Pin], [Model] and [End] once each; the copy reads back the same
+        Dim zeilen = File.ReadAllLines(kopie)
+        Assert.Equal({"[IBIS Ver] 3.2", "[File Name] t.ibs", "[Component] TEST", "[Manufacturer] none", "[Package]", "R_pkg 0.1 0.05 0.2"}, zeilen.Where(Function(z) z <> "").Take(6))
+        Assert.Equal({1, 1, 1}, {"[Pin]", "[Model]", "[End]"}.Select(Function(k) zeilen.Count(Function(z) z.StartsWith(k))))
+        Dim Inhalt = Function(d As My_Modelle_Node) String.Join(vbLf, d.Nodes(1).Nodes.Cast(Of TreeNode).Concat(d.Nodes(2).Nodes.Cast(Of TreeNode)).Select(Function(k) k.Text & vbLf &
+            String.Join(vbLf, CType(CType(k, My_Modelle_Node).Modelle_Orginal_Daten, IEnumerable).Cast(Of Object).Where(Function(z) Not String.IsNullOrEmpty(z)))))
+        Dim vorher = Inhalt(datei)
+        c.Lese_IBIS_Daten(kopie)
+        Assert.Equal(vorher, Inhalt(c.TreeView_Modelle_parameter.Nodes(7).Nodes(0)))
+    End Sub
+
+    <Fact>
+    Public Sub IBIS_Pin_Block_mit_Leerzeile_und_ohne_Pin()
+        Dim c = Modelle()
+        Dim zeilen = File.ReadAllLines(IBIS_Datei(Tmp)).ToList()
+        zeilen.Insert(zeilen.IndexOf("1 OUT buf") + 1, "")
+        File.WriteAllLines(Path.Combine(Tmp, "leerzeile.ibs"), zeilen)
+        c.Lese_IBIS_Daten(Path.Combine(Tmp, "leerzeile.ibs"))
+        Assert.Equal({"1   OUT", "2   GND"}, c.TreeView_Modelle_parameter.Nodes(7).Nodes(0).Nodes(1).Nodes.Cast(Of TreeNode).Select(Function(k) k.Text))
+        File.WriteAllLines(Path.Combine(Tmp, "ohne_pin.ibs"), zeilen.Where(Function(z) Not (z.StartsWith("[Pin]") OrElse z = "1 OUT buf" OrElse z = "2 GND GND")))
+        Assert.Equal("Es wurden keine Pin's gefunden", Meldung(Sub() c.Lese_IBIS_Daten(Path.Combine(Tmp, "ohne_pin.ibs"))))
+    End Sub
+
+    <Fact>
+    Public Sub IBIS_Pin_mit_eigenem_RLC_und_Spannungsbereich()
+        Dim c = Modelle()
+        Dim ibs = IBIS_Datei(Tmp)
+        File.WriteAllText(ibs, File.ReadAllText(ibs).Replace("1 OUT buf", "1 OUT buf 0.3 2.2nH 0.8pF"))
+        c.Lese_IBIS_Daten(ibs)
+        Klick_mit_Lizenz(c, c.TreeView_Modelle_parameter.Nodes(7).Nodes(0).Nodes(1).Nodes(0))
+        Assert.Equal({"0.3", "2.2n", "0.8p"}, {c.Pin_Info_R_Typ_TXB.Text, c.Pin_Info_L_Typ_TXB.Text, c.Pin_Info_C_Typ_TXB.Text})
+        Assert.Equal({"3.0", "3.3", "3.6"}, {c.Model_Info_V_Min_TXB.Text, c.Model_Info_V_Typ_TXB.Text, c.Model_Info_V_Max_TXB.Text})
     End Sub
 
     ' a small IBIS file: one 3.3 V output buffer with I/V tables and two rising/falling waveforms (fixture to GND and to VCC)
@@ -454,11 +486,15 @@ Public Class ModelleTests
         Assert.Equal(2.06, modell.Modelle_IBIS_Rising_Waveform_down(1, 3))
         Assert.Equal(1.1, modell.Modelle_IBIS_Faling_Waveform_up(1, 3))
 
-        ' simple model (drawn only) and the pull-up/down model saved from the Spice model tab
+        ' simple model and pull-up/down model saved from the Spice model tab
         c.TabControl_IBIS_Kurven.SelectedIndex = 8
         c.ComboBox_IBIS_2_spice_ModelArt.SelectedIndex = 0
+        Antworte(c.SaveFileDialog1, Path.Combine(Tmp, "treiber_einfach.lib"))
         Rufe(c, "ToolStripButton_save_IBIS_or_SpiceModel_Click")
-        Assert.NotNull(c.PictureBox_IBIS_2_Spice.Image)
+        Dim einfach = File.ReadAllLines(Path.Combine(Tmp, "treiber_einfach.lib"))
+        Assert.Equal({".SUBCKT treiber_einfach PWR_Plus PWR_GND Pin_out", "R_pkg N001 Pin_out 0.2", "C_comp out PWR_GND 2e-12", "E_drv out PWR_GND POLY(2) (PWR_Plus,PWR_GND) (in_H,0) 0 0 0 0 1", ".ENDS"},
+                     einfach.Where(Function(z) z.StartsWith(".") OrElse z.StartsWith("R_") OrElse z.StartsWith("C_c") OrElse z.StartsWith("E_")))
+        Assert.Contains("SYMATTR ModelFile treiber_einfach.lib", File.ReadAllText(Path.Combine(Tmp, "treiber_einfach.asy")))
         c.ComboBox_IBIS_2_spice_ModelArt.SelectedIndex = 1
         Antworte(c.SaveFileDialog1, Path.Combine(Tmp, "treiber_pud.lib"))
         Rufe(c, "ToolStripButton_save_IBIS_or_SpiceModel_Click")
@@ -468,6 +504,30 @@ Public Class ModelleTests
         Assert.Contains("C_pkg Pin_out PWR_GND 1e-12", lib_Text)
         Assert.Contains("+ -3.300000E+000 -1.300000E-001,", lib_Text)
         Assert.Contains("SYMATTR ModelFile treiber_pud.lib", File.ReadAllText(Path.Combine(Tmp, "treiber_pud.asy")))
+    End Sub
+
+    <Fact>
+    Public Sub IBIS_K_Faktor_Ansicht_beim_Wechsel_des_Modells()
+        Dim c = Modelle()
+        Dim ibs = IBIS_Datei(Tmp)
+        File.WriteAllText(ibs, File.ReadAllText(ibs).Replace("[End]", String.Join(vbLf, "[Model] inp", "Model_type Input", "C_comp 1.5pF 1pF 2pF", "[Voltage Range] 5.0 4.5 5.5", "[End]")))
+        c.Lese_IBIS_Daten(ibs)
+        Dim modellknoten As TreeNodeCollection = c.TreeView_Modelle_parameter.Nodes(7).Nodes(0).Nodes(2).Nodes
+        Dim buf As My_Modelle_Node = modellknoten(0)
+        Klick_mit_Lizenz(c, c.TreeView_Modelle_parameter.Nodes(7).Nodes(0).Nodes(1).Nodes(0))
+        Klick_mit_Lizenz(c, buf)
+        ' K factor view open: going to the other model and back works out buf's K factors again
+        c.TabControl_IBIS_Kurven.SelectedIndex = 7
+        c.ComboBox_IBIS_mixed_waveform.SelectedIndex = 1
+        Try
+            Klick_mit_Lizenz(c, modellknoten(1))
+            buf.Modelle_IBIS_KPU = Nothing
+            Klick_mit_Lizenz(c, buf)
+            Assert.NotNull(buf.Modelle_IBIS_KPU)
+        Finally
+            c.ComboBox_IBIS_mixed_waveform.SelectedIndex = 0
+            c.TabControl_IBIS_Kurven.SelectedIndex = 0
+        End Try
     End Sub
 
 End Class
