@@ -737,8 +737,23 @@ Partial Public Class Container_Modelle
 
     End Sub
 
+    ''' <summary>
+    ''' Adds to the file the single model was just written to a three-phase bridge of six instances
+    ''' of it (pin order C G E): the high side of each phase from P to its output U, V or W, the low
+    ''' side from that output to N. Each IGBT has its own gate pin G1 to G6.
+    ''' </summary>
     Public Sub IGBT_6x_Model(path_for_Lib As String, IGBT_Datei_Name As String)
 
+        TextBox_IGBT_Results.Text = IO.File.ReadAllText(path_for_Lib)
+        TextBox_IGBT_Results.AppendText("* Pin order : P N U V W G1 G2 G3 G4 G5 G6" & vbCrLf)
+        TextBox_IGBT_Results.AppendText(".SUBCKT " & IGBT_Datei_Name & "_6x P N U V W G1 G2 G3 G4 G5 G6" & vbCrLf)
+        For Phase As Integer = 0 To 2
+            Dim Ausgang As String = "UVW".Substring(Phase, 1)
+            TextBox_IGBT_Results.AppendText("X" & (2 * Phase + 1) & " P G" & (2 * Phase + 1) & " " & Ausgang & " " & IGBT_Datei_Name & vbCrLf)
+            TextBox_IGBT_Results.AppendText("X" & (2 * Phase + 2) & " " & Ausgang & " G" & (2 * Phase + 2) & " N " & IGBT_Datei_Name & vbCrLf)
+        Next
+        TextBox_IGBT_Results.AppendText(".ENDS" & vbCrLf)
+        speicher_TxTBox_in_Datei(path_for_Lib, TextBox_IGBT_Results)
 
     End Sub
 

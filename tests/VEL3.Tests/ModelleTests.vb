@@ -334,7 +334,9 @@ Public Class ModelleTests
         c.TextBox_IGBT_name.Text = "IGBT_T"
         Antworte(c.SaveFileDialog_Diode, Path.Combine(Tmp, "IGBT_T.cir"))
         Rufe(c, "IGBT_save_6x_Bruecke_IGBT_Model_Click")
-        Assert.Contains(".SUBCKT", File.ReadAllText(Path.Combine(Tmp, "IGBT_T.cir")))
+        Dim cir = File.ReadAllLines(Path.Combine(Tmp, "IGBT_T.cir"))
+        Assert.Equal({".SUBCKT IGBT_T 101 102 103", ".SUBCKT IGBT_T_6x P N U V W G1 G2 G3 G4 G5 G6"}, cir.Where(Function(z) z.StartsWith(".SUBCKT")))
+        Assert.Equal({"X1 P G1 U IGBT_T", "X2 U G2 N IGBT_T", "X3 P G3 V IGBT_T", "X4 V G4 N IGBT_T", "X5 P G5 W IGBT_T", "X6 W G6 N IGBT_T"}, cir.Where(Function(z) z.StartsWith("X")))
 
         Antworte(c.SaveFileDialog1, Path.Combine(Tmp, "Motor.asc"))
         Rufe(c, "ToolStripButton3_Click")
