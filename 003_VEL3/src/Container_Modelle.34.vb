@@ -686,8 +686,8 @@ Partial Public Class Container_Modelle
     End Sub
 
     ''' <summary>
-    ''' The clicked node is kept in aktueller_Node_IBIS. Apart from that, the IBIS panel is only
-    ''' shown, docked and raised.
+    ''' The clicked node is kept in aktueller_Node_IBIS and the IBIS panel is shown, docked and
+    ''' raised. A pin node (level 3 under "Component") shows its pin data, a model node its curves.
     ''' </summary>
     Sub IBIS_Menue_Aufbauen(ByVal n As My_Modelle_Node, ByVal Maustaste_links_oder_Rechts As Object, ByVal Mausposition_x As Integer, ByVal Mausposition_y As Integer)
         ' Aufgrund einer links oder Rechts Überfahrung oder click auf den Tree_View_Modell werden hier nur die visibility Befehle angesteuert

@@ -514,7 +514,7 @@ Partial Public Class Container_Modelle
     End Sub
 
     ''' <summary>
-    ''' Impedance of a ferrite ring after Olbrich (as Suche_Induktor_Kern.Berechne_R_L_Werte_aus_Daten_nach_Olbrich):
+    ''' Impedance of a ferrite ring after Olbrich, from Suche_Induktor_Kern.Berechne_R_L_Werte_aus_Daten_nach_Olbrich:
     ''' Z = omega*(mu'' + j*mu')*mu0*A/l with A = (ra-ri)*h and l = pi*(ra+ri); geometry in m, f in MHz.
     ''' Fills the same arrays and min/max ranges as the Stadler routine.
     ''' </summary>
@@ -529,13 +529,13 @@ Partial Public Class Container_Modelle
         ReDim Impedanz_Inductor_RE(ub)
         ReDim Impedanz_Inductor_IM(ub)
 
-        ' p = mu0 * A / l (Kenngroesse nach Olbrich)
-        Dim Querschnitt As Double = (Impedanz_Inductor_Core_Radius_Aussen - Impedanz_Inductor_Core_Radius_Innen) * Impedanz_Inductor_Core_Tiefe
-        Dim l_Kern As Double = (Impedanz_Inductor_Core_Radius_Aussen + Impedanz_Inductor_Core_Radius_Innen) * Math.PI
-        Dim p As Double = 4 * Math.PI * 10 ^ -7 * Querschnitt / l_Kern
+        ' R and L as the core search works them out (diameters and height in mm there), Z = R + j*omega*L.
+        Dim f() As Double = Array.ConvertAll(Impedanz_Inductor_Frequenz, Function(v) CDbl(v))
+        Dim R(), L() As Double
+        Suche_Induktor_Kern.Berechne_R_L_Werte_aus_Daten_nach_Olbrich(2000 * Impedanz_Inductor_Core_Radius_Aussen, 2000 * Impedanz_Inductor_Core_Radius_Innen, 1000 * Impedanz_Inductor_Core_Tiefe, f, Array.ConvertAll(Mue_Daten_RE, Function(v) CDbl(v)), Array.ConvertAll(Mue_Daten_IM, Function(v) CDbl(v)), R, L, 0)
 
         For i As Integer = 0 To ub
-            Dim Z As System.Numerics.Complex = 2 * Math.PI * (Impedanz_Inductor_Frequenz(i) * 1000000.0) * p * New System.Numerics.Complex(Mue_Daten_IM(i), Mue_Daten_RE(i))
+            Dim Z As New System.Numerics.Complex(R(i), 2 * Math.PI * (f(i) * 1000 ^ 2) * L(i))
             Dim Werte() As Double = {20 * Math.Log10(Z.Magnitude), Z.Phase * (180 / Math.PI), Z.Magnitude, Z.Real, Z.Imaginary}
             For k As Integer = 0 To 4
                 If Werte(k) < -1.0E+15 Then Werte(k) = -1000000000000000
