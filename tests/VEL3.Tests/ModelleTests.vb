@@ -52,6 +52,38 @@ Public Class ModelleTests
         If c.ermittle_Hauptknoten(n) = "Capacitor" Then c.Kondensator_Menue_Aufbauen(n, MouseButtons.Left, 0, 0) Else c.induktor_Menue_Aufbauen(n, MouseButtons.Left, 0, 0)
     End Sub
 
+    ' a click on a tree node with Funktion_Modelle1..8 set as a valid licence sets them, cleared again after
+    ' (the other tests answer the "no license" message)
+    Private Shared Sub Klick_mit_Lizenz(c As Container_Modelle, n As My_Modelle_Node, Optional taste As MouseButtons = MouseButtons.Left)
+        Dim Lizenz = Sub(an As Boolean)
+                         For i = 1 To 8
+                             GetType(Lizenz_Variablen_Module).GetField("Funktion_Modelle" & i).SetValue(Nothing, an)
+                         Next
+                     End Sub
+        Lizenz(True)
+        Try
+            c.Navigation_durch_den_Modell_Tree(n, taste, 0, 0)
+        Finally
+            Lizenz(False)
+        End Try
+    End Sub
+
+    ' runs a job and gives back the text of the message box it shows, closed as the user would ("" if none)
+    Private Shared Function Meldung(job As Action) As String
+        Dim text = ""
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                               If box Is Nothing Then Return
+                               text = CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)).Trim()
+                               box.Close()
+                           End Sub
+        t.Start()
+        job()
+        t.Stop()
+        Return text
+    End Function
+
     Private Shared Function Kondensator_Import(c As Container_Modelle, name As String, daten As String) As My_Modelle_Node
         Dim datei = Path.Combine(Tmp, name & ".txt")
         File.WriteAllText(datei, daten)
@@ -91,6 +123,24 @@ Public Class ModelleTests
         c.open_Daten_clipboard_Kondensator_Modell()
         Assert.Equal(vorher, c.TreeView_Modelle_parameter.Nodes(0).Nodes.Count)
         Assert.Equal("data from clipboard not valid", c.Nachrichten_ListView_Modelle.Items(c.Nachrichten_ListView_Modelle.Items.Count - 1).SubItems(1).Text)
+    End Sub
+
+    <Fact>
+    Public Sub Kondensator_Kontextmenue_und_Loeschen()
+        Dim c = Modelle()
+        Dim wurzel As My_Modelle_Node = c.TreeView_Modelle_parameter.Nodes(0)
+        Dim n = Kondensator_Import(c, "C_weg", "0 1e-6" & vbLf & "10 8.5e-7" & vbLf & "20 6e-7" & vbLf).Parent
+        Dim menue = c.Kondensator_Modelle_ContextMenuStrip1
+        ' after a capacitor's menu ("delete data"), the root offers only paste and open
+        Klick_mit_Lizenz(c, n, MouseButtons.Right)
+        Klick_mit_Lizenz(c, wurzel, MouseButtons.Right)
+        Assert.Equal({0, 1}, Enumerable.Range(0, menue.Items.Count).Where(Function(i) menue.Items(i).Available))
+        Dim vorher = wurzel.Nodes.Count
+        Klick_mit_Lizenz(c, n, MouseButtons.Right)
+        menue.Items(8).PerformClick()
+        menue.Close()
+        Assert.Equal(vorher - 1, wurzel.Nodes.Count)
+        Assert.Null(n.Parent)
     End Sub
 
     <Fact>
@@ -172,6 +222,21 @@ Public Class ModelleTests
     End Function
 
     <Fact>
+    Public Sub Induktor_Datei_mit_falscher_Zeile_und_z1p_ohne_Optionszeile()
+        Dim c = Modelle()
+        Dim vorher = c.TreeView_Modelle_parameter.Nodes(1).Nodes.Count
+        Dim datei = Path.Combine(Tmp, "Schlecht.txt")
+        File.WriteAllText(datei, "# MHz DA=25 DI=15 H=10" & vbLf & "1 2000 10" & vbLf & "2 1900 x" & vbLf)
+        Antworte(c.OpenFileDialog1, datei)
+        Assert.Equal("Schlecht : no number in line: 1 for imaginary value", Meldung(Sub() Rufe(c, "ToolStripButton_open_XY_Data_File_Induktivitaet_Click")))
+        Dim fehler = "no"
+        c.Lese_Daten_Z1P_in_den_Tree({"! no option line", "1e6 10 20", "2e6 11 21"}, "ohne", fehler)
+        Assert.Equal("error, to many control lines..", c.Nachrichten_ListView_Modelle.Items(c.Nachrichten_ListView_Modelle.Items.Count - 1).SubItems(1).Text)
+        ' neither file leaves a node
+        Assert.Equal(vorher, c.TreeView_Modelle_parameter.Nodes(1).Nodes.Count)
+    End Sub
+
+    <Fact>
     Public Sub Induktor_komplexes_Mue_Stadler_Olbrich_und_Kerngeometrie()
         Dim c = Modelle()
         Dim ring = Induktor_Import(c, "Ring")
@@ -217,6 +282,28 @@ Public Class ModelleTests
     End Sub
 
     <Fact>
+    Public Sub Materialwahl_fuer_Induktor_gibt_die_Fenster_wieder_frei()
+        Dim c = Modelle()
+        c.Enabled = True ' as the user finds it (a dialog of another part, run before, may have left it disabled)
+        Dim vorher = c.TreeView_Modelle_parameter.Nodes(1).Nodes.Count
+        ' in the modal material dialog the user reads the list, filters for the ferrite and takes it with OK
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim md = VEL3.My.MyProject.Forms.Material_Data
+                               If Not md.Visible Then Return
+                               t.Stop()
+                               Rufe(md, "Material_Daten_lesen_Button3_Click")
+                               md.Material_Filter_TextBox1.Text = "ferr"
+                               Rufe(md, "Material_Filter_TextBox1_KeyUp", New KeyEventArgs(Keys.R))
+                               Rufe(md, "Material_Selected_ok_Button1_Click")
+                           End Sub
+        t.Start()
+        Rufe(c, "ToolStripButton_open_XY_Data_clipboard_Induktivitaet_Click")
+        Assert.Equal(vorher + 1, c.TreeView_Modelle_parameter.Nodes(1).Nodes.Count)
+        Assert.True(c.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub Induktor_z1p_speichern_lesen_und_RL_Spice_Modell()
         Dim c = Modelle()
         Dim ring = Induktor_Import(c, "Ring_z")
@@ -248,12 +335,31 @@ Public Class ModelleTests
         c.TextBox_IGBT_name.Text = "IGBT_T"
         Antworte(c.SaveFileDialog_Diode, Path.Combine(Tmp, "IGBT_T.cir"))
         Rufe(c, "IGBT_save_6x_Bruecke_IGBT_Model_Click")
-        Assert.Contains(".SUBCKT", File.ReadAllText(Path.Combine(Tmp, "IGBT_T.cir")))
+        Dim cir = File.ReadAllLines(Path.Combine(Tmp, "IGBT_T.cir"))
+        Assert.Equal({".SUBCKT IGBT_T 101 102 103", ".SUBCKT IGBT_T_6x P N U V W G1 G2 G3 G4 G5 G6"}, cir.Where(Function(z) z.StartsWith(".SUBCKT")))
+        Assert.Equal({"X1 P G1 U IGBT_T", "X2 U G2 N IGBT_T", "X3 P G3 V IGBT_T", "X4 V G4 N IGBT_T", "X5 P G5 W IGBT_T", "X6 W G6 N IGBT_T"}, cir.Where(Function(z) z.StartsWith("X")))
 
         Antworte(c.SaveFileDialog1, Path.Combine(Tmp, "Motor.asc"))
         Rufe(c, "ToolStripButton3_Click")
         Assert.StartsWith("Version 4", File.ReadAllText(Path.Combine(Tmp, "Motor.asc")))
         Assert.Contains("SYMATTR", File.ReadAllText(Path.Combine(Tmp, "Motor.asy")))
+    End Sub
+
+    <Fact>
+    Public Sub Schliessen_schreibt_die_Linienarten_der_Modelle()
+        Dim c = Modelle()
+        Kondensator_Import(c, "C_Linie", "0 1e-6" & vbLf & "10 8.5e-7" & vbLf & "20 6e-7" & vbLf)
+        Dim erster = c.TreeView_Modelle_parameter.Nodes.Cast(Of TreeNode).SelectMany(Function(w) w.Nodes.Cast(Of TreeNode)).SelectMany(Function(k) k.Nodes.Cast(Of My_Modelle_Node)).First()
+        Dim alt = {Linien_Dicke_S_Parameter(0), Linien_Art_S_Parameter(0)}
+        Linien_Dicke_S_Parameter(0) = 7 : Linien_Art_S_Parameter(0) = 3
+        Try
+            c.Close()
+            Assert.Equal({7, 3}, {Linien_Dicke_S_Parameter(0), Linien_Art_S_Parameter(0)})
+            Assert.Equal(erster.Modelle_data_Node_Strich_Farbe & " " & Math.Max(1, erster.Modelle_data_Node_Strich_Dicke) & " " & erster.Modelle_data_Node_Strich_Art,
+                         File.ReadLines(Path.Combine(Application.StartupPath, "ini", "Modelle_Color.ini")).First())
+        Finally
+            Linien_Dicke_S_Parameter(0) = alt(0) : Linien_Art_S_Parameter(0) = alt(1)
+        End Try
     End Sub
 
     <Fact>
@@ -304,6 +410,38 @@ Public Class ModelleTests
         Dim text = File.ReadAllText(kopie)
         Assert.Contains("[Model] buf", text)
         Assert.Contains("3.3 0.1 0.1 0.1", text)
+        ' the header and [Component] as read, [Pin], [Model] and [End] once each; the copy reads back the same
+        Dim zeilen = File.ReadAllLines(kopie)
+        Assert.Equal({"[IBIS Ver] 3.2", "[File Name] t.ibs", "[Component] TEST", "[Manufacturer] none", "[Package]", "R_pkg 0.1 0.05 0.2"}, zeilen.Where(Function(z) z <> "").Take(6))
+        Assert.Equal({1, 1, 1}, {"[Pin]", "[Model]", "[End]"}.Select(Function(k) zeilen.Count(Function(z) z.StartsWith(k))))
+        Dim Inhalt = Function(d As My_Modelle_Node) String.Join(vbLf, d.Nodes(1).Nodes.Cast(Of TreeNode).Concat(d.Nodes(2).Nodes.Cast(Of TreeNode)).Select(Function(k) k.Text & vbLf &
+            String.Join(vbLf, CType(CType(k, My_Modelle_Node).Modelle_Orginal_Daten, IEnumerable).Cast(Of Object).Where(Function(z) Not String.IsNullOrEmpty(z)))))
+        Dim vorher = Inhalt(datei)
+        c.Lese_IBIS_Daten(kopie)
+        Assert.Equal(vorher, Inhalt(c.TreeView_Modelle_parameter.Nodes(7).Nodes(0)))
+    End Sub
+
+    <Fact>
+    Public Sub IBIS_Pin_Block_mit_Leerzeile_und_ohne_Pin()
+        Dim c = Modelle()
+        Dim zeilen = File.ReadAllLines(IBIS_Datei(Tmp)).ToList()
+        zeilen.Insert(zeilen.IndexOf("1 OUT buf") + 1, "")
+        File.WriteAllLines(Path.Combine(Tmp, "leerzeile.ibs"), zeilen)
+        c.Lese_IBIS_Daten(Path.Combine(Tmp, "leerzeile.ibs"))
+        Assert.Equal({"1   OUT", "2   GND"}, c.TreeView_Modelle_parameter.Nodes(7).Nodes(0).Nodes(1).Nodes.Cast(Of TreeNode).Select(Function(k) k.Text))
+        File.WriteAllLines(Path.Combine(Tmp, "ohne_pin.ibs"), zeilen.Where(Function(z) Not (z.StartsWith("[Pin]") OrElse z = "1 OUT buf" OrElse z = "2 GND GND")))
+        Assert.Equal("Es wurden keine Pin's gefunden", Meldung(Sub() c.Lese_IBIS_Daten(Path.Combine(Tmp, "ohne_pin.ibs"))))
+    End Sub
+
+    <Fact>
+    Public Sub IBIS_Pin_mit_eigenem_RLC_und_Spannungsbereich()
+        Dim c = Modelle()
+        Dim ibs = IBIS_Datei(Tmp)
+        File.WriteAllText(ibs, File.ReadAllText(ibs).Replace("1 OUT buf", "1 OUT buf 0.3 2.2nH 0.8pF"))
+        c.Lese_IBIS_Daten(ibs)
+        Klick_mit_Lizenz(c, c.TreeView_Modelle_parameter.Nodes(7).Nodes(0).Nodes(1).Nodes(0))
+        Assert.Equal({"0.3", "2.2n", "0.8p"}, {c.Pin_Info_R_Typ_TXB.Text, c.Pin_Info_L_Typ_TXB.Text, c.Pin_Info_C_Typ_TXB.Text})
+        Assert.Equal({"3.0", "3.3", "3.6"}, {c.Model_Info_V_Min_TXB.Text, c.Model_Info_V_Typ_TXB.Text, c.Model_Info_V_Max_TXB.Text})
     End Sub
 
     ' a small IBIS file: one 3.3 V output buffer with I/V tables and two rising/falling waveforms (fixture to GND and to VCC)
@@ -351,11 +489,15 @@ Public Class ModelleTests
         Assert.Equal(2.06, modell.Modelle_IBIS_Rising_Waveform_down(1, 3))
         Assert.Equal(1.1, modell.Modelle_IBIS_Faling_Waveform_up(1, 3))
 
-        ' simple model (drawn only) and the pull-up/down model saved from the Spice model tab
+        ' simple model and pull-up/down model saved from the Spice model tab
         c.TabControl_IBIS_Kurven.SelectedIndex = 8
         c.ComboBox_IBIS_2_spice_ModelArt.SelectedIndex = 0
+        Antworte(c.SaveFileDialog1, Path.Combine(Tmp, "treiber_einfach.lib"))
         Rufe(c, "ToolStripButton_save_IBIS_or_SpiceModel_Click")
-        Assert.NotNull(c.PictureBox_IBIS_2_Spice.Image)
+        Dim einfach = File.ReadAllLines(Path.Combine(Tmp, "treiber_einfach.lib"))
+        Assert.Equal({".SUBCKT treiber_einfach PWR_Plus PWR_GND Pin_out", "R_pkg N001 Pin_out 0.2", "C_comp out PWR_GND 2e-12", "E_drv out PWR_GND POLY(2) (PWR_Plus,PWR_GND) (in_H,0) 0 0 0 0 1", ".ENDS"},
+                     einfach.Where(Function(z) z.StartsWith(".") OrElse z.StartsWith("R_") OrElse z.StartsWith("C_c") OrElse z.StartsWith("E_")))
+        Assert.Contains("SYMATTR ModelFile treiber_einfach.lib", File.ReadAllText(Path.Combine(Tmp, "treiber_einfach.asy")))
         c.ComboBox_IBIS_2_spice_ModelArt.SelectedIndex = 1
         Antworte(c.SaveFileDialog1, Path.Combine(Tmp, "treiber_pud.lib"))
         Rufe(c, "ToolStripButton_save_IBIS_or_SpiceModel_Click")
@@ -365,6 +507,30 @@ Public Class ModelleTests
         Assert.Contains("C_pkg Pin_out PWR_GND 1e-12", lib_Text)
         Assert.Contains("+ -3.300000E+000 -1.300000E-001,", lib_Text)
         Assert.Contains("SYMATTR ModelFile treiber_pud.lib", File.ReadAllText(Path.Combine(Tmp, "treiber_pud.asy")))
+    End Sub
+
+    <Fact>
+    Public Sub IBIS_K_Faktor_Ansicht_beim_Wechsel_des_Modells()
+        Dim c = Modelle()
+        Dim ibs = IBIS_Datei(Tmp)
+        File.WriteAllText(ibs, File.ReadAllText(ibs).Replace("[End]", String.Join(vbLf, "[Model] inp", "Model_type Input", "C_comp 1.5pF 1pF 2pF", "[Voltage Range] 5.0 4.5 5.5", "[End]")))
+        c.Lese_IBIS_Daten(ibs)
+        Dim modellknoten As TreeNodeCollection = c.TreeView_Modelle_parameter.Nodes(7).Nodes(0).Nodes(2).Nodes
+        Dim buf As My_Modelle_Node = modellknoten(0)
+        Klick_mit_Lizenz(c, c.TreeView_Modelle_parameter.Nodes(7).Nodes(0).Nodes(1).Nodes(0))
+        Klick_mit_Lizenz(c, buf)
+        ' K factor view open: going to the other model and back works out buf's K factors again
+        c.TabControl_IBIS_Kurven.SelectedIndex = 7
+        c.ComboBox_IBIS_mixed_waveform.SelectedIndex = 1
+        Try
+            Klick_mit_Lizenz(c, modellknoten(1))
+            buf.Modelle_IBIS_KPU = Nothing
+            Klick_mit_Lizenz(c, buf)
+            Assert.NotNull(buf.Modelle_IBIS_KPU)
+        Finally
+            c.ComboBox_IBIS_mixed_waveform.SelectedIndex = 0
+            c.TabControl_IBIS_Kurven.SelectedIndex = 0
+        End Try
     End Sub
 
 End Class
