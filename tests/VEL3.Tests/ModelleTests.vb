@@ -284,7 +284,6 @@ Public Class ModelleTests
     <Fact>
     Public Sub Materialwahl_fuer_Induktor_gibt_die_Fenster_wieder_frei()
         Dim c = Modelle()
-        c.Enabled = True ' as the user finds it (a dialog of another part, run before, may have left it disabled)
         Dim vorher = c.TreeView_Modelle_parameter.Nodes(1).Nodes.Count
         ' in the modal material dialog the user reads the list, filters for the ferrite and takes it with OK
         Dim t As New Timer With {.Interval = 200}
