@@ -412,22 +412,7 @@ Partial Public Class Container_dBuV
                                     & "peak        avg     qp      xxx"
 
 
-                    Dim Results_Path_name As String = n_colect(index1).Text
-
-                    If Transducer_const_RadioButton.Checked Then
-                        Results_Path_name = n_colect(index1).Text & "const" & "_" & Transduce_const_Wert_TextBox.Text
-                    End If
-
-                    If Transducer_file_RadioButton.Checked Then
-
-                        ' Same tree position and the same exactly-one-child rule as in the fast
-                        ' path.
-                        If TreeView_dBuV.Nodes(1).Nodes(1).GetNodeCount(False) = 1 Then
-                            Results_Path_name = n_colect(index1).Text & "data" & "_" & TreeView_dBuV.Nodes(1).Nodes(1).Text
-                        Else
-                            Results_Path_name = n_colect(index1).Text & "data" & "_" & "unbekannt"
-                        End If
-                    End If
+                    Dim Results_Path_name As String = Ergebnis_Name(n_colect(index1).Text)
 
                     Dim operation_mode As String = "avg"
 

@@ -68,22 +68,6 @@ Public Class ModelleTests
         End Try
     End Sub
 
-    ' runs a job and gives back the text of the message box it shows, closed as the user would ("" if none)
-    Private Shared Function Meldung(job As Action) As String
-        Dim text = ""
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
-                               If box Is Nothing Then Return
-                               text = CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)).Trim()
-                               box.Close()
-                           End Sub
-        t.Start()
-        job()
-        t.Stop()
-        Return text
-    End Function
-
     Private Shared Function Kondensator_Import(c As Container_Modelle, name As String, daten As String) As My_Modelle_Node
         Dim datei = Path.Combine(Tmp, name & ".txt")
         File.WriteAllText(datei, daten)
@@ -228,7 +212,7 @@ Public Class ModelleTests
         Dim datei = Path.Combine(Tmp, "Schlecht.txt")
         File.WriteAllText(datei, "# MHz DA=25 DI=15 H=10" & vbLf & "1 2000 10" & vbLf & "2 1900 x" & vbLf)
         Antworte(c.OpenFileDialog1, datei)
-        Assert.Equal("Schlecht : no number in line: 1 for imaginary value", Meldung(Sub() Rufe(c, "ToolStripButton_open_XY_Data_File_Induktivitaet_Click")))
+        Assert.Equal({"Schlecht : no number in line: 1 for imaginary value"}, Angezeigte_Meldungen(Sub() Rufe(c, "ToolStripButton_open_XY_Data_File_Induktivitaet_Click")))
         Dim fehler = "no"
         c.Lese_Daten_Z1P_in_den_Tree({"! no option line", "1e6 10 20", "2e6 11 21"}, "ohne", fehler)
         Assert.Equal("error, to many control lines..", c.Nachrichten_ListView_Modelle.Items(c.Nachrichten_ListView_Modelle.Items.Count - 1).SubItems(1).Text)
@@ -429,7 +413,7 @@ Public Class ModelleTests
         c.Lese_IBIS_Daten(Path.Combine(Tmp, "leerzeile.ibs"))
         Assert.Equal({"1   OUT", "2   GND"}, c.TreeView_Modelle_parameter.Nodes(7).Nodes(0).Nodes(1).Nodes.Cast(Of TreeNode).Select(Function(k) k.Text))
         File.WriteAllLines(Path.Combine(Tmp, "ohne_pin.ibs"), zeilen.Where(Function(z) Not (z.StartsWith("[Pin]") OrElse z = "1 OUT buf" OrElse z = "2 GND GND")))
-        Assert.Equal("Es wurden keine Pin's gefunden", Meldung(Sub() c.Lese_IBIS_Daten(Path.Combine(Tmp, "ohne_pin.ibs"))))
+        Assert.Equal({"Es wurden keine Pin's gefunden"}, Angezeigte_Meldungen(Sub() c.Lese_IBIS_Daten(Path.Combine(Tmp, "ohne_pin.ibs"))))
     End Sub
 
     <Fact>

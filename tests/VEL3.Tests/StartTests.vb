@@ -10,22 +10,9 @@ Public Class StartTests
     <Fact>
     Public Sub Start_ohne_Lizenz_file()
         ' the modal message of the licence check is read and closed as a user would
-        Dim Meldungen As New List(Of String)
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If f.GetType().Name = "MessageBoxForm" Then
-                                       Meldungen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)).Trim)
-                                       f.Close()
-                                       Return
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
         Dim LTSpice_vorher = LTSpice_Path        ' Load looks for LTspice; other tests keep theirs
         Dim h = VEL3.My.MyProject.Forms.Hauptfenster
-        h.Show()
-        t.Stop()
+        Dim Meldungen = Angezeigte_Meldungen(Sub() h.Show())
         LTSpice_Path = LTSpice_vorher
 
         Assert.Equal({"no license file !"}, Meldungen.ToArray)

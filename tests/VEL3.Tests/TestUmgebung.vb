@@ -27,4 +27,23 @@ Public Module TestUmgebung
         If File.Exists(Path.Combine(Application.StartupPath, "ini", "Spice.ini")) Then LTSpice_Path = File.ReadAllLines(Path.Combine(Application.StartupPath, "ini", "Spice.ini"))(0)
     End Sub
 
+    ' runs a job and gives back the texts of the message boxes it shows, each read and closed as a user would
+    Public Function Angezeigte_Meldungen(job As Action) As List(Of String)
+        Dim Meldungen As New List(Of String)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.GetType().Name = "MessageBoxForm" Then
+                                       Meldungen.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)).Trim)
+                                       f.Close()
+                                       Return
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        job()
+        t.Stop()
+        Return Meldungen
+    End Function
+
 End Module
