@@ -99,6 +99,9 @@ Public Class Main_Window_for_FFT
         ' Every ".txt" in the path is replaced, so "Run_1_3.txt" gives "Run_1_3.err". Setting this
         ' path turns on the log save in FormClosed.
         Path_for_Log_File = Replace(Time_Data_File_Pfad, ".txt", ".err")
+        If (Path_for_Log_File = Time_Data_File_Pfad) Then
+            Path_for_Log_File = Time_Data_File_Pfad & ".err"
+        End If
 
         Log_Data_TextBox.AppendText("Start Log.....   " + Date.Now + vbCrLf)
         Log_Data_TextBox.AppendText("load settings : " + Path_for_Settings + vbCrLf)
@@ -184,6 +187,11 @@ Public Class Main_Window_for_FFT
         lese_time_Signal(Time_Data_File_Pfad)
         Log_Data_TextBox.AppendText("Lese time data ende : " + Date.Now + vbCrLf)
         My.Application.DoEvents()
+        ' A settings or time file that could not be read leaves its data empty: no FFT, no result.
+        If (IsNothing(x_Time_Data) Or IsNothing(Daten_Simulation_Array(0, 0))) Then
+            Me.Close()
+            Exit Sub
+        End If
 
         Dim x_SignalFrequenz_Bewertet_Array() As Decimal = Nothing
         Dim y_SignalFrequenz_Bewertet_Array() As Decimal = Nothing
@@ -209,6 +217,11 @@ Public Class Main_Window_for_FFT
         FFT.FFT_langsam_1_neu_X_Y(x_Time_Data, y_Time_Data, Daten_Simulation_Array, x_SignalFrequenz_Bewertet_Array, y_SignalFrequenz_Bewertet_Array, y2_SignalFrequenz_Bewertet_Array, y3_SignalFrequenz_Bewertet_Array, y4_SignalFrequenz_Bewertet_Array, Error_in_FFT)
 
         Log_Data_TextBox.AppendText("ende FFT " + Date.Now + vbCrLf)
+        If (Error_in_FFT) Then
+            Log_Data_TextBox.AppendText("error FFT " + Date.Now + vbCrLf)
+            Me.Close()
+            Exit Sub
+        End If
 
         Dim korrektur_durch As String = "unknown"
         Error_in_FFT = False
