@@ -94,6 +94,10 @@ Module Datei_Operationen
         Catch ex As Exception
             mya = Nothing
         End Try
+        If IsNothing(mya) = True Then
+            Main_Window_for_FFT.Log_Data_TextBox.AppendText("error, Zeitsignal konnte nicht gelesen werden..." & vbNewLine)
+            Exit Sub
+        End If
 
         'Zeile bei der die Daten beginnen
         i_start_read_data = 4
@@ -137,6 +141,10 @@ Module Datei_Operationen
             mya = Nothing
 
         End Try
+        If IsNothing(mya) = True Then
+            Main_Window_for_FFT.Log_Data_TextBox.AppendText("error, Settings konnten nicht gelesen werden..." & vbNewLine)
+            Exit Sub
+        End If
 
         For i = 2 To 9
             mya2 = mya(i).Split(Chr(9))
