@@ -175,42 +175,42 @@ Partial Public Class Container_3D
             ' Folders are created parent before child. The first failure aborts before any file is
             ' written, so folders already created stay behind and empty.
             If Not erstelle_dir(D3_File_Ordner_Daten_Pfad) Then
-                MessageBox.Show("error", "DatenOrdner konnte nicht erstellt werden !", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("DatenOrdner konnte nicht erstellt werden !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
             Threading.Thread.Sleep(100)
             If Not erstelle_dir(D3_File_Ordner_Daten_Pfad & "\Data") Then
-                MessageBox.Show("error", "DatenOrdner konnte nicht erstellt werden !", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("DatenOrdner konnte nicht erstellt werden !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
             Threading.Thread.Sleep(100)
             If Not erstelle_dir(D3_File_Ordner_Daten_Pfad & "\Data\i_f") Then
-                MessageBox.Show("error", "DatenOrdner i(f) konnte nicht erstellt werden !", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("DatenOrdner i(f) konnte nicht erstellt werden !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
             Threading.Thread.Sleep(100)
             If Not erstelle_dir(D3_File_Ordner_Daten_Pfad & "\Data\u_f") Then
-                MessageBox.Show("error", "DatenOrdner u(f) konnte nicht erstellt werden !", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("DatenOrdner u(f) konnte nicht erstellt werden !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
             Threading.Thread.Sleep(100)
 
             If Not erstelle_dir(D3_File_Ordner_Daten_Pfad & "\Data\i_geo") Then
-                MessageBox.Show("error", "DatenOrdner i(geo) konnte nicht erstellt werden !", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("DatenOrdner i(geo) konnte nicht erstellt werden !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
             If Not erstelle_dir(D3_File_Ordner_Daten_Pfad & "\Data_Memory") Then
-                MessageBox.Show("error", "DatenOrdner konnte nicht erstellt werden !", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("DatenOrdner konnte nicht erstellt werden !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
             Threading.Thread.Sleep(100)
             If Not erstelle_dir(D3_File_Ordner_Daten_Pfad & "\Data_Memory\i_f") Then
-                MessageBox.Show("error", "DatenOrdner i(f) konnte nicht erstellt werden !", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("DatenOrdner i(f) konnte nicht erstellt werden !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
             Threading.Thread.Sleep(100)
             If Not erstelle_dir(D3_File_Ordner_Daten_Pfad & "\Data_Memory\u_f") Then
-                MessageBox.Show("error", "DatenOrdner u(f) konnte nicht erstellt werden !", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show("DatenOrdner u(f) konnte nicht erstellt werden !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
 
@@ -337,6 +337,11 @@ Partial Public Class Container_3D
         Dim frequenz As String
         Dim re As String
         Dim im As String
+
+        If TreeView_3D.SelectedNode Is Nothing Then
+            MessageBox.Show("no node selected !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
 
         Container_3D_OpenFileDialog.FileName = ""
         Container_3D_OpenFileDialog.Filter = "EMCOS [re,im]|*.dat;"
