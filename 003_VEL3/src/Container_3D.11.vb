@@ -47,9 +47,9 @@ Partial Public Class Container_3D
     End Sub
     Private Sub TextBox_Frequenz_Min_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles TextBox_Frequenz_Min_3D.KeyUp
 
-        If IsNumeric(TextBox_Mag_Max_3D.Text) Then
+        If IsNumeric(TextBox_Frequenz_Min_3D.Text) Then
             If e.KeyCode = Keys.Enter Then
-                y_Achse_Ende_Wert_Mag_3D_Simulation = TextBox_Mag_Max_3D.Text
+                x_Achse_Start_Wert_3D_Simulation = TextBox_Frequenz_Min_3D.Text
                 If (Label_Was_soll_Dargestellt_werden.Text = "i") Then
                     Call zeichne_Strom_Daten_aus_3D()
                 End If
@@ -92,7 +92,7 @@ Partial Public Class Container_3D
         ' it and GroupBox3 directly below.
         GroupBox2.Top = Panel_for_Settings.Height / 2 - GroupBox2.Height / 2 - 50
         GroupBox1.Left = 50
-        GroupBox1.Top = GroupBox2.Top - GroupBox2.Height - 0
+        GroupBox1.Top = GroupBox2.Top - GroupBox1.Height - 0
         GroupBox3.Left = 50
         GroupBox3.Top = GroupBox2.Top + GroupBox2.Height + 0
 
@@ -360,7 +360,7 @@ Partial Public Class Container_3D
             nDragPos = PictureBox_3D_Legende.PointToScreen(New Point(e.X, e.Y))
         End If
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            Container_3D_click_picture_Box_Legende_ContextMenuStrip.Show(PictureBox_Mag_3D, e.X, e.Y)
+            Container_3D_click_picture_Box_Legende_ContextMenuStrip.Show(PictureBox_3D_Legende, e.X, e.Y)
         End If
     End Sub
 
