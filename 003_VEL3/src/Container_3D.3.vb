@@ -11,8 +11,8 @@ Partial Public Class Container_3D
         x_Achse_Log_3D_Simulation = RadioButton_X_Achse_Log.Checked
         y_Achse_Log_3D_Simulation = RadioButton2.Checked
 
-        If x_Achse_Log_S_Parameter = True And x_Achse_Start_Wert_S_Parameter <= 0 Then
-            x_Achse_Start_Wert_S_Parameter = 1
+        If x_Achse_Log_3D_Simulation = True And CDbl(TextBox_Frequenz_Min_3D.Text) <= 0 Then
+            TextBox_Frequenz_Min_3D.Text = "1"
         End If
         ' An equal minimum and maximum counts as invalid too, because it would give an axis of
         ' zero width. Both bounds are reset together.
@@ -43,6 +43,7 @@ Partial Public Class Container_3D
         zeichne_Chart_mit_Koordinaten(PictureBox_Mag_3D, Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, x_Achse_Log_3D_Simulation, y_Achse_Log_3D_Simulation, x_Achse_Start_Wert_S_Parameter, x_Achse_Ende_Wert_S_Parameter, y_Achse_Start_Wert_Mag_S_Parameter, y_Achse_Ende_Wert_Mag_S_Parameter, "MHz", "dB", Font_Chart)
         ' The phase chart always uses a linear y axis, whatever the radio button says.
         zeichne_Chart_mit_Koordinaten(PictureBox_Phase_3D, Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, x_Achse_Log_3D_Simulation, False, x_Achse_Start_Wert_S_Parameter, x_Achse_Ende_Wert_S_Parameter, y_Achse_Start_Wert_Phase_S_Parameter, y_Achse_Ende_Wert_Phase_S_Parameter, "MHz", "Phase", Font_Chart)
+        Font_Chart.Dispose()
 
     End Sub
 
@@ -52,17 +53,16 @@ Partial Public Class Container_3D
         ' nothing to draw.
         PictureBox_3D_Legende.Visible = False
 
-        ' Both fields must be empty to leave here. If only one is empty, the CDbl calls below
-        ' throw.
-        If TextBox_Frequenz_Min_3D.Text = "" And TextBox_Frequenz_Max_3D.Text = "" Then Exit Sub
+        ' Any empty field leaves here, so the CDbl calls below never get an empty text.
+        If TextBox_Frequenz_Min_3D.Text = "" Or TextBox_Frequenz_Max_3D.Text = "" Or TextBox_Mag_Min_3D.Text = "" Or TextBox_Mag_Max_3D.Text = "" Or TextBox_Phase_Min_3D.Text = "" Or TextBox_Phase_Max_3D.Text = "" Then Exit Sub
 
         TreeView_3D.Focus()
 
         x_Achse_Log_3D_Simulation = RadioButton_X_Achse_Log.Checked
         y_Achse_Log_3D_Simulation = RadioButton2.Checked
 
-        If x_Achse_Log_S_Parameter = True And x_Achse_Start_Wert_S_Parameter <= 0 Then
-            x_Achse_Start_Wert_S_Parameter = 1
+        If x_Achse_Log_3D_Simulation = True And CDbl(TextBox_Frequenz_Min_3D.Text) <= 0 Then
+            TextBox_Frequenz_Min_3D.Text = "1"
         End If
         If CDbl(TextBox_Frequenz_Min_3D.Text) >= CDbl(TextBox_Frequenz_Max_3D.Text) Then
             TextBox_Frequenz_Min_3D.Text = "0.1"
@@ -95,6 +95,7 @@ Partial Public Class Container_3D
 
         zeichne_Chart_mit_Koordinaten(PictureBox_Mag_3D, Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, x_Achse_Log_3D_Simulation, y_Achse_Log_3D_Simulation, x_Achse_Start_Wert_S_Parameter, x_Achse_Ende_Wert_S_Parameter, y_Achse_Start_Wert_Mag_S_Parameter, y_Achse_Ende_Wert_Mag_S_Parameter, "MHz", "u [V]", Font_Chart)
         zeichne_Chart_mit_Koordinaten(PictureBox_Phase_3D, Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, x_Achse_Log_3D_Simulation, False, x_Achse_Start_Wert_S_Parameter, x_Achse_Ende_Wert_S_Parameter, y_Achse_Start_Wert_Phase_S_Parameter, y_Achse_Ende_Wert_Phase_S_Parameter, "MHz", "Phase", Font_Chart)
+        Font_Chart.Dispose()
 
         If Knoten_zum_Darstellen IsNot Nothing Then
 
@@ -154,6 +155,7 @@ Partial Public Class Container_3D
                 zeichne_Chart_mit_Daten(PictureBox_Phase_3D, Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, x_Achse_Log_3D_Simulation, False, x_Achse_Start_Wert_S_Parameter, x_Achse_Ende_Wert_S_Parameter, y_Achse_Start_Wert_Phase_S_Parameter, y_Achse_Ende_Wert_Phase_S_Parameter, 2, Werte_separiert, Pen_Modell, Daten_Punkte_Phase_Darstellen, 1)
 
             Next
+            Pen_Modell.Dispose()
 
             ' When the arrays are empty the legend stays hidden, as set at the start of the
             ' method.
@@ -170,15 +172,15 @@ Partial Public Class Container_3D
 
         PictureBox_3D_Legende.Visible = False
 
-        If TextBox_Frequenz_Min_3D.Text = "" And TextBox_Frequenz_Max_3D.Text = "" Then Exit Sub
+        If TextBox_Frequenz_Min_3D.Text = "" Or TextBox_Frequenz_Max_3D.Text = "" Or TextBox_Mag_Min_3D.Text = "" Or TextBox_Mag_Max_3D.Text = "" Or TextBox_Phase_Min_3D.Text = "" Or TextBox_Phase_Max_3D.Text = "" Then Exit Sub
 
         TreeView_3D.Focus()
 
         x_Achse_Log_3D_Simulation = RadioButton_X_Achse_Log.Checked
         y_Achse_Log_3D_Simulation = RadioButton2.Checked
 
-        If x_Achse_Log_S_Parameter = True And x_Achse_Start_Wert_S_Parameter <= 0 Then
-            x_Achse_Start_Wert_S_Parameter = 1
+        If x_Achse_Log_3D_Simulation = True And CDbl(TextBox_Frequenz_Min_3D.Text) <= 0 Then
+            TextBox_Frequenz_Min_3D.Text = "1"
         End If
         If CDbl(TextBox_Frequenz_Min_3D.Text) >= CDbl(TextBox_Frequenz_Max_3D.Text) Then
             TextBox_Frequenz_Min_3D.Text = "0.1"
@@ -188,7 +190,11 @@ Partial Public Class Container_3D
         x_Achse_Ende_Wert_S_Parameter = TextBox_Frequenz_Max_3D.Text
 
         If CDbl(TextBox_Mag_Min_3D.Text) >= CDbl(TextBox_Mag_Max_3D.Text) Then
-            TextBox_Mag_Min_3D.Text = "0"
+            If y_Achse_Log_3D_Simulation Then
+                TextBox_Mag_Min_3D.Text = "0.1"
+            Else
+                TextBox_Mag_Min_3D.Text = "0"
+            End If
             TextBox_Mag_Max_3D.Text = "1"
         End If
         y_Achse_Start_Wert_Mag_S_Parameter = TextBox_Mag_Min_3D.Text
@@ -205,6 +211,7 @@ Partial Public Class Container_3D
 
         zeichne_Chart_mit_Koordinaten(PictureBox_Mag_3D, Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, x_Achse_Log_3D_Simulation, y_Achse_Log_3D_Simulation, x_Achse_Start_Wert_S_Parameter, x_Achse_Ende_Wert_S_Parameter, y_Achse_Start_Wert_Mag_S_Parameter, y_Achse_Ende_Wert_Mag_S_Parameter, "MHz", "i [A]", Font_Chart)
         zeichne_Chart_mit_Koordinaten(PictureBox_Phase_3D, Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, x_Achse_Log_3D_Simulation, False, x_Achse_Start_Wert_S_Parameter, x_Achse_Ende_Wert_S_Parameter, y_Achse_Start_Wert_Phase_S_Parameter, y_Achse_Ende_Wert_Phase_S_Parameter, "MHz", "Phase", Font_Chart)
+        Font_Chart.Dispose()
 
         If Knoten_zum_Darstellen IsNot Nothing Then
 
@@ -251,6 +258,7 @@ Partial Public Class Container_3D
                 zeichne_Chart_mit_Daten(PictureBox_Phase_3D, Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, x_Achse_Log_3D_Simulation, False, x_Achse_Start_Wert_S_Parameter, x_Achse_Ende_Wert_S_Parameter, y_Achse_Start_Wert_Phase_S_Parameter, y_Achse_Ende_Wert_Phase_S_Parameter, 2, Werte_separiert, Pen_Modell, Daten_Punkte_Phase_Darstellen, 1)
 
             Next
+            Pen_Modell.Dispose()
 
             ' Unlike the voltage view, this shows the legend even when no node was drawn.
             PictureBox_3D_Legende.Visible = True
