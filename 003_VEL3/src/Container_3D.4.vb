@@ -20,7 +20,7 @@ Partial Public Class Container_3D
         If Container_3D_OpenFileDialog.ShowDialog = DialogResult.OK Then
 
             'Suchen ob es sich bei der Datei umd eine STL Datei handelt
-            If InStr(Container_3D_OpenFileDialog.FileName, ".stl") > 0 Then
+            If InStr(Container_3D_OpenFileDialog.FileName, ".stl", CompareMethod.Text) > 0 Then
 
                 Dim Model_STL_Treeview_Eintrag As New TreeNode
 
@@ -33,8 +33,7 @@ Partial Public Class Container_3D
 
             End If
 
-            ' Only this check ignores case; the .stl and .nec checks do not, so "MODEL.STL" is not
-            ' imported. InStr searches the whole path, so a name containing several of these
+            ' The .stl, .3ds and .nec checks ignore case. InStr searches the whole path, so a name containing several of these
             ' extensions runs every matching branch.
             If InStr(Container_3D_OpenFileDialog.FileName, ".3ds", CompareMethod.Text) > 0 Then
 
@@ -50,7 +49,7 @@ Partial Public Class Container_3D
             End If
 
             'Nec Datei_einlesen 
-            If InStr(Container_3D_OpenFileDialog.FileName, ".nec") > 0 Then
+            If InStr(Container_3D_OpenFileDialog.FileName, ".nec", CompareMethod.Text) > 0 Then
                 'Öffne txt File
                 Dim Zeilen() As String
                 Dim Trennzeichen() As String = {",", " ", vbTab}
@@ -225,10 +224,15 @@ Partial Public Class Container_3D
         Farbe.S = 1
 
         ' There are 71 bars, each 3 px high, stacked from y=30 down to y=243. Hue runs from 0 to
-        ' 0.70, which replaces the starting H of 0.5. Each call adds 71 more PictureBoxes to the
-        ' panel.
+        ' 0.70, which replaces the starting H of 0.5. Each call replaces the bars of the previous
+        ' call.
+        For i = Panel_3D_min_max_werte.Controls.Count - 1 To 0 Step -1
+            If Panel_3D_min_max_werte.Controls(i).Name = "Farb_Balken" Then Panel_3D_min_max_werte.Controls(i).Dispose()
+        Next
+
         For i = 0 To 70
             Dim Farb_Balken As New PictureBox
+            Farb_Balken.Name = "Farb_Balken"
             Farb_Balken.Top = i * 3 + 30
             Farb_Balken.Left = 15
             Farb_Balken.Height = 3
