@@ -11,6 +11,10 @@ Partial Public Class Container_3D
 
         Dim I As Integer
 
+        If TreeView_3D.SelectedNode Is Nothing Then
+            Exit Sub
+        End If
+
         ' The list keeps an empty last slot, so an upper bound of at least 1 means something was
         ' copied. If slot 0 is Nothing, the paste does nothing.
         If UBound(copy_Knoten_Ergebnisse_3D) - 1 >= 0 Then
@@ -69,17 +73,28 @@ Partial Public Class Container_3D
                         daten_zwischenablage(I) = Replace(daten_zwischenablage(I), Chr(13), "")
                         daten_zwischenablage(I) = daten_zwischenablage(I).Trim
                         ' Columns are tab separated: frequency, real part, imaginary part. A row
-                        ' with fewer than three columns raises IndexOutOfRangeException.
+                        ' with fewer than three columns is skipped.
                         Dim zahlenreihe() = Split(daten_zwischenablage(I), Chr(9))
+                        If zahlenreihe.Length < 3 Then
+                            Continue For
+                        End If
                         tmp_s = zahlenreihe(0) ' Zahlenwert aus arraay ziehen !!
                         ' Only the literal text "0" is replaced before scaling; other spellings of
                         ' zero, such as "0.0", pass through unchanged.
                         If tmp_s = "0" Then
                             tmp_s = "0.000000001"
                         End If
-                        tmp_s = (CDbl(tmp_s) * faktr).ToString
+                        Dim wert_f As Double
+                        Dim wert_pruef As Double
+                        If Not Double.TryParse(tmp_s, wert_f) Then
+                            Continue For
+                        End If
+                        tmp_s = (wert_f * faktr).ToString
                         tmp_re = zahlenreihe(1) ' Zahlenwert aus arraay ziehen im sinne als real teil !!
                         tmp_im = zahlenreihe(2) ' Zahlenwert aus arraay ziehen im sinne als imaginär teil !!
+                        If Not Double.TryParse(tmp_re, wert_pruef) OrElse Not Double.TryParse(tmp_im, wert_pruef) Then
+                            Continue For
+                        End If
 
                         ' The converter's result is joined by "i", which becomes a space. The Tag
                         ' is then one flat list with three values per point: "f1 a1 b1 f2 a2 b2
@@ -174,6 +189,13 @@ Partial Public Class Container_3D
                 Container_3D_ContextMenuStrip.Items(6).Visible = True
                 Container_3D_ContextMenuStrip.Items(7).Visible = True
 
+            End If
+
+            ' With no node selected the checks below have nothing to read; the menu shows what
+            ' was set so far.
+            If TreeView_3D.SelectedNode Is Nothing Then
+                Container_3D_ContextMenuStrip.Show(TreeView_3D, e.X, e.Y)
+                Exit Sub
             End If
 
             ' These checks read SelectedNode while others read e.Node. A right click alone does
@@ -327,7 +349,7 @@ Partial Public Class Container_3D
 
                 ' Only children of the models root or of a "Modell_Gruppe" node take part in Ctrl
                 ' multi-selection.
-                If TreeView_3D.SelectedNode.Parent IsNot Nothing AndAlso (TreeView_3D.SelectedNode.Parent.Index = Treeview_3D_Modelle Or TreeView_3D.SelectedNode.Parent.Name = "Modell_Gruppe") Then
+                If TreeView_3D.SelectedNode.Parent IsNot Nothing AndAlso ((TreeView_3D.SelectedNode.Parent.Level = 0 AndAlso TreeView_3D.SelectedNode.Parent.Index = Treeview_3D_Modelle) Or TreeView_3D.SelectedNode.Parent.Name = "Modell_Gruppe") Then
 
 
                     ' bearbeitung aller selecteten knren bei gedrücketer STRG Taste
