@@ -407,7 +407,7 @@ Partial Public Class Container_3D
         TreeView_3D.Nodes(Treeview_3D_Ergebnisse).ExpandAll()
 
         Thread.Sleep(500)
-        ist_Folder_vorhanden(ordner_tmp3D + "\tmp3D")
+        If ist_Folder_vorhanden(ordner_tmp3D + "\tmp3D") Then delete_folder(ordner_tmp3D + "\tmp3D")
         Protokol_3D_TextBox.AppendText("Aufräumen Ende !!!!!!!!!" + vbNewLine)
         Thread.Sleep(1000)
         Protokol_3D_TextBox.Clear()
