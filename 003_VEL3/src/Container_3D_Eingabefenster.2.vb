@@ -30,6 +30,9 @@ Partial Public Class Container_3D_Eingabefenster
                 ' the dialog stays open and no message is shown.
                 GoTo hinter_validierung
             End If
+            If Not Felder_gültig(wire_segmente_TextBox.Text, wire_x_start_TextBox.Text, wire_y_start_TextBox.Text, wire_z_start_TextBox.Text, wire_x_ende_TextBox.Text, wire_y_ende_TextBox.Text, wire_z_ende_TextBox.Text) Then
+                GoTo hinter_validierung
+            End If
 
 
             ' A value of "0" marks a new element, so nothing is deleted. Any other value must
@@ -64,6 +67,11 @@ Partial Public Class Container_3D_Eingabefenster
 
 
             Datei = Spannungsquelle_3D_Datei_Pfad.Text
+
+            If Not Felder_gültig(wire_segmente_TextBox.Text, Spannungsquelle_x_start_TextBox.Text, Spannungsquelle_y_start_TextBox.Text, Spannungsquelle_z_start_TextBox.Text, Spannungsquelle_x_ende_TextBox.Text, Spannungsquelle_y_ende_TextBox.Text, Spannungsquelle_z_ende_TextBox.Text) Then
+                MessageBox.Show("Kein gültiger wert für die Koordinaten oder Segmente", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
 
             ' In file mode the three numeric fields are not read. Amplitude, Phase and
             ' Innenwiderstand stay at the Double default of 0, and only Datei carries the data.
@@ -128,6 +136,11 @@ Partial Public Class Container_3D_Eingabefenster
 
 
             Datei = Stromquelle_3D_Datei_Pfad.Text
+
+            If Not Felder_gültig(wire_segmente_TextBox.Text, Stromquelle_x_start_TextBox.Text, Stromquelle_y_start_TextBox.Text, Stromquelle_z_start_TextBox.Text, Stromquelle_x_ende_TextBox.Text, Stromquelle_y_ende_TextBox.Text, Stromquelle_z_ende_TextBox.Text) Then
+                MessageBox.Show("Kein gültiger wert für die Koordinaten oder Segmente", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
 
             ' This uses the same flow as the voltage source, with the current-source fields and
             ' the same zero defaults in file mode.
@@ -217,6 +230,11 @@ Partial Public Class Container_3D_Eingabefenster
                 C_Widerstand = Text_zum_testen
             End If
 
+            If Not Felder_gültig(wire_segmente_TextBox.Text, RLC_Ser_x_start_TextBox.Text, RLC_Ser_y_start_TextBox.Text, RLC_Ser_z_start_TextBox.Text, RLC_Ser_x_ende_TextBox.Text, RLC_Ser_y_ende_TextBox.Text, RLC_Ser_z_ende_TextBox.Text) Then
+                MessageBox.Show("Kein gültiger wert für die Koordinaten oder Segmente", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+
             If Knoten_Objekt_Nummer_String_mit_Slash(1) <> "0" Then
                 Container_3D.lösche_Knoten_und_Objekt(CInt(Knoten_Objekt_Nummer_String_mit_Slash(1)))
             End If
@@ -261,6 +279,11 @@ Partial Public Class Container_3D_Eingabefenster
                 C_Widerstand = Text_zum_testen
             End If
 
+            If Not Felder_gültig(wire_segmente_TextBox.Text, RLC_Par_x_start_TextBox.Text, RLC_Par_y_start_TextBox.Text, RLC_Par_z_start_TextBox.Text, RLC_Par_x_ende_TextBox.Text, RLC_Par_y_ende_TextBox.Text, RLC_Par_z_ende_TextBox.Text) Then
+                MessageBox.Show("Kein gültiger wert für die Koordinaten oder Segmente", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+
             If Knoten_Objekt_Nummer_String_mit_Slash(1) <> "0" Then
                 Container_3D.lösche_Knoten_und_Objekt(CInt(Knoten_Objekt_Nummer_String_mit_Slash(1)))
             End If
@@ -298,6 +321,13 @@ hinter_validierung:
         ' The image list must hold at least four images, or Item(3) throws.
         PictureBox_Wire_Eingabe.Image = Container_3D_Eingabe_ImageList.Images.Item(3)
     End Sub
+
+    Private Function Felder_gültig(ParamArray Texte() As String) As Boolean
+        For Each Text_Feld As String In Texte
+            If Not IsNumeric(Text_Feld) Then Return False
+        Next
+        Return True
+    End Function
 
 
 End Class
