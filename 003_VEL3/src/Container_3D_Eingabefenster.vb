@@ -207,9 +207,9 @@ Partial Public Class Container_3D_Eingabefenster
     Private Sub Button_Vorschau_Click(sender As Object, e As EventArgs) Handles Button_Vorschau.Click
 
         If Text = "Erstelle Wire" Or Text = "properties Wire" Then
-            ' Only the diameter is checked here. CInt and CDbl on the other fields throw
+            ' All numeric fields are checked here, since CInt and CDbl throw
             ' InvalidCastException when their text is not numeric.
-            If Not IsNumeric(wire_durchmesser_TextBox.Text) Then Return
+            If Not Alle_Felder_numerisch(wire_durchmesser_TextBox, wire_segmente_TextBox, wire_x_start_TextBox, wire_y_start_TextBox, wire_z_start_TextBox, wire_x_ende_TextBox, wire_y_ende_TextBox, wire_z_ende_TextBox) Then Return
             Container_3D.Sub_Titel_an_aus("")
             ' The old markers and preview are cleared before drawing, so only one preview object
             ' is in the scene at a time.
@@ -223,6 +223,7 @@ Partial Public Class Container_3D_Eingabefenster
         ' Each branch has its own If, but the exact Text comparisons mean at most one branch runs
         ' per click.
         If Text = "Erstelle Spannungsquelle" Or Text = "properties Spannungsquelle" Then 'Erstelle Spannungsquelle
+            If Not Alle_Felder_numerisch(wire_segmente_TextBox, Spannungsquelle_x_start_TextBox, Spannungsquelle_y_start_TextBox, Spannungsquelle_z_start_TextBox, Spannungsquelle_x_ende_TextBox, Spannungsquelle_y_ende_TextBox, Spannungsquelle_z_ende_TextBox) Then Return
             Container_3D.Sub_Titel_an_aus("")
             Container_3D.Entferne_Markierungs_Punkte() : Container_3D.Entferne_Vorschau_Objekt()
             Container_3D.zeichne_eine_Spannungsquelle_Vorschau(Spannungsquelle_Name_TextBox.Text, CInt(wire_segmente_TextBox.Text), CDbl(Spannungsquelle_x_start_TextBox.Text), CDbl(Spannungsquelle_y_start_TextBox.Text), CDbl(Spannungsquelle_z_start_TextBox.Text), CDbl(Spannungsquelle_x_ende_TextBox.Text), CDbl(Spannungsquelle_y_ende_TextBox.Text), CDbl(Spannungsquelle_z_ende_TextBox.Text))
@@ -230,12 +231,14 @@ Partial Public Class Container_3D_Eingabefenster
 
 
         If Text = "Erstelle Stromquelle" Or Text = "properties Stromquelle" Then 'Erstelle Stromquelle
+            If Not Alle_Felder_numerisch(wire_segmente_TextBox, Stromquelle_x_start_TextBox, Stromquelle_y_start_TextBox, Stromquelle_z_start_TextBox, Stromquelle_x_ende_TextBox, Stromquelle_y_ende_TextBox, Stromquelle_z_ende_TextBox) Then Return
             Container_3D.Sub_Titel_an_aus("")
             Container_3D.Entferne_Markierungs_Punkte() : Container_3D.Entferne_Vorschau_Objekt()
             Container_3D.zeichne_eine_Stromquelle_Vorschau(Stromquelle_Name_TextBox.Text, CInt(wire_segmente_TextBox.Text), CDbl(Stromquelle_x_start_TextBox.Text), CDbl(Stromquelle_y_start_TextBox.Text), CDbl(Stromquelle_z_start_TextBox.Text), CDbl(Stromquelle_x_ende_TextBox.Text), CDbl(Stromquelle_y_ende_TextBox.Text), CDbl(Stromquelle_z_ende_TextBox.Text))
         End If
 
         If Text = "Erstelle RLC Seriel" Or Text = "properties RLC Seriel" Then 'Erstelle RLC Ser
+            If Not Alle_Felder_numerisch(wire_segmente_TextBox, RLC_Ser_x_start_TextBox, RLC_Ser_y_start_TextBox, RLC_Ser_z_start_TextBox, RLC_Ser_x_ende_TextBox, RLC_Ser_y_ende_TextBox, RLC_Ser_z_ende_TextBox) Then Return
             Container_3D.Sub_Titel_an_aus("")
             Container_3D.Entferne_Markierungs_Punkte() : Container_3D.Entferne_Vorschau_Objekt()
             Container_3D.zeichne_ein_RLC_Vorschau(RLC_Ser_Name_TextBox.Text, CInt(wire_segmente_TextBox.Text), CDbl(RLC_Ser_x_start_TextBox.Text), CDbl(RLC_Ser_y_start_TextBox.Text), CDbl(RLC_Ser_z_start_TextBox.Text), CDbl(RLC_Ser_x_ende_TextBox.Text), CDbl(RLC_Ser_y_ende_TextBox.Text), CDbl(RLC_Ser_z_ende_TextBox.Text))
@@ -243,6 +246,7 @@ Partial Public Class Container_3D_Eingabefenster
         End If
 
         If Text = "Erstelle RLC Parallel" Or Text = "properties RLC Parallel" Then
+            If Not Alle_Felder_numerisch(wire_segmente_TextBox, RLC_Par_x_start_TextBox, RLC_Par_y_start_TextBox, RLC_Par_z_start_TextBox, RLC_Par_x_ende_TextBox, RLC_Par_y_ende_TextBox, RLC_Par_z_ende_TextBox) Then Return
             Container_3D.Sub_Titel_an_aus("")
             Container_3D.Entferne_Markierungs_Punkte() : Container_3D.Entferne_Vorschau_Objekt()
             Container_3D.zeichne_ein_RLC_Vorschau(RLC_Par_Name_TextBox.Text, CInt(wire_segmente_TextBox.Text), CDbl(RLC_Par_x_start_TextBox.Text), CDbl(RLC_Par_y_start_TextBox.Text), CDbl(RLC_Par_z_start_TextBox.Text), CDbl(RLC_Par_x_ende_TextBox.Text), CDbl(RLC_Par_y_ende_TextBox.Text), CDbl(RLC_Par_z_ende_TextBox.Text))
@@ -254,5 +258,12 @@ Partial Public Class Container_3D_Eingabefenster
         Container_3D.TreeView_3D.Enabled = True
 
     End Sub
+
+    Private Function Alle_Felder_numerisch(ParamArray Felder() As TextBox) As Boolean
+        For Each Feld As TextBox In Felder
+            If Not IsNumeric(Feld.Text) Then Return False
+        Next
+        Return True
+    End Function
 
 End Class
