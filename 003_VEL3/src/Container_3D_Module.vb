@@ -133,11 +133,11 @@ Module Container_3D_Module
                     Vergleichs_Wert = 10
                     Kommastelle_Bei_Vergleichs_Wert_1_10 = 1
                     ' From 10 up, the start is scaled into 0.x by the smallest power of ten above
-                    ' it, 0.05 is added, the result is rounded to one decimal and scaled back. 220
-                    ' gives 0.22 + 0.05 = 0.27, rounded 0.3, so 300, with a first step of
+                    ' it, rounded up to one decimal and scaled back. 220
+                    ' gives 0.22, rounded up 0.3, so 300, with a first step of
                     ' Zehner_pot_wert / 10 = 100. Neuer_Startwert therefore never drops below 10
                     ' in this branch.
-                    Neuer_Startwert = Math.Round(x_Start_Value / Zehner_pot_wert + 5 / (Vergleichs_Wert * 10), Kommastelle_Bei_Vergleichs_Wert_1_10)
+                    Neuer_Startwert = Math.Ceiling(x_Start_Value * Vergleichs_Wert / Zehner_pot_wert) / Vergleichs_Wert
                     Neuer_Startwert = CSng(Neuer_Startwert) * Zehner_pot_wert
                     Vergleichs_Wert = Zehner_pot_wert / 10
                 End If
@@ -150,7 +150,7 @@ Module Container_3D_Module
                     If x_Start_Value < 10 Then
                         ' Both sides are compared as Single, so a sum carrying a small rounding
                         ' error from the repeated additions still hits the decade mark. From 10^-6
-                        ' to 10^-1 the step unit is set outright. From 10^0 upward it is divided
+                        ' to 10^0 the step unit is set outright. From 10^1 upward it is divided
                         ' by 10 at each decade, so the step 1/Vergleichs_Wert grows tenfold.
                         If CSng(Neuer_Startwert) = CSng(10 ^ -6) Then Vergleichs_Wert = 1000000
                         If CSng(Neuer_Startwert) = CSng(10 ^ -5) Then Vergleichs_Wert = 100000
@@ -158,7 +158,7 @@ Module Container_3D_Module
                         If CSng(Neuer_Startwert) = CSng(10 ^ -3) Then Vergleichs_Wert = 1000
                         If CSng(Neuer_Startwert) = CSng(10 ^ -2) Then Vergleichs_Wert = 100
                         If CSng(Neuer_Startwert) = CSng(10 ^ -1) Then Vergleichs_Wert = 10
-                        If CSng(Neuer_Startwert) = 10 ^ 0 Then Vergleichs_Wert /= 10
+                        If CSng(Neuer_Startwert) = 10 ^ 0 Then Vergleichs_Wert = 1
                         If CSng(Neuer_Startwert) = 10 ^ 1 Then Vergleichs_Wert /= 10
                         If CSng(Neuer_Startwert) = 10 ^ 2 Then Vergleichs_Wert /= 10
                         If CSng(Neuer_Startwert) = 10 ^ 3 Then Vergleichs_Wert /= 10
@@ -220,7 +220,7 @@ Module Container_3D_Module
                     Next k
                     Vergleichs_Wert = 10
                     Kommastelle_Bei_Vergleichs_Wert_1_10 = 1
-                    Neuer_Startwert = Math.Round(x_Start_Value / Zehner_pot_wert + 5 / (Vergleichs_Wert * 10), Kommastelle_Bei_Vergleichs_Wert_1_10)
+                    Neuer_Startwert = Math.Ceiling(x_Start_Value * Vergleichs_Wert / Zehner_pot_wert) / Vergleichs_Wert
                     Neuer_Startwert = CSng(Neuer_Startwert) * Zehner_pot_wert
                     Vergleichs_Wert = Zehner_pot_wert / 10
                 End If
@@ -236,7 +236,7 @@ Module Container_3D_Module
                         If CSng(Neuer_Startwert) = CSng(10 ^ -3) Then Vergleichs_Wert = 1000
                         If CSng(Neuer_Startwert) = CSng(10 ^ -2) Then Vergleichs_Wert = 100
                         If CSng(Neuer_Startwert) = CSng(10 ^ -1) Then Vergleichs_Wert = 10
-                        If CSng(Neuer_Startwert) = 10 ^ 0 Then Vergleichs_Wert /= 10
+                        If CSng(Neuer_Startwert) = 10 ^ 0 Then Vergleichs_Wert = 1
                         If CSng(Neuer_Startwert) = 10 ^ 1 Then Vergleichs_Wert /= 10
                         If CSng(Neuer_Startwert) = 10 ^ 2 Then Vergleichs_Wert /= 10
                         If CSng(Neuer_Startwert) = 10 ^ 3 Then Vergleichs_Wert /= 10
@@ -301,12 +301,12 @@ Module Container_3D_Module
                             End If
                         Next
                     End If
-                    ' This block writes every integer from 11 to 100 in one pass and then always
+                    ' This block writes every integer after the stored value up to 100 in one pass and then always
                     ' moves Neuer_Startwert to 100. Because the next block tests for at least 100,
                     ' the 100–1000 band runs in the same pass when its box is checked.
                     If CDec(Neuer_Startwert) >= 10 And CDec(Neuer_Startwert) < 100 And Container_3D.CheckBox_3D_10_100MHZ_fine.Checked = True Then
                         'feine Verteilung zwischen 10 und 100 in 1er Schritten von 11 bis 100
-                        For Vorkommastelle As Double = 11 To 100 Step 1
+                        For Vorkommastelle As Double = Math.Floor(CDbl(Neuer_Startwert)) + 1 To 100 Step 1
                             F_Array(UBound(F_Array)) = CDec(Vorkommastelle)
                             ReDim Preserve F_Array(UBound(F_Array) + 1)
                             If Vorkommastelle >= x_Ende_Value Then
@@ -317,8 +317,9 @@ Module Container_3D_Module
                         Neuer_Startwert = 100
                     End If
                     ' This block writes 102, 104 … 998, or stops at the first value at or above
-                    ' x_Ende_Value, and then always appends x_Ende_Value itself. An end that lies
-                    ' on this grid, such as 500, is therefore written twice.
+                    ' x_Ende_Value, and then always appends x_Ende_Value itself, or 1000 when the
+                    ' end lies higher. An end that lies on this grid, such as 500, is therefore
+                    ' written twice.
                     If CDec(Neuer_Startwert) >= 100 And CDec(Neuer_Startwert) < 1000 And Container_3D.CheckBox_3D_100_1000MHZ_fine.Checked = True Then
                         'feine Verteilung zwischen 100 und 1000 in 2er Schritten von 102 bis 998
                         For Vorkommastelle As Double = 102 To 998 Step 2
@@ -330,8 +331,8 @@ Module Container_3D_Module
                             End If
                         Next Vorkommastelle
 
-                        'am Schluß noch den eigentlichen Endfrequenz wert anfügen
-                        F_Array(UBound(F_Array)) = CDec(x_Ende_Value)
+                        'am Schluß noch den eigentlichen Endfrequenz wert anfügen (höchstens 1000)
+                        F_Array(UBound(F_Array)) = CDec(Math.Min(x_Ende_Value, 1000))
                         ReDim Preserve F_Array(UBound(F_Array) + 1)
                         Neuer_Startwert = 1000  'weiter mit dem nächsten Wert oberhalb von 1000
                     End If
