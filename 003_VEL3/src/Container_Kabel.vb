@@ -200,6 +200,7 @@ Public Class Container_Kabel
             For Y As Integer = 0 To Container_Kabel_ContextMenuStrip.Items.Count - 1
                 Container_Kabel_ContextMenuStrip.Items(Y).Visible = False
             Next
+            TreeView_Kabel.SelectedNode = e.Node
             If TreeView_Kabel.SelectedNode.Level = 0 Then
                 If e.Node.Index = 0 Then
                     Container_Kabel_ContextMenuStrip.Items(2).Visible = True
