@@ -19,7 +19,7 @@ Module Container_Kabel_Module
     End Sub
     Sub Lese_Alle_Kabel_Arten(spath As String)
         Dim t_ar() As String = System.IO.File.ReadAllLines(spath)
-        Container_Kabel.TreeView_Kabel.Nodes(1).Nodes.Clear()
+        Container_Kabel.TreeView_Kabel.Nodes(0).Nodes.Clear()
         ' Cable data starts at index 5, after the five header lines; a file of five lines or fewer
         ' adds no nodes.
         For a = 5 To UBound(t_ar)
