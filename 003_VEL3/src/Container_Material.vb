@@ -42,7 +42,9 @@ Public Class Container_Material
         If Not Data_dir.EndsWith("\") Then
             Data_dir &= "\"
         End If
-        Call lvw_SaveData(MaterialList, Data_dir & "data\" & "VEL3_Material.dat")
+        If Not lvw_SaveData(MaterialList, Data_dir & "data\" & "VEL3_Material.dat") Then
+            MessageBox.Show("material data could not be saved !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
     End Sub
 
     Private Sub Material_Daten_import_Button3_Click(sender As Object, e As EventArgs) Handles Material_Daten_import_Button3.Click
@@ -246,8 +248,8 @@ Public Class Container_Material
                 ' values containing spaces or commas split into several tokens.
                 Dim Separators() As String = {",", " ", vbTab}
                 Dim TMP_Array = Return_string.Split(Separators, StringSplitOptions.RemoveEmptyEntries)
-                If IsNumeric(TMP_Array(6)) Then
-                    Modelle_Melde_Fenster.Kondensator_Fit_Er_TextBox3.Text = TMP_Array(6)
+                If IsNumeric(TMP_Array(5)) Then
+                    Modelle_Melde_Fenster.Kondensator_Fit_Er_TextBox3.Text = TMP_Array(5)
                     Material_Datenbank_Aufruf = ""
                     Material_Eigenschaften_selected = Nothing
                     Me.Visible = False
