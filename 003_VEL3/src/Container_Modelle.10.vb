@@ -86,9 +86,10 @@ Partial Public Class Container_Modelle
             If s_data(iii).Length >= 1 Then
                 n_data = s_data(iii).Split(array_separator, StringSplitOptions.RemoveEmptyEntries)
 
-                ' Reading stops at the first line whose first field is not numeric. Later numeric
-                ' lines are ignored, so a header line before the data yields no points.
-                If Not IsNumeric(n_data(0)) Then
+                ' Reading stops at the first line whose first field is not numeric or that has only
+                ' one field. Later numeric lines are ignored, so a header line before the data
+                ' yields no points.
+                If Not IsNumeric(n_data(0)) OrElse UBound(n_data) < 1 Then
                     Exit For
                 Else
 
@@ -202,7 +203,7 @@ Partial Public Class Container_Modelle
         For ii = 0 To anz_out_data - 1
             Modelle__TextBox_Status.AppendText(output_data(ii) & vbNewLine)
             ' The match on "Error" is case-sensitive. Such a line stops the echo and skips
-            ' coefficient parsing, and the sub then returns without setting the error flag.
+            ' coefficient parsing, and the sub then returns with the error flag set.
             If InStr(output_data(ii), "Error") > 0 Then
                 Fehler_aufgetreten = True
                 Exit For
@@ -234,11 +235,11 @@ Partial Public Class Container_Modelle
             If Modelle_Kondensator_CheckBox1.Checked Then
                 Zahl_NachkommaStellen_Begrenzen(k0_solver.ToString("E", CultureInfo.InvariantCulture), CInt(Modelle_Kondensator_TextBox7.Text))
                 Zahl_NachkommaStellen_Begrenzen(r0_solver.ToString("E", CultureInfo.InvariantCulture), CInt(Modelle_Kondensator_TextBox7.Text))
-                Zahl_NachkommaStellen_Begrenzen(r0_solver.ToString("E", CultureInfo.InvariantCulture), CInt(Modelle_Kondensator_TextBox7.Text))
+                Zahl_NachkommaStellen_Begrenzen(c0_solver.ToString("E", CultureInfo.InvariantCulture), CInt(Modelle_Kondensator_TextBox7.Text))
             Else
                 k0_solver.ToString("E", CultureInfo.InvariantCulture)
                 r0_solver.ToString("E", CultureInfo.InvariantCulture)
-                r0_solver.ToString("E", CultureInfo.InvariantCulture)
+                c0_solver.ToString("E", CultureInfo.InvariantCulture)
             End If
 
             Modelle_Kondensator_TextBox8.Text = Nothing
@@ -336,8 +337,10 @@ Partial Public Class Container_Modelle
             neuer_CKT_E_TIEF.BackColor = Knoten_Selektiert_Back_Farbe
             neuer_CKT_E_TIEF.ForeColor = Knoten_Selektiert_Fore_Farbe
             neuer_CKT_E_TIEF.Modelle_Daten_Typ = "Capacitor_UnterKnoten_Daten"
+            aktueller_Node_Kondensator.Parent.Nodes.Add(neuer_CKT_E_TIEF)
 
         Else
+            Kondensator_Fit_Solver_Fehler_wurde_ausgelöst = True
             Exit Sub
         End If
 
