@@ -199,7 +199,7 @@ Partial Public Class Container_Modelle
                     zeile = Replace(zeile, "s", "")
 
                     If IsNothing(zeile) Then
-                        Exit For
+                        Continue For
                     End If
 
                     aufgesplittet = zeile.Split(trenner, System.StringSplitOptions.RemoveEmptyEntries)
