@@ -159,7 +159,7 @@ Partial Public Class Container_Modelle
                     Next
                 End If
 
-                If Not IsNothing(Adapter_Array(2, 0)) Then 'max
+                If Not IsNothing(Adapter_Array(3, 0)) Then 'max
                     For i = 0 To UBound(Adapter_Array, 2)
                         yw_4_d_array(i) = Adapter_Array(3, i)
 
@@ -181,7 +181,8 @@ Partial Public Class Container_Modelle
                 min_y_adapter = CDbl(my_round(min_y_adapter, "ab", 1))
 
                 ' Prevents an empty y range. For example, min 5 and max 5 give min 0.5.
-                If min_y_adapter >= max_y_adapter Then min_y_adapter = max_y_adapter / 10
+                If min_y_adapter >= max_y_adapter Then min_y_adapter = max_y_adapter - Abs(max_y_adapter) * 0.9
+                If min_y_adapter >= max_y_adapter Then max_y_adapter = min_y_adapter + 1
 
                 Dim Legende_array(0) As String
                 Dim Color_array(0) As Color
@@ -231,23 +232,26 @@ Partial Public Class Container_Modelle
                 PictureBox_Power_Clamp_Legende.Visible = True
 
                 zeichne_2D_legende(PictureBox_GND_Clamp_Legende, Legende_array, Color_array)
-                PictureBox_Power_Clamp_Legende.Visible = True
+                PictureBox_GND_Clamp_Legende.Visible = True
 
                 zeichne_2D_legende(PictureBox_Pullup_Legende, Legende_array, Color_array)
-                PictureBox_Power_Clamp_Legende.Visible = True
+                PictureBox_Pullup_Legende.Visible = True
 
                 zeichne_2D_legende(PictureBox_Pulldown_Legende, Legende_array, Color_array)
-                PictureBox_Power_Clamp_Legende.Visible = True
+                PictureBox_Pulldown_Legende.Visible = True
 
                 zeichne_2D_legende(PictureBox_Rising_Legende, Legende_array, Color_array)
-                PictureBox_Power_Clamp_Legende.Visible = True
+                PictureBox_Rising_Legende.Visible = True
 
                 zeichne_2D_legende(PictureBox_Falling_Legende, Legende_array, Color_array)
-                PictureBox_Power_Clamp_Legende.Visible = True
+                PictureBox_Falling_Legende.Visible = True
 
 
             End If
         End If
+
+        Zeichen_Stift.Dispose()
+        Beschriftung.Dispose()
 
     End Sub
 
