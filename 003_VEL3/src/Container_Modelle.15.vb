@@ -23,6 +23,7 @@ Partial Public Class Container_Modelle
         ' while it is written.
         Dim fs As New System.IO.FileStream(spath, System.IO.FileMode.Create, System.IO.FileAccess.ReadWrite, System.IO.FileShare.Read)
         Dim sw As New System.IO.StreamWriter(fs)
+        Try
         Label_IBIS_Modelle_Status.Text = "save data to  : " & nur_FileName(spath)
 
         Dim aktNode As My_Modelle_Node
@@ -53,10 +54,12 @@ Partial Public Class Container_Modelle
             Next Zeile_Index
         Next
         sw.WriteLine("[End]")
+        Finally
         ' The writer is closed before the stream so that its buffered text reaches the file.
         sw.Close() : fs.Close()
         sw.Dispose()
         fs.Dispose()
+        End Try
         Label_IBIS_Modelle_Status.Visible = False
         ProgressBar_IBIS_Modelle_Status.Visible = False
     End Sub
@@ -149,11 +152,11 @@ Partial Public Class Container_Modelle
         Dim separatoren() As String = {" ", vbTab}
         For i = 0 To UBound(aktueller_Node_IBIS.Modelle_Orginal_Daten)
             ' InStr = 1 accepts the keyword only at the very start of the line.
-            If InStr(aktueller_Node_IBIS.Modelle_Orginal_Daten(i), "[Voltage range]") = 1 Then
+            If InStr(1, aktueller_Node_IBIS.Modelle_Orginal_Daten(i), "[Voltage range]", CompareMethod.Text) = 1 Then
                 Dim values As Object = aktueller_Node_IBIS.Modelle_Orginal_Daten(i).Split(separatoren, System.StringSplitOptions.RemoveEmptyEntries)
-                If IsNumeric(wandle_text_mit_n_p_f_in_ENG(values(0))) Then
-                    Spannungsversorgung = CDbl(wandle_text_mit_n_p_f_in_ENG(values(0)))
-                    Spannungsversorgung = "" : Exit For
+                If UBound(values) >= 2 AndAlso IsNumeric(wandle_text_mit_n_p_f_in_ENG(values(2))) Then
+                    Spannungsversorgung = CDbl(wandle_text_mit_n_p_f_in_ENG(values(2)))
+                    Exit For
                 End If
             End If
         Next i
