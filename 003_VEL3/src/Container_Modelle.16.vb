@@ -227,11 +227,11 @@ Partial Public Class Container_Modelle
         ' current into V(KPD) with the same value in volts. The names V_C_C_pu/pd and V_PQ_pu/pd
         ' with suffix 1 and 2 must match what the model generator emits. If I(V_PQ_pd1),
         ' I(V_PQ_pu2) or the denominator is zero at a time point, the expression divides by zero.
-        Model_IBIS2Spice_TextBox.AppendText("B_KPD 0 KPD I=-1*(((I(V_C_C_pu1)-I(V_C_C_pd1))*I(V_PQ_pd2)/I(V_PQ_pd1))-(I(V_C_C_pu2)-I(V_C_C_pd2))+I(V_i_Rup_50)+(I(V_PQ_pu1)/I(V_PQ_pu2)*I(V_i_Rdown_50))) / (I(V_PQ_pd1)-(I(V_PQ_pd2)/I(V_PQ_pu2)*I(V_PQ_pu1)))" + vbCrLf)
+        Model_IBIS2Spice_TextBox.AppendText("B_KPD 0 KPD I=-1*((I(V_C_C_pu1)-I(V_C_C_pd1))-((I(V_C_C_pu2)-I(V_C_C_pd2))*I(V_PQ_pu1)/I(V_PQ_pu2))+I(V_i_Rup_50)+(I(V_PQ_pu1)/I(V_PQ_pu2)*I(V_i_Rdown_50))) / (I(V_PQ_pd1)-(I(V_PQ_pd2)/I(V_PQ_pu2)*I(V_PQ_pu1)))" + vbCrLf)
         Model_IBIS2Spice_TextBox.AppendText("R_KPD 0 KPD 1" + vbCrLf)
 
         Model_IBIS2Spice_TextBox.AppendText(vbCrLf)
-        Model_IBIS2Spice_TextBox.AppendText("B_KPU 0 KPU I=-1*(((I(V_C_C_pu2)-I(V_C_C_pd2))*I(V_PQ_pu1)/I(V_PQ_pu2))-(I(V_C_C_pu1)-I(V_C_C_pd1))+I(V_i_Rdown_50)-(I(V_PQ_pd2)/I(V_PQ_pd1)*I(V_i_Rup_50))) / (I(V_PQ_pu2)-(I(V_PQ_pu1)/I(V_PQ_pd1)*I(V_PQ_pd2)))" + vbCrLf)
+        Model_IBIS2Spice_TextBox.AppendText("B_KPU 0 KPU I=-1*((I(V_C_C_pu2)-I(V_C_C_pd2))-((I(V_C_C_pu1)-I(V_C_C_pd1))*I(V_PQ_pd2)/I(V_PQ_pd1))+I(V_i_Rdown_50)-(I(V_PQ_pd2)/I(V_PQ_pd1)*I(V_i_Rup_50))) / (I(V_PQ_pu2)-(I(V_PQ_pu1)/I(V_PQ_pd1)*I(V_PQ_pd2)))" + vbCrLf)
         Model_IBIS2Spice_TextBox.AppendText("R_KPU 0 KPU 1" + vbCrLf)
 
         Model_IBIS2Spice_TextBox.AppendText(vbCrLf)
