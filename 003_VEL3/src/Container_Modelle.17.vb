@@ -55,9 +55,9 @@ Partial Public Class Container_Modelle
         ' 3. The result is "-b <in> -o <out> " with a trailing space.
         Dim comm(99) As String
         comm(0) = "-b"
-        comm(1) = in_data
+        comm(1) = """" & in_data & """"
 
-        comm(2) = "-o " & output
+        comm(2) = "-o """ & output & """"
         For i As Integer = 0 To UBound(comm)
             If comm(i) = "" Then Exit For
             arguments = arguments & comm(i) & " "
@@ -85,6 +85,7 @@ Partial Public Class Container_Modelle
             prc2.Close()
             Exit Sub
         End If
+        prc2.Close()
 
         Dim msg_result As String() = Nothing
 
@@ -279,13 +280,15 @@ Partial Public Class Container_Modelle
             g.DrawString("CComp down : " & CComp_down, myFont, myBrush, 450, a)
             a = a + a_du
         End If
+        If PictureBox_IBIS_2_Spice.Image IsNot Nothing Then PictureBox_IBIS_2_Spice.Image.Dispose()
         PictureBox_IBIS_2_Spice.Image = Nothing
         ' Normal mode draws the bitmap unscaled, so the pixel positions above hold.
         PictureBox_IBIS_2_Spice.SizeMode = PictureBoxSizeMode.Normal
         PictureBox_IBIS_2_Spice.Image = Bmp
 
         Bmp = Nothing
-        g = Nothing
+        g.Dispose()
+        myFont.Dispose()
 
     End Sub
 
