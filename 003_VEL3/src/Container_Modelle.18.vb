@@ -20,7 +20,7 @@ Partial Public Class Container_Modelle
             temper_file = SaveFileDialog1.FileName
             var_Datei_mit_Pfad = temper_file
             ' The symbol file gets the same base name as the library, next to it.
-            var_Datei_mit_Pfad_asy = Replace(SaveFileDialog1.FileName, ".lib", ".asy")
+            var_Datei_mit_Pfad_asy = System.IO.Path.ChangeExtension(SaveFileDialog1.FileName, ".asy")
 
             '********************************************************************************
             Dim I As Integer
@@ -151,7 +151,7 @@ Partial Public Class Container_Modelle
                     Model_IBIS2Spice_TextBox.AppendText("+ " + x3.ToString("E") + " " + y1.ToString("E") + "," + vbNewLine)
                     Model_IBIS2Spice_TextBox.AppendText("+)" + vbNewLine)
                 Else
-                    Model_IBIS2Spice_TextBox.AppendText(" (" + x3.ToString("E") + ", " + y1.ToString("E") + ")")
+                    Model_IBIS2Spice_TextBox.AppendText(" (" + x3.ToString("E") + ", " + y1.ToString("E") + ")" + vbNewLine)
                 End If
 
             Else
@@ -197,7 +197,7 @@ Partial Public Class Container_Modelle
                     Model_IBIS2Spice_TextBox.AppendText("+ " + x3.ToString("E") + " " + y1.ToString("E") + "," + vbNewLine)
                     Model_IBIS2Spice_TextBox.AppendText("+)" + vbNewLine)
                 Else
-                    Model_IBIS2Spice_TextBox.AppendText(" (" + x3.ToString("E") + ", " + y1.ToString("E") + ")")
+                    Model_IBIS2Spice_TextBox.AppendText(" (" + x3.ToString("E") + ", " + y1.ToString("E") + ")" + vbNewLine)
                 End If
 
             Else
