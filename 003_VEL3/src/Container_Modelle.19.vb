@@ -153,6 +153,8 @@ Partial Public Class Container_Modelle
 
         End If
 
+        myprocess.Close()
+
 
         ' ------------ read K.raw - file ------------ 
 
