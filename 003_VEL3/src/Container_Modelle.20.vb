@@ -286,7 +286,11 @@ Partial Public Class Container_Modelle
 				Spannung = aktueller_Node_IBIS.Modelle_IBIS_Power_Clamp(0, k)
 				Strom = aktueller_Node_IBIS.Modelle_IBIS_Power_Clamp(i, k)
 
-				Model_IBIS2Spice_TextBox.AppendText("+ " & Spannung.ToString("E") & " " & Strom.ToString("E") & "," & vbCrLf)
+				If k = Anzahl_Messpunkte Then
+					Model_IBIS2Spice_TextBox.AppendText("+ " & Spannung.ToString("E") & " " & Strom.ToString("E") & "" & vbCrLf)
+				Else
+					Model_IBIS2Spice_TextBox.AppendText("+ " & Spannung.ToString("E") & " " & Strom.ToString("E") & "," & vbCrLf)
+				End If
 			Next k
 			Spannung2 = aktueller_Node_IBIS.Modelle_IBIS_Power_Clamp(i, Anzahl_Messpunkte)
 			Model_IBIS2Spice_TextBox.AppendText("+)" & vbCrLf)
@@ -310,7 +314,11 @@ Partial Public Class Container_Modelle
 				Spannung = aktueller_Node_IBIS.Modelle_IBIS_GND_Clamp(0, k)
 				Strom = aktueller_Node_IBIS.Modelle_IBIS_GND_Clamp(i, k)
 
-				Model_IBIS2Spice_TextBox.AppendText("+ " & Spannung.ToString("E") & " " & Strom.ToString("E") & "," & vbCrLf)
+				If k = Anzahl_Messpunkte Then
+					Model_IBIS2Spice_TextBox.AppendText("+ " & Spannung.ToString("E") & " " & Strom.ToString("E") & "" & vbCrLf)
+				Else
+					Model_IBIS2Spice_TextBox.AppendText("+ " & Spannung.ToString("E") & " " & Strom.ToString("E") & "," & vbCrLf)
+				End If
 			Next k
 			Spannung2 = aktueller_Node_IBIS.Modelle_IBIS_GND_Clamp(i, Anzahl_Messpunkte)
 			Model_IBIS2Spice_TextBox.AppendText("+)" & vbCrLf)
@@ -332,7 +340,11 @@ Partial Public Class Container_Modelle
 				Strom = aktueller_Node_IBIS.Modelle_IBIS_PullUp(i, k)
 
 
-				Model_IBIS2Spice_TextBox.AppendText("+ " & Spannung.ToString("E") & " " & Strom.ToString("E") & "," & vbCrLf)
+				If k = Anzahl_Messpunkte Then
+					Model_IBIS2Spice_TextBox.AppendText("+ " & Spannung.ToString("E") & " " & Strom.ToString("E") & "" & vbCrLf)
+				Else
+					Model_IBIS2Spice_TextBox.AppendText("+ " & Spannung.ToString("E") & " " & Strom.ToString("E") & "," & vbCrLf)
+				End If
 
 			Next k
 			Model_IBIS2Spice_TextBox.AppendText("+)" & vbCrLf)
@@ -352,7 +364,11 @@ Partial Public Class Container_Modelle
 				Strom = aktueller_Node_IBIS.Modelle_IBIS_PullDown(i, k)
 
 
-				Model_IBIS2Spice_TextBox.AppendText("+ " & Spannung.ToString("E") & " " & Strom.ToString("E") & "," & vbCrLf)
+				If k = Anzahl_Messpunkte Then
+					Model_IBIS2Spice_TextBox.AppendText("+ " & Spannung.ToString("E") & " " & Strom.ToString("E") & "" & vbCrLf)
+				Else
+					Model_IBIS2Spice_TextBox.AppendText("+ " & Spannung.ToString("E") & " " & Strom.ToString("E") & "," & vbCrLf)
+				End If
 			Next k
 			Model_IBIS2Spice_TextBox.AppendText("+)" & vbCrLf)
 			Model_IBIS2Spice_TextBox.AppendText(vbCrLf)
