@@ -27,7 +27,7 @@ Partial Public Class Container_Modelle
             ' The symbol file takes the chosen .lib name with .asy in place of .lib. The
             ' subcircuit name, the symbol Value and its ModelFile all use this base name, so they
             ' stay in step.
-            str_Asy_Name = Replace(str_Lib_Name, ".lib", ".asy")
+            str_Asy_Name = System.IO.Path.ChangeExtension(str_Lib_Name, ".asy")
 
             ' Fills Ku_up_1 and Ku_dn_1 before any text is written. They are read later with row 0
             ' as time and row 1 as factor, and UBound on an array left as Nothing would throw
@@ -119,7 +119,7 @@ Partial Public Class Container_Modelle
             Call Model_IBIS2Spice_TextBox.AppendText("C_Comp_pd" & " " & "PWR_GND" & " " & "out" & " " & cPd.ToString & vbCrLf)
 
             ' Pin GND (1) (PWR_GND)
-            ulimit = 100
+            ulimit = Math.Abs(CDbl(wandle_text_mit_n_p_f_in_ENG(TextBox_IBIS_U_min_max_Clamp.Text)))
             ' UBound on dimension 2 is the last column index. Only tables with more than three
             ' points (N > 2) are written; shorter ones leave just a "No Clamp" comment line.
             N = UBound(Me.aktueller_Node_IBIS.Modelle_IBIS_Power_Clamp, 2)
@@ -169,7 +169,7 @@ Partial Public Class Container_Modelle
                     Call Model_IBIS2Spice_TextBox.AppendText("+)" & vbCrLf) ' Enad
                 Else ' Pspice
 
-                    Call Model_IBIS2Spice_TextBox.AppendText(" (" + neg_ulimit.ToString("E") + ", " & temp_uy.ToString("E") & ")")
+                    Call Model_IBIS2Spice_TextBox.AppendText(" (" + neg_ulimit.ToString("E") + ", " & temp_uy.ToString("E") & ")" & vbCrLf)
 
                 End If
             Else
@@ -218,6 +218,8 @@ Partial Public Class Container_Modelle
                 If IBIS_Modell_PSpiceformat = False Then ' LT SPICE
                     Call Model_IBIS2Spice_TextBox.AppendText("+)" & vbCrLf) ' Enad
 
+                Else
+                    Call Model_IBIS2Spice_TextBox.AppendText(vbCrLf)
                 End If
             Else
                 Call Model_IBIS2Spice_TextBox.AppendText("* No Clamp GND" & vbCrLf)
@@ -496,13 +498,13 @@ Partial Public Class Container_Modelle
         C_Package_IBIS = Pin_Info_C_Typ_TXB.Text
 
         ' Plausibbilitycheck and correcting
-        If Not IsNumeric(R_Package_IBIS) Then
+        If Not IsNumeric(wandle_text_mit_n_p_f_in_ENG(R_Package_IBIS)) Then
             R_Package_IBIS = "1e-12"
         End If
-        If Not IsNumeric(L_Package_IBIS) Then
+        If Not IsNumeric(wandle_text_mit_n_p_f_in_ENG(L_Package_IBIS)) Then
             L_Package_IBIS = "1e-12"
         End If
-        If Not IsNumeric(C_Package_IBIS) Then
+        If Not IsNumeric(wandle_text_mit_n_p_f_in_ENG(C_Package_IBIS)) Then
             C_Package_IBIS = "1e-12"
         End If
 
