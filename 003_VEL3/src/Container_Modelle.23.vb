@@ -52,7 +52,7 @@ Partial Public Class Container_Modelle
             Next
 
             Anzhal_Durchlaufe = Anzhal_Durchlaufe + 1
-            If Anzhal_Durchlaufe = Max_Anzhal_durchlaeufe Then Fehler_Schwelle_Steigung_L1_wurde_Wert_Erreicht = True
+            If Anzhal_Durchlaufe >= Max_Anzhal_durchlaeufe Then Fehler_Schwelle_Steigung_L1_wurde_Wert_Erreicht = True
 
 
             ' The limit compared below is an absolute slope of 10000 in Y units per X unit.
@@ -211,10 +211,11 @@ Partial Public Class Container_Modelle
             Next
 
             Anzhal_Durchlaufe = Anzhal_Durchlaufe + 1
-            If Anzhal_Durchlaufe = Max_Anzhal_durchlaeufe Then Fehler_Schwelle_Steigung_L1_wurde_Wert_Erreicht = True
+            If Anzhal_Durchlaufe >= Max_Anzhal_durchlaeufe Then Fehler_Schwelle_Steigung_L1_wurde_Wert_Erreicht = True
             If Math.Abs(regresI(1)) >= Fehler_Schwelle_Steigung_L1 Then
                 Fehler_Schwelle_Steigung_L1_wurde_Wert_Erreicht = True
 
+                regresI = New RegressionObject()
                 regresI.Degree = 1
                 Endpunkt = UBound(X_Daten_in) - Abtast_schritt_anzahl * (Anzhal_Durchlaufe - 2)
                 ' When the slope first reaches the threshold, the fit is redone up to the window
