@@ -214,10 +214,10 @@ Partial Public Class Container_Modelle
         If Not IsNothing(Modelle_Induktivitaet_L_von_Strom_Strom_max_TextBox4.Text) Then
             If Not Modelle_Induktivitaet_L_von_Strom_Strom_max_TextBox4.Text = "" Then
 
-                Dim y_Wert_Max_L_von_Strom As Double = CDbl(Modelle_Induktivitaet_L_von_Strom_Strom_max_TextBox4.Text)
-                Dim y_Wert_Min_L_von_Strom As Double = CDbl(Modelle_Induktivitaet_L_von_Strom_Strom_min_TextBox5.Text)
-                Dim y2_Wert_Max_L_von_Strom As Double = CDbl(Modelle_Induktivitaet_L_von_Strom_L_max_TextBox9.Text)
-                Dim y2_Wert_Min_L_von_Strom As Double = CDbl(Modelle_Induktivitaet_L_von_Strom_L_min_TextBox10.Text)
+                Dim y_Wert_Max_L_von_Strom As Double
+                Dim y_Wert_Min_L_von_Strom As Double
+                Dim y2_Wert_Max_L_von_Strom As Double
+                Dim y2_Wert_Min_L_von_Strom As Double
 
                 Modelle_Induktivitaet_L_von_Strom_L_max_TextBox9.Text = wandle_text_mit_n_p_f_in_ENG(Modelle_Induktivitaet_L_von_Strom_L_max_TextBox9.Text)
                 If IsNumeric(Modelle_Induktivitaet_L_von_Strom_L_max_TextBox9.Text) Then
@@ -261,7 +261,8 @@ Partial Public Class Container_Modelle
                                     Dim font_legende As New System.Drawing.Font("Arial", 8)
                                     zeichne_Chart_mit_Koordinaten(Modelle_Induktivitaet_L_von_Strom_PictureBox1, 50, 50, 50, 50, _
                                                              x_Achse_logarithmisch, y_Achse_logarithmisch, y_Wert_Min_L_von_Strom, _
-                                                             y_Wert_Max_L_von_Strom, y2_Wert_Min_L_von_Strom, y2_Wert_Max_L_von_Strom, "t[s]", "i[A]", font_legende)
+                                                             y_Wert_Max_L_von_Strom, y2_Wert_Min_L_von_Strom, y2_Wert_Max_L_von_Strom, "i[A]", "L[H]", font_legende)
+                                    font_legende.Dispose()
 
                                     If IsNothing(aktueller_Node_Induktivitaet) = False Then
 
@@ -304,7 +305,7 @@ Partial Public Class Container_Modelle
                                                 ' text means data points are currently shown.
                                                 If ShowDataPoints_L_von_Strom_ToolStripMenuItem.Text = "data points off" Then NullpunkteAnzeigen = True
 
-                                                If Not IsNothing(Titel_for_Data_Legende(0)) Then ' da sonst letzte Legende bestehen bleibt, wenn etwas gelöscht wird von Hand
+                                                If Titel_for_Data_Legende.Length > 0 Then ' da sonst letzte Legende bestehen bleibt, wenn etwas gelöscht wird von Hand
                                                     For L_von_Strom_Knoten As Integer = 0 To UBound(selected_Node_Array, 1) - 1
 
                                                         Modelle_pen.Color = System.Drawing.ColorTranslator.FromWin32(selected_Node_Array(L_von_Strom_Knoten).Modelle_data_Node_Strich_Farbe)
@@ -329,10 +330,11 @@ Partial Public Class Container_Modelle
 
                                                     Next
 
-                                                    PictureBox_Modelle_Legende_Kondensator.Visible = True
+                                                    PictureBox_Modelle_Legende_Induktivitaet_L_von_Strom.Visible = True
 
-                                                    zeichne_2D_legende(PictureBox_Modelle_Legende_Kondensator, Titel_for_Data_Legende, Titel_for_Data_Legende_Farben)
+                                                    zeichne_2D_legende(PictureBox_Modelle_Legende_Induktivitaet_L_von_Strom, Titel_for_Data_Legende, Titel_for_Data_Legende_Farben)
                                                 End If
+                                                Modelle_pen.Dispose()
 
 
                                             End If
