@@ -246,8 +246,13 @@ Partial Public Class Container_Modelle
             End If
 
             If was_zoom = "x" Then
+                If IsNothing(Aktueller_Node.x_data_Node) = True Then Exit Sub
                 Me.TextBox_Frequenz_Min_Impedanz_Inductor.Text = Math.Round(Aktueller_Node.x_data_Node(LBound(Aktueller_Node.x_data_Node)), anzahl_nullen, MidpointRounding.AwayFromZero).ToString
-                Me.TextBox_Frequenz_Max_Impedanz_Inductor.Text = Math.Round(Aktueller_Node.x_data_Node(UBound(Aktueller_Node.x_data_Node)), anzahl_nullen, MidpointRounding.AwayFromZero).ToString
+                If Aktueller_Node.x_data_Node(UBound(Aktueller_Node.x_data_Node)) = 0 Then
+                    Me.TextBox_Frequenz_Max_Impedanz_Inductor.Text = Math.Round(Aktueller_Node.x_data_Node(UBound(Aktueller_Node.x_data_Node) - 1), anzahl_nullen, MidpointRounding.AwayFromZero).ToString
+                Else
+                    Me.TextBox_Frequenz_Max_Impedanz_Inductor.Text = Math.Round(Aktueller_Node.x_data_Node(UBound(Aktueller_Node.x_data_Node)), anzahl_nullen, MidpointRounding.AwayFromZero).ToString
+                End If
             End If
 
             If was_zoom = "y" Then
