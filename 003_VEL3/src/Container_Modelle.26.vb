@@ -79,6 +79,8 @@ Partial Public Class Container_Modelle
                     Frequenz_Punkte_Re(f) = max_Realteil
                     Frequenz_Punkte_Im(f) = max_Imaginaerteil
                     x_data = 2
+                    max_Realteil = New Decimal(-10000000)
+                    max_Imaginaerteil = New Decimal(-10000000)
                 End If
 
                 If f >= 2 Then
@@ -202,11 +204,14 @@ Partial Public Class Container_Modelle
             Loop
 
             ' The last point is set to the exact end value, because the repeated step additions
-            ' can drift past rechts and skip it. Index anzFrequenz is not written in this branch
-            ' and stays 0.
+            ' can drift past rechts and skip it. Index anzFrequenz is not written in this branch,
+            ' so the arrays are cut to anzFrequenz points.
             Frequenz_Punkte(anzFrequenz - 1) = 10 ^ x_data_Vater(UBound(x_data_Vater) - 1)
             Frequenz_Punkte_Re(anzFrequenz - 1) = y_data_Re_Vater(UBound(y_data_Re_Vater) - 1)
             Frequenz_Punkte_Im(anzFrequenz - 1) = y_data_Im_Vater(UBound(y_data_Im_Vater) - 1)
+            ReDim Preserve Frequenz_Punkte(anzFrequenz - 1)
+            ReDim Preserve Frequenz_Punkte_Re(anzFrequenz - 1)
+            ReDim Preserve Frequenz_Punkte_Im(anzFrequenz - 1)
 
         End If
 
@@ -280,7 +285,7 @@ Partial Public Class Container_Modelle
                 Dim i As Integer
                 ' Each point is expected to lie inside the source x range, so that a segment
                 ' i..i+1 is found.
-                For i = 0 To UBound(x_data_Vater) - 1
+                For i = 0 To UBound(x_data_Vater) - 2
 
                     If f_punkte_aktuell >= x_data_Vater(i) And f_punkte_aktuell <= x_data_Vater(i + 1) Then
                         Exit For
@@ -348,6 +353,7 @@ Partial Public Class Container_Modelle
     Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Vorschau_Impedanz_mit_Geometrie_Button.Click
         Dim Node_By_Name As My_Modelle_Node = Nothing
         Dim aktueller_Knoten As My_Modelle_Node = TreeView_Modelle_parameter.SelectedNode
+        If aktueller_Knoten Is Nothing Then Exit Sub
         ' A level-1 node is used directly and a level-2 node is replaced by its parent. Any other
         ' level passes Nothing.
         If aktueller_Knoten.Level = 1 Then Node_By_Name = aktueller_Knoten
