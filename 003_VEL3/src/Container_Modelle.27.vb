@@ -72,7 +72,7 @@ Partial Public Class Container_Modelle
 
                 Dim A_Feld_TextBox As New TextBox
                 A_Feld_TextBox.Visible = False
-                For i = 0 To UBound(aktueller_Node_Impedance.x_data_Node, 1) - 1
+                For i = 0 To UBound(aktueller_Node_Impedance.x_data_Node, 1)
 
                     'munge calculation - Inductance
                     Inductresitanz(i) = aktueller_Node_Impedance.y_data_Node_IM(i) / (2 * Math.PI * aktueller_Node_Impedance.x_data_Node(i) * 1000000.0)
@@ -330,9 +330,14 @@ Partial Public Class Container_Modelle
 
                             For k = 1 To anzahl_segmente
 
-                                ' Names here follow "L" & wire & segment, the order the LTspice
-                                ' ladder without power loss uses for its elements.
-                                K_Text = K_Text & " L" & k.ToString & pri.ToString() & " "
+                                ' Names here follow the order each LTspice ladder uses for its
+                                ' elements: "L" & wire & segment without power loss, and
+                                ' "L" & segment & wire with power loss.
+                                If power_loss_CheckBox.Checked = True Then
+                                    K_Text = K_Text & " L" & pri.ToString() & k.ToString & " "
+                                Else
+                                    K_Text = K_Text & " L" & k.ToString & pri.ToString() & " "
+                                End If
 
                             Next
 
