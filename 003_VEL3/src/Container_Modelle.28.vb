@@ -25,6 +25,7 @@ Partial Public Class Container_Modelle
                 Main_node = aktueller_Node_nach_Maus_click_auf_TreeView.Parent
 
                 aktueller_Node_nach_Maus_click_auf_TreeView.Remove()
+                If IsNothing(Main_node.FirstNode) = False Then
                 Main_node.FirstNode.BackColor = Knoten_Selektiert_Back_Farbe
                 Main_node.FirstNode.ForeColor = Knoten_Selektiert_Fore_Farbe
                 aktueller_Node_nach_Maus_click_auf_TreeView = Main_node.FirstNode
@@ -34,6 +35,7 @@ Partial Public Class Container_Modelle
                 ' slot, and one real entry gives UBound 1.
                 Selektierte_Knoten_zum_Anzeigen(UBound(Selektierte_Knoten_zum_Anzeigen)) = Main_node.FirstNode
                 ReDim Preserve Selektierte_Knoten_zum_Anzeigen(UBound(Selektierte_Knoten_zum_Anzeigen) + 1)
+                End If
                 Zeige_core_Data_Tab_Mue_Strich_Mue_Strich_Strich(Selektierte_Knoten_zum_Anzeigen)
 
                 Me.TreeView_Modelle_parameter.SelectedNode = Me.TreeView_Modelle_parameter.Nodes(1)
@@ -306,7 +308,7 @@ Partial Public Class Container_Modelle
 
         If Gew_Node.GetNodeCount(True) = 1 Then
             aktueller_Node = Gew_Node.Nodes(0)
-        Else
+        ElseIf Gew_Node.Nodes.Count > 1 Then
             aktueller_Node = Gew_Node.Nodes(1)
         End If
 
@@ -441,7 +443,7 @@ Partial Public Class Container_Modelle
                 If n.GetNodeCount(True) = 1 Then
                     Inductor_zeige_Impedanz_und_Geometrie(n.Nodes(0))
                 Else
-                    If aktueller_Node_nach_Maus_click_auf_TreeView.Tag = "Hauptknoten_Mue_Strich_Mue_Strich_Strich" Then
+                    If aktueller_Node_nach_Maus_click_auf_TreeView.Tag = "Hauptknoten_Mue_Strich_Mue_Strich_Strich" AndAlso n.Nodes.Count > 1 Then
                         Inductor_zeige_Impedanz_und_Geometrie(n.Nodes(1))
                     End If
                     If aktueller_Node_nach_Maus_click_auf_TreeView.Tag = "Hauptknoten_Impedance_aus_Z1P" Then
@@ -473,9 +475,9 @@ Partial Public Class Container_Modelle
             Zeichne_Impedanz(PictureBox_Mag_Impedanz_Inductor, PictureBox_Phase_Impedanz_Inductor)
 
             If aktueller_Node_nach_Maus_click_auf_TreeView.Level = 1 Then
-                ' This tag expects the clicked node to have at least two children, since Nodes(1)
-                ' is read without a count check.
-                If aktueller_Node_nach_Maus_click_auf_TreeView.Tag = "Hauptknoten_Mue_Strich_Mue_Strich_Strich" Then
+                ' This tag reads Nodes(1), so it only runs when the clicked node has at least two
+                ' children.
+                If aktueller_Node_nach_Maus_click_auf_TreeView.Tag = "Hauptknoten_Mue_Strich_Mue_Strich_Strich" AndAlso aktueller_Node_nach_Maus_click_auf_TreeView.Nodes.Count > 1 Then
                     Inductor_zeige_Impedanz_und_Geometrie(aktueller_Node_nach_Maus_click_auf_TreeView.Nodes(1))
                 End If
                 If aktueller_Node_nach_Maus_click_auf_TreeView.Tag = "Hauptknoten_Impedance_aus_Z1P" Then
