@@ -33,8 +33,8 @@ Partial Public Class Container_Modelle
                                     ' checks for zero or below depend on them.
                                     y_Achse_Mag_Log_S_Parameter = RadioButton_log_Mag_Impedanz_Inductor.Checked
                                     y_Achse_Phase_Log_S_Parameter = RadioButton_Log_Phase_Impedanz_Inductor.Checked
-                                    If (x_Achse_Log_S_Parameter = True) And (x_Achse_Start_Wert_S_Parameter <= 0) Then
-                                        x_Achse_Start_Wert_S_Parameter = 1
+                                    If (x_Achse_Log_S_Parameter = True) And (CDbl(TextBox_Frequenz_Min_Impedanz_Inductor.Text) <= 0) Then
+                                        TextBox_Frequenz_Min_Impedanz_Inductor.Text = "1"
                                     End If
                                     ' On a log axis a minimum of zero or below has no position, so
                                     ' it becomes 0.1. This runs before the min/max check further
@@ -115,6 +115,7 @@ Partial Public Class Container_Modelle
                                     ' and lower chart.
                                     Module_Grafik_erzeugen.zeichne_Chart_mit_Koordinaten(p_box_oben, Zeichenbereich_offset_links_S_Parameter, Zeichenbereich_offset_rechts_S_Parameter, Zeichenbereich_offset_oben_S_Parameter, Zeichenbereich_offset_unten_S_Parameter, x_Achse_Log_S_Parameter, y_Achse_Mag_Log_S_Parameter, x_Achse_Start_Wert_S_Parameter, x_Achse_Ende_Wert_S_Parameter, y_Achse_Start_Wert_Mag_S_Parameter, y_Achse_Ende_Wert_Mag_S_Parameter, x_Einheit, y_Einheit, Zeichenfont)
                                     Module_Grafik_erzeugen.zeichne_Chart_mit_Koordinaten(p_box_unten, Zeichenbereich_offset_links_S_Parameter, Zeichenbereich_offset_rechts_S_Parameter, Zeichenbereich_offset_oben_S_Parameter, Zeichenbereich_offset_unten_S_Parameter, x_Achse_Log_S_Parameter, y_Achse_Phase_Log_S_Parameter, x_Achse_Start_Wert_S_Parameter, x_Achse_Ende_Wert_S_Parameter, y_Achse_Start_Wert_Phase_S_Parameter, y_Achse_Ende_Wert_Phase_S_Parameter, x_Einheit, y_Einheit_Phase, Zeichenfont)
+                                    Zeichenfont.Dispose()
 
                                 End If
                             End If
