@@ -142,6 +142,8 @@ Partial Public Class Container_Modelle
                                             zeichne_Chart_mit_Daten_X_Y(PictureBox_Phase_Impedanz_Inductor, Zeichenbereich_offset_links_Impedanz_Inductor, Zeichenbereich_offset_rechts_Impedanz_Inductor, Zeichenbereich_offset_oben_Impedanz_Inductor, Zeichenbereich_offset_unten_Impedanz_Inductor, X_Achse_Log, Y_Achse_Log_Phase, x_Achse_Start_Wert_Impedanz_Inductor, x_Achse_Ende_Wert_Impedanz_Inductor, y_Achse_Start_Wert_Phase_Impedanz_Inductor, y_Achse_Ende_Wert_Phase_Impedanz_Inductor, 1, n_colect(Collect_counter).x_data_Node, n_colect(Collect_counter).y_data_Node_IM, pen, zeige_daten_punkte, force_punkte_anzeige, Punkte_kleine_dicke, False, PreView_FrequenzPoints)
 
                                         Next
+                                        pen.Dispose()
+                                        Font.Dispose()
 
                                     End If
                                 End If
@@ -191,7 +193,7 @@ Partial Public Class Container_Modelle
                 Ausgang = 2 * Math.PI * (Impedanz_Inductor_Frequenz(Frequenzpunkt_Counter) * 1000000.0) * Eingang_vereigenschaftswerte_re_und_im * myue0 * (Impedanz_Inductor_Core_Tiefe / (2 * Math.PI)) * Math.Log(Impedanz_Inductor_Core_Radius_Aussen / Impedanz_Inductor_Core_Radius_Innen)
                 Ausgang = Ausgang
                 Impedanz_Inductor_Mag(Frequenzpunkt_Counter) = Ausgang.Magnitude
-                Impedanz_Inductor_Mag_in_dB(Frequenzpunkt_Counter) = 20 * Math.Log10(Ausgang.Magnitude)
+                Impedanz_Inductor_Mag_in_dB(Frequenzpunkt_Counter) = Math.Max(20 * Math.Log10(Ausgang.Magnitude), -1.0E+15)
                 ' Complex.Phase is computed with Atan2, so the phase lies between −180 and 180
                 ' degrees.
                 Impedanz_Inductor_Phase(Frequenzpunkt_Counter) = Ausgang.Phase * (180 / Math.PI)
