@@ -275,8 +275,9 @@ Partial Public Class Container_Modelle
         Dim Temp_index As Integer
 
         ' All six range boxes must be numeric, or nothing is drawn. Each magnitude and phase box
-        ' except Mag_Min is rewritten by wandle_text_mit_n_p_f_in_ENG before its own IsNumeric
+        ' is rewritten by wandle_text_mit_n_p_f_in_ENG before its own IsNumeric
         ' check. The frequency boxes are checked as typed.
+        TextBox_Mag_Min_Impedanz_Inductor.Text = wandle_text_mit_n_p_f_in_ENG(TextBox_Mag_Min_Impedanz_Inductor.Text)
         If IsNumeric(TextBox_Mag_Min_Impedanz_Inductor.Text) Then
             TextBox_Mag_Max_Impedanz_Inductor.Text = wandle_text_mit_n_p_f_in_ENG(TextBox_Mag_Max_Impedanz_Inductor.Text)
             If IsNumeric(TextBox_Mag_Max_Impedanz_Inductor.Text) Then
@@ -435,6 +436,8 @@ Partial Public Class Container_Modelle
 
 
                                     End If
+                                    Einstellungen_ohmsches_Gesetz_ESR.Dispose()
+                                    ESR_Font.Dispose()
 
                                 End If
 
