@@ -419,6 +419,7 @@ Partial Public Class Container_Modelle
                         ' node for the autoscale.
                         If letzter_Node_der_selektiert_wurde.BackColor = Knoten_Selektiert_Back_Farbe Then Exit For
                     Next
+                    If IsNothing(letzter_Node_der_selektiert_wurde) = False AndAlso letzter_Node_der_selektiert_wurde.BackColor <> Knoten_Selektiert_Back_Farbe Then letzter_Node_der_selektiert_wurde = Nothing
                 End If
             End If
 
