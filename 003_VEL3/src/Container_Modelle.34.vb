@@ -226,9 +226,9 @@ Partial Public Class Container_Modelle
                     If IsNothing(Knoten_MultiSelect_Array(0)) Then
                         Exit Sub
                     End If
-                    ' The loop checks indexes 1 to UBound-1 only, so entry 0 and the last entry
-                    ' are never compared. A match only colours the clicked node again.
-                    For lauf = 1 To UBound(Knoten_MultiSelect_Array) - 1
+                    ' The loop checks every entry from index 0 to UBound. A match only colours
+                    ' the clicked node again.
+                    For lauf = 0 To UBound(Knoten_MultiSelect_Array)
                         ' Er steht im Array der Selektierten Anschluss Pins. Also bitte selektiert lassen
                         If Knoten_MultiSelect_Array(lauf).Tag = aktueller_Node_nach_Maus_click_auf_TreeView.Tag Then
                             aktueller_Node_nach_Maus_click_auf_TreeView.BackColor = Knoten_Selektiert_Back_Farbe
