@@ -195,6 +195,11 @@ Partial Public Class Container_Modelle
                                              abgleichs_f_Nodes)
             Next
 
+        Else
+
+            abgleichs_f_Nodes(0) = vChild
+            ReDim Preserve abgleichs_f_Nodes(1)
+
         End If
 
 
@@ -281,25 +286,21 @@ Partial Public Class Container_Modelle
 
             Else
 
-                ' Each exact text match computes the points, autoscales and returns at once. The
-                ' label text below is therefore only set for a node whose text merely contains one
-                ' of the keywords.
+                ' Each exact text match computes the points and autoscales. The label text below
+                ' is then set for the selected node.
                 If vAnalytisch_Stadler_Knoten_Select.Text = "analytical impedance Stadler" Then
                     Induktor_berechne_Frequenz_Punkte(vAnalytisch_Stadler_Knoten_Select, vParent, Impedanz_herkunft_Keyword_Speicher)
                     Induktor_Autoscale("xy", vAnalytisch_Stadler_Knoten_Select)
-                    Exit Sub
                 End If
 
                 If vAnalytisch_Stadler_Knoten_Select.Text = "analytical impedance Olbrich" Then
                     Induktor_berechne_Frequenz_Punkte(vAnalytisch_Stadler_Knoten_Select, vParent, Impedanz_herkunft_Keyword_Speicher)
                     Induktor_Autoscale("xy", vAnalytisch_Stadler_Knoten_Select)
-                    Exit Sub
                 End If
 
                 If vAnalytisch_Stadler_Knoten_Select.Text = "impedance from Z1P file" Then
                     Induktor_berechne_Frequenz_Punkte(vAnalytisch_Stadler_Knoten_Select, vParent, Impedanz_herkunft_Keyword_Speicher)
                     Induktor_Autoscale("xy", vAnalytisch_Stadler_Knoten_Select)
-                    Exit Sub
                 End If
 
 
@@ -369,9 +370,9 @@ Partial Public Class Container_Modelle
 
         Dim abgleichs_RL_Nodes(0) As My_Modelle_Node
 
-        ' The parent of the clicked node is read below, so a missing click ends the method here
-        ' with an error message.
-        If IsNothing(aktueller_Node_nach_Maus_click_auf_TreeView) Then
+        ' The parent of the clicked node is read below, so a missing click or a root node ends the
+        ' method here with an error message.
+        If IsNothing(aktueller_Node_nach_Maus_click_auf_TreeView) OrElse IsNothing(aktueller_Node_nach_Maus_click_auf_TreeView.Parent) Then
 
             ' *************** NACHRICHTEN ************
 
@@ -461,7 +462,8 @@ Partial Public Class Container_Modelle
         Next
 
 
-        speicher_TxTBox_in_Datei(tmp_Ordner & " \" & Dateiname_aus_Impedanz_Datei & ".txt", TB_Such_Index_Temp)
+        speicher_TxTBox_in_Datei(tmp_Ordner & "\" & Dateiname_aus_Impedanz_Datei & ".txt", TB_Such_Index_Temp)
+        TB_Such_Index_Temp.Dispose()
 
 
         Dim Z_RE(UBound(ZNode.x_data_Node)), Z_IM(UBound(ZNode.x_data_Node)) As Double
@@ -482,7 +484,8 @@ Partial Public Class Container_Modelle
         Next
 
 
-        speicher_TxTBox_in_Datei(tmp_Ordner & " \" & "Zwischen_RL_TEST_new" & ".txt", TB_Such_Index)
+        speicher_TxTBox_in_Datei(tmp_Ordner & "\" & "Zwischen_RL_TEST_new" & ".txt", TB_Such_Index)
+        TB_Such_Index.Dispose()
 
 
 #Region "********************** RL Calc *********************************"
