@@ -79,8 +79,8 @@ Partial Public Class Container_Modelle
         Dim Laenge As Double = Knoten_Level_1.Modell_Kern_Laenge
         Dim Wire_Anzahl As Integer = Knoten_Level_1.Modell_Kern_Wire_Anzahl
 
-        ' These are sentinels of ±1e15, so the first real value always replaces them. Only the RE
-        ' and IM bounds are passed on to be updated.
+        ' These are sentinels of ±1e15, so the first real value always replaces them. The RE and IM
+        ' bounds are passed on to be updated; the others are computed after the call.
         Dim Max_RE As Decimal = -1000000000000000D
 
         Dim Max_MAG_LOG As Decimal = -1000000000000000D
@@ -127,6 +127,15 @@ Partial Public Class Container_Modelle
         ' Impedanz_Inductor_Mag receives the dB values, which is why it is stored as MAG_LOG.
         Call Berechne_Impedanz_aus_Z1P_aus_Daten_File(DatenArray_Z1P, Impedanz_Inductor_Frequenz, Impedanz_Inductor_Mag_LIN, Impedanz_Inductor_Mag, Impedanz_Inductor_Phase, Impedanz_Inductor_RE, Impedanz_Inductor_IM, Daten_kommen_ab_Zeile, Daten_Frequenz_Einheit, Daten_Magnitude_Format, tmp_Z_Parameter_Zeile, Error_String, Min_RE, Max_RE, Min_IM, Max_IM)
 
+
+        For k As Integer = 0 To UBound(Impedanz_Inductor_Mag, 1)
+            If Impedanz_Inductor_Mag(k) < Min_MAG_LOG Then Min_MAG_LOG = Impedanz_Inductor_Mag(k)
+            If Impedanz_Inductor_Mag(k) > Max_MAG_LOG Then Max_MAG_LOG = Impedanz_Inductor_Mag(k)
+            If Impedanz_Inductor_Phase(k) < Min_phase Then Min_phase = Impedanz_Inductor_Phase(k)
+            If Impedanz_Inductor_Phase(k) > Max_phase Then Max_phase = Impedanz_Inductor_Phase(k)
+            If Impedanz_Inductor_Mag_LIN(k) < Min_MAG_Lin Then Min_MAG_Lin = Impedanz_Inductor_Mag_LIN(k)
+            If Impedanz_Inductor_Mag_LIN(k) > Max_MAG_Lin Then Max_MAG_Lin = Impedanz_Inductor_Mag_LIN(k)
+        Next
 
         Dim ZahlderLinienInChart As Integer = 0
 
