@@ -520,7 +520,7 @@ Partial Public Class Container_Modelle
             ' My_E_Maschine.asc becomes My_E_Maschine.asy. The block only resolves when both files
             ' share a base name and folder.
             Dim path As String = System.IO.Path.GetExtension(SaveFileDialog1.FileName)
-            Dim symbolFileName As String = Replace(SaveFileDialog1.FileName, path, ".asy")
+            Dim symbolFileName As String = SaveFileDialog1.FileName.Substring(0, SaveFileDialog1.FileName.Length - path.Length) & ".asy"
 
             ' Schreiben der *.asy Datei
             Dim fs32 As New IO.FileStream(symbolFileName, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
