@@ -547,6 +547,7 @@ Partial Public Class Container_Modelle
                 ' The legend keeps its on-screen size and is not scaled by Dx or Dy. It is painted
                 ' into the chart bitmap itself.
                 g.DrawImage(Quell_Legende, Delta_x, Delta_y, PictureBox_Modelle_Legende_Kondensator.Width, PictureBox_Modelle_Legende_Kondensator.Height)
+                g.Dispose()
 
                 ' The clipboard is cleared first so only the combined image is offered.
                 Clipboard.Clear()
@@ -591,6 +592,12 @@ Partial Public Class Container_Modelle
 
                 Clipboard.Clear()
                 Clipboard.SetImage(GrafikPlusLegende)
+                PaintPlusLegende.Dispose()
+                grafObjTemp.Dispose()
+                grafObjPerm.Dispose()
+                pbox.Image = Nothing
+                pbox.Dispose()
+                imgPerm.Dispose()
             End If
 
         End If
