@@ -255,8 +255,10 @@ Partial Public Class Container_Modelle
 
 
     Private Sub Modelle_Kondensator_Button3_Click(sender As Object, e As EventArgs) Handles Modelle_Kondensator_Button3.Click
-        Clipboard.Clear()
-        Clipboard.SetText(Modelle_Kondensator_TextBox8.Text)
+        If Modelle_Kondensator_TextBox8.Text <> "" Then
+            Clipboard.Clear()
+            Clipboard.SetText(Modelle_Kondensator_TextBox8.Text)
+        End If
 
 
     End Sub
@@ -290,9 +292,9 @@ Partial Public Class Container_Modelle
         ls_xy_freq_Data_Line = ""
         lL_xy_Data_max = 0
         For i = 0 To UBound(xy_ConAmp_Data, 2)
-            xy_Cond_Data = xy_ConAmp_Datas(i).Split(vbTab)
+            xy_Cond_Data = xy_ConAmp_Datas(i).Split(New String() {vbTab}, StringSplitOptions.RemoveEmptyEntries)
 
-            If IsNumeric((xy_Cond_Data(0))) Then
+            If IsNumeric((xy_Cond_Data(0))) AndAlso UBound(xy_Cond_Data) >= 1 Then
                 xy_ConAmp_Data(0, i) = xy_Cond_Data(0)
                 xy_ConAmp_Data(1, i) = xy_Cond_Data(1)
                 ' Each value is followed by a comma, so rows "1<tab>10" and "2<tab>20" give "1,2,"
@@ -350,7 +352,7 @@ Partial Public Class Container_Modelle
         Dim xdata(lL_xy_Data_max - 1), ydata(lL_xy_Data_max - 1) As Decimal
 
         lL_xy_Data_max = 0
-        For j = 0 To UBound(xdata)
+        For j = 0 To UBound(xy_ConAmp_Datas)
 
             If xy_ConAmp_Datas(j).Length >= 3 Then
                 Teilstring = xy_ConAmp_Datas(j).Split(Teilstrings, StringSplitOptions.RemoveEmptyEntries)
@@ -359,8 +361,9 @@ Partial Public Class Container_Modelle
                 If IsNumeric(Teilstring(0)) = True Then
                     ' Option Strict Off converts the tokens to Decimal implicitly; tokens after
                     ' the second are ignored.
-                    xdata(j) = Teilstring(0)
-                    ydata(j) = Teilstring(1)
+                    xdata(lL_xy_Data_max) = Teilstring(0)
+                    ydata(lL_xy_Data_max) = Teilstring(1)
+                    lL_xy_Data_max = lL_xy_Data_max + 1
                 Else
                     Exit For
                 End If
