@@ -21,10 +21,10 @@ Partial Public Class Container_Modelle
 
         If Not IsNothing(Modelle_Kondensator_U_max_TextBox4.Text) Then
             If Modelle_Kondensator_U_max_TextBox4.Text <> "" Then
-                Dim U_max As Double = CDbl(Modelle_Kondensator_U_max_TextBox4.Text)
-                Dim U_min As Double = CDbl(Modelle_Kondensator_U_min_TextBox5.Text)
-                Dim c_max As Double = CDbl(Modelle_Kondensator_C_max_TextBox9.Text)
-                Dim c_min As Double = CDbl(Modelle_Kondensator_C_min_TextBox10.Text)
+                Dim U_max As Double
+                Dim U_min As Double
+                Dim c_max As Double
+                Dim c_min As Double
 
                 ' The C boxes are rewritten through wandle_text_mit_n_p_f_in_ENG before the
                 ' IsNumeric test, so the test sees the rewritten text.
@@ -69,6 +69,7 @@ Partial Public Class Container_Modelle
 
                                     Dim Schriftart As New Font("Arial", 8)
                                     zeichne_Chart_mit_Koordinaten(Pic_Box, 50, 50, 50, 50, x_Achse_in_log_Darstellung, y_Achse_in_log_Darstellung, U_min, U_max, c_min, c_max, "U[V]", "C[F]", Schriftart)
+                                    Schriftart.Dispose()
 
 
                                     If Not IsNothing(aktueller_Node_Kondensator) Then
@@ -206,7 +207,7 @@ Partial Public Class Container_Modelle
                                                                 ' 0, so C peaks at (ep0 + P)·b/a = ep0·er·b/a and
                                                                 ' falls towards ep0·b/a for large |v|. Example: er =
                                                                 ' 1 gives P = 0 and a flat curve at ep0·b/a.
-                                                                c(k) = CDec((ep0 + P / A3 * Math.Tanh(A3 * (CDbl(u(k)) + c1) / a) / ((CDbl(u(k)) + c1) / a)) * b / a)
+                                                                c(k) = CDec((ep0 + If((CDbl(u(k)) + c1) / a = 0, P, P / A3 * Math.Tanh(A3 * (CDbl(u(k)) + c1) / a) / ((CDbl(u(k)) + c1) / a))) * b / a)
                                                             Next
 
                                                             x = u
@@ -230,7 +231,7 @@ Partial Public Class Container_Modelle
 
                                                             For k = 0 To Anzahl_der_Punkte
 
-                                                                c(k) = CDec((ep0 + P / A3 * Math.Tanh(A3 * CDbl(u(k)) / a) / (CDbl(u(k)) / a)) * b / a)
+                                                                c(k) = CDec((ep0 + If(CDbl(u(k)) / a = 0, P, P / A3 * Math.Tanh(A3 * CDbl(u(k)) / a) / (CDbl(u(k)) / a))) * b / a)
                                                             Next
 
                                                             x = u
@@ -291,6 +292,7 @@ Partial Public Class Container_Modelle
 
 
                                                 Next
+                                                drawing_pen_von_punkt.Dispose()
                                                 PictureBox_Modelle_Legende_Kondensator.Visible = True
                                                 zeichne_2D_legende(PictureBox_Modelle_Legende_Kondensator, drawing_string_array, drawing_color_array)
 
@@ -475,7 +477,7 @@ Partial Public Class Container_Modelle
         If Kondensator_Fit_CheckBox1.Checked = True Then
 
             Dim x_Daten() As Decimal = selected_node_for_solver.Modelle_x_data_Node
-            For i = 0 To UBound(x_Daten) - 1
+            For i = 0 To UBound(x_Daten)
                 If x_Daten(i) < 0 Then
                     Fehler_image_Mirro_nicht_Moeglich = True
                     Exit For
@@ -554,7 +556,7 @@ Partial Public Class Container_Modelle
 
             ' Mid counts from 1, so the point position plus the cutoff keeps exactly that many
             ' digits after the point.
-            mantisse = Mid(Die_Zahl, 1, pos_des_komma + abschneiden_bei)
+            mantisse = Mid(Gesplittete_Zahl(0), 1, pos_des_komma + abschneiden_bei)
             ' The exponent marker is always written as upper-case E, whatever the input used.
             text_neu = mantisse & "E" & Gesplittete_Zahl(1)
 
