@@ -26,6 +26,7 @@ Partial Public Class Container_Modelle
             zaehler += 1
         Next
 
+        If zaehler = 0 Then Return Gespiegelt
         Dim My_data(1, zaehler - 1) As Double ' x und y-Array
         ' Holds 2*zaehler-1 columns, because the original and mirrored halves share the middle
         ' column. Example: 3 rows give indexes 0..4.
