@@ -54,9 +54,10 @@ Partial Public Class Container_Modelle
         Nachricht_symbol_Modelle = 2
         Meine_Nachricht_Modelle(Nachrichten_ListView_Modelle, Nachricht_symbol_Modelle, Nachricht_short_text_Modelle, Nachricht_full_text_Modelle)
 
+        Try
         For i = 0 To UBound(test1)
 
-            If test1(i).Length >= 1 Then
+            If test1(i).Trim.Length >= 1 Then
                 Zahl = test1(i).Split(t, StringSplitOptions.RemoveEmptyEntries)
 
                 If IsNumeric(Zahl(0)) = True Then
@@ -77,12 +78,14 @@ Partial Public Class Container_Modelle
 
         Next
 
+        Finally
         ' The data file is closed before the solver starts so the solver sees every written row.
         s2.Close()
         fs_Messdaten.Close()
 
         s2.Dispose()
         fs_Messdaten.Dispose()
+        End Try
 
         ' Each stored value grows the array by one, so it always ends with one unused slot, which
         ' this drops. With no numeric row the array ends up empty.
@@ -149,6 +152,7 @@ Partial Public Class Container_Modelle
             Daten_Kondensator_Fit_Solver.Close()
             Exit Sub
         End If
+        Daten_Kondensator_Fit_Solver.Close()
 
         Modelle__TextBox_Status.AppendText("Ende, Data Fit mit PEDA- Funktion.." & vbNewLine)
         Nachricht_short_text_Modelle = "end PEDA- Fit ......"
@@ -182,7 +186,7 @@ Partial Public Class Container_Modelle
 
         einlesen = False
 
-        For k = 0 To z - 1
+        For k = 0 To z
 
             Modelle__TextBox_Status.AppendText(Lines(k) & vbNewLine)
             ' A line containing "Error" stops parsing. Lines up to and including it are echoed,
@@ -196,7 +200,7 @@ Partial Public Class Container_Modelle
 
         If Not einlesen Then
 
-            For k = 0 To z - 1
+            For k = 0 To z
 
                 If InStr(Lines(k), "Koeffizient[0] = ") > 0 Then
                     ' The rest of the line is converted to Double with the current culture. A
@@ -258,7 +262,11 @@ Partial Public Class Container_Modelle
                 step_x = CDbl(Modelle_Melde_Fenster.Modelle_Kondensator_X_Step_TextBox1.Text)
                 ' CInt rounds the quotient, and the arrays hold anzahl_x + 1 points. For example,
                 ' start 0, end 10 and step 0.5 give 20, so 21 points from 0 to 10. A step of 0
-                ' makes CInt throw an OverflowException.
+                ' ends the fit with a message.
+                If step_x = 0 Then
+                    MessageBox.Show("Schrittweite darf nicht 0 sein ! ", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                End If
                 anzahl_x = CInt((ende_x - start_x) / step_x)
 
                 Dim x_wert As Double
