@@ -71,6 +71,7 @@ Partial Public Class Container_Modelle
         Nachricht_symbol_Modelle = 2
         Meine_Nachricht_Modelle(Nachrichten_ListView_Modelle, Nachricht_symbol_Modelle, Nachricht_short_text_Modelle, Nachricht_full_text_Modelle)
 
+        Try
         For i = 0 To UBound(strArray)
 
             If strArray(i).Length < 1 Then
@@ -97,6 +98,7 @@ Partial Public Class Container_Modelle
             ReDim Preserve Daten(UBound(Daten) + 1)
 
         Next
+        Finally
 
         ' The writer must be closed before the solver starts, so that C_tmp.in is completely
         ' written to disk.
@@ -104,6 +106,7 @@ Partial Public Class Container_Modelle
         fileStream_in.Close()
         streamWriter_in.Dispose()
         fileStream_in.Dispose()
+        End Try
 
         ' Daten always carries one spare slot at the end, which is removed here. With no data rows
         ' it becomes an empty array.
@@ -210,7 +213,7 @@ Partial Public Class Container_Modelle
 
         'äh naja die Struktur vom Anfang hier ist Mist 
         'aber bleibt erst mal 
-        For i_Process = 0 To arraysize_OUT - 1
+        For i_Process = 0 To arraysize_OUT
             Modelle__TextBox_Status.AppendText(dataIn_OUT(i_Process) & vbCrLf)
             ' InStr compares case-sensitively, so only "Error" counts. On a match no coefficients
             ' are read and no node is added, but the solver error flag is not set here.
@@ -225,7 +228,7 @@ Partial Public Class Container_Modelle
             Dim Koeffizient_0 As Double
             Dim Koeffizient_1 As Double
 
-            For i_Process = 0 To arraysize_OUT - 1
+            For i_Process = 0 To arraysize_OUT
                 ' If a coefficient line is missing, its value stays 0. When a line appears more
                 ' than once, the later line wins.
                 If InStr(dataIn_OUT(i_Process), "Koeffizient[0] = ") > 0 Then
