@@ -24,7 +24,7 @@ Partial Public Class Container_S_Parameter
                 ' passed in.
                 If UBound(parts) = 5 Then
 
-                    Select Case parts(1)
+                    Select Case parts(1).ToUpper
                         Case "Hz"
                             SI_Frequenz = 0.000001
                         Case "kHz"
@@ -119,7 +119,7 @@ Partial Public Class Container_S_Parameter
         Dim Daten_position_der_Spalte As Integer
 
         Daten_position_der_Spalte = 1
-        Strich_Farbe_dicke_index = my_number
+        Strich_Farbe_dicke_index = my_number Mod (UBound(Linien_Farben_S_Parameter) + 1)
 
         Dim Zeile As Integer = 1
 
