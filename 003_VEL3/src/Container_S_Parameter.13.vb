@@ -29,7 +29,7 @@ Partial Public Class Container_S_Parameter
                     Zomm_re.DashStyle = Drawing2D.DashStyle.DashDot
 
 
-                    e.Graphics.DrawRectangle(Zomm_re, S_Parameter_Phase_ersterPoint_Zomm.X, S_Parameter_Phase_ersterPoint_Zomm.Y, pt_Fadenkreuz_S_Parameter_Phase.X - S_Parameter_Phase_ersterPoint_Zomm.X, pt_Fadenkreuz_S_Parameter_Phase.Y - S_Parameter_Phase_ersterPoint_Zomm.Y)
+                    e.Graphics.DrawRectangle(Zomm_re, Math.Min(S_Parameter_Phase_ersterPoint_Zomm.X, pt_Fadenkreuz_S_Parameter_Phase.X), Math.Min(S_Parameter_Phase_ersterPoint_Zomm.Y, pt_Fadenkreuz_S_Parameter_Phase.Y), Math.Abs(pt_Fadenkreuz_S_Parameter_Phase.X - S_Parameter_Phase_ersterPoint_Zomm.X), Math.Abs(pt_Fadenkreuz_S_Parameter_Phase.Y - S_Parameter_Phase_ersterPoint_Zomm.Y))
                 End Using
             End If
 
@@ -131,6 +131,7 @@ Partial Public Class Container_S_Parameter
 
         End If
 
+        Font_Marker.Dispose()
 
     End Sub
 
@@ -206,6 +207,8 @@ Partial Public Class Container_S_Parameter
 
         End If
 
+        g.Dispose()
+        bmp.Dispose()
 
     End Sub
 
@@ -288,6 +291,9 @@ Partial Public Class Container_S_Parameter
             End If
 
         End If
+
+        g.Dispose()
+        bmp.Dispose()
 
     End Sub
 
@@ -428,6 +434,7 @@ Partial Public Class Container_S_Parameter
                             Exit For
                         End If
                     Next
+                    i = Math.Max(1, Math.Min(i, UBound(Node_Daten, 2)))
 
                     ' Every curve gets the same frequency for a given marker. That is why the
                     ' table reads the frequency column from curve 0 only.
@@ -471,7 +478,8 @@ Partial Public Class Container_S_Parameter
 
         ' This graphics object comes from a separate bitmap and is used only to measure text
         ' before the final size is known.
-        Dim g As Graphics = Graphics.FromImage(New Bitmap(p_box.Width, p_box.Height))
+        Dim bmp_Messen As New Bitmap(p_box.Width, p_box.Height)
+        Dim g As Graphics = Graphics.FromImage(bmp_Messen)
 
         Dim höhe As Integer
         Dim Text As String
@@ -527,7 +535,7 @@ Partial Public Class Container_S_Parameter
             For i = 0 To Znz_Marker
 
                 Text = Marker_Werte_in_Daten(3, A, i)
-                Max_Breite_Array_Temp = Math.Round(g.MeasureString(Text, Font_Marker).Width) + 5
+                Max_Breite_Array_Temp = Math.Max(Max_Breite_Array_Temp, Math.Round(g.MeasureString(Text, Font_Marker).Width) + 5)
 
                 Text_X = CDbl(Marker_Werte_in_Daten(1, A, i)).ToString("0.000E+00")
                 Text_Y = CDbl(Marker_Werte_in_Daten(2, A, i)).ToString("0.000E+00")
@@ -642,6 +650,7 @@ Partial Public Class Container_S_Parameter
 
         g1.DrawRectangle(Zeichenstift_MARKER, 0, 0, p_box.Width - 3, p_box.Height - 3)
 
+        If p_box.BackgroundImage IsNot Nothing Then p_box.BackgroundImage.Dispose()
         p_box.BackgroundImage = Nothing
         p_box.BackgroundImage = MyBMP
         ' The box already has the bitmap's size, so Zoom shows it 1:1 unless the layout resizes
@@ -649,7 +658,12 @@ Partial Public Class Container_S_Parameter
         p_box.SizeMode = PictureBoxSizeMode.Zoom
 
         MyBMP = Nothing
+        g1.Dispose()
         g1 = Nothing
+        Zeichenstift_MARKER.Dispose()
+        Font_Marker.Dispose()
+        g.Dispose()
+        bmp_Messen.Dispose()
 
 
     End Sub
