@@ -168,7 +168,7 @@ Partial Public Class Container_S_Parameter
                                 Dim S_complex As New Complex(batch(indexA, indexB).Real, batch(indexA, indexB).Imaginary)
 
                                 'cast von complex32 zu complex und interpretation
-                                S_Werte(X_zaehler, Y_zaehler, 0) = CDec(20 * System.Math.Log10(S_complex.Magnitude)) '20log(Rf)                  '---->imp dB
+                                S_Werte(X_zaehler, Y_zaehler, 0) = CDec(20 * System.Math.Log10(System.Math.Max(S_complex.Magnitude, Double.Epsilon))) '20log(Rf)                  '---->imp dB
                                 ' Complex.Phase is in radians in (-pi, pi], so the stored angle
                                 ' lies between -180 and 180 degrees.
                                 S_Werte(X_zaehler, Y_zaehler, 1) = CDec((180.0 / System.Math.PI) * S_complex.Phase) '=WENN(E3<0;E3+360;E3)*PI()/180  '---->imp degree
@@ -185,12 +185,13 @@ Partial Public Class Container_S_Parameter
                             End If
                         Next
                     Catch ex As Exception
-                        ' The Catch block overwrites the whole frequency row, including entries
-                        ' already written in the Try block, with the values of the previous
-                        ' frequency. At the first frequency (X_zaehler = 0) the row keeps its
-                        ' zeros.
+                        ' The Catch block overwrites the entries of the frequency row from the
+                        ' failing entry on with the values of the previous frequency. Entries
+                        ' already written in the Try block are kept. At the first frequency
+                        ' (X_zaehler = 0) the remaining entries keep their zeros.
+                        Dim Fehler_index As Integer = indexB * daten_anzahl + indexA
                         For Y_zaehler = 0 To UBound(YZ_werte, 2)
-                            If X_zaehler > 0 Then
+                            If X_zaehler > 0 AndAlso Y_zaehler >= Fehler_index Then
                                 S_Werte(X_zaehler, Y_zaehler, 0) = S_Werte(X_zaehler - 1, Y_zaehler, 0)
                                 S_Werte(X_zaehler, Y_zaehler, 1) = S_Werte(X_zaehler - 1, Y_zaehler, 1)
                                 S_Werte(X_zaehler, Y_zaehler, 2) = S_Werte(X_zaehler - 1, Y_zaehler, 2)
@@ -388,7 +389,7 @@ Partial Public Class Container_S_Parameter
                                 Dim S_complex As New Complex(batch(indexA, indexB).Real, batch(indexA, indexB).Imaginary)
 
                                 'cast von complex32 zu complex und interpretation
-                                S_Werte(X_zaehler, Y_zaehler, 0) = CDec(20 * System.Math.Log10(S_complex.Magnitude)) '20log(Rf)                  '---->imp dB
+                                S_Werte(X_zaehler, Y_zaehler, 0) = CDec(20 * System.Math.Log10(System.Math.Max(S_complex.Magnitude, Double.Epsilon))) '20log(Rf)                  '---->imp dB
                                 S_Werte(X_zaehler, Y_zaehler, 1) = CDec((180.0 / System.Math.PI) * S_complex.Phase) '=WENN(E3<0;E3+360;E3)*PI()/180  '---->imp degree
                                 S_Werte(X_zaehler, Y_zaehler, 2) = CDec(S_complex.Magnitude) 'Magnitude
                                 S_Werte(X_zaehler, Y_zaehler, 3) = CDec(S_complex.Real) 'Realpart
@@ -402,8 +403,9 @@ Partial Public Class Container_S_Parameter
                             End If
                         Next
                     Catch ex As Exception
+                        Dim Fehler_index As Integer = indexB * daten_anzahl + indexA
                         For Y_zaehler = 0 To UBound(YZ_werte, 2)
-                            If X_zaehler > 0 Then
+                            If X_zaehler > 0 AndAlso Y_zaehler >= Fehler_index Then
                                 S_Werte(X_zaehler, Y_zaehler, 0) = S_Werte(X_zaehler - 1, Y_zaehler, 0)
                                 S_Werte(X_zaehler, Y_zaehler, 1) = S_Werte(X_zaehler - 1, Y_zaehler, 1)
                                 S_Werte(X_zaehler, Y_zaehler, 2) = S_Werte(X_zaehler - 1, Y_zaehler, 2)
