@@ -139,7 +139,7 @@ Partial Public Class Container_S_Parameter
 
             Try
                 For zeiger_x = 0 To UBound(matrix_z, 2)
-                    ' Only NaN is tested here. An infinite result, or a magnitude of zero, reaches
+                    ' Only NaN is tested here. An infinite result reaches
                     ' CDec in the Else branch, which throws and lands in the Catch.
                     If Double.IsNaN(matrix_Z_berechnet(zeiger_Zeile, zeiger_Spalte).Real) Or Double.IsNaN(matrix_Z_berechnet(zeiger_Zeile, zeiger_Spalte).Imaginary) Then
                         ' The dB slot gets 1E21 as a marker value, and all other slots are set to
@@ -163,8 +163,8 @@ Partial Public Class Container_S_Parameter
 
                         ' The slots hold dB, phase in degrees, magnitude, real part and imaginary
                         ' part. For example, |Z| = 150 gives 20*Log10(150) ≈ 43.5 dB, while a
-                        ' magnitude of zero gives -Infinity, which CDec cannot convert.
-                        y_data_Matix(zeiger_y, zeiger_x, 0) = CDec(20 * Math.Log10(complex_Wert.Magnitude))
+                        ' magnitude of zero is taken as Double.Epsilon (about -6466 dB), as -Infinity can't be a Decimal.
+                        y_data_Matix(zeiger_y, zeiger_x, 0) = CDec(20 * Math.Log10(Math.Max(complex_Wert.Magnitude, Double.Epsilon)))
                         y_data_Matix(zeiger_y, zeiger_x, 1) = CDec(180 / Math.PI * complex_Wert.Phase)
                         y_data_Matix(zeiger_y, zeiger_x, 2) = CDec(complex_Wert.Magnitude)
                         y_data_Matix(zeiger_y, zeiger_x, 3) = CDec(complex_Wert.Real)
@@ -181,8 +181,8 @@ Partial Public Class Container_S_Parameter
                 Next
             Catch ex As Exception
                 ' The whole row is replaced by the previous frequency point's values, including
-                ' cells already written before the failure. This path needs zeiger_y >= 1.
-                For zeiger_x = 0 To UBound(matrix_z, 2)
+                ' cells already written before the failure. At the first point nothing is copied.
+                For zeiger_x = 0 To If(zeiger_y > 0, UBound(matrix_z, 2), -1)
                     ' letzten wert aus y_data (Wert vorher) übernehmen
 
                     y_data_Matix(zeiger_y, zeiger_x, 0) = y_data_Matix(zeiger_y - 1, zeiger_x, 0)
@@ -366,7 +366,7 @@ Partial Public Class Container_S_Parameter
                         'complex_zahl_in_Ploar_umwandeln
                         Dim complex_Wert As New System.Numerics.Complex(matrix_Y_berechnet(zeiger_Zeile, zeiger_Spalte).Real, matrix_Y_berechnet(zeiger_Zeile, zeiger_Spalte).Imaginary)
 
-                        y_data_Matix(zeiger_y, zeiger_x, 0) = CDec(20 * Math.Log10(complex_Wert.Magnitude))
+                        y_data_Matix(zeiger_y, zeiger_x, 0) = CDec(20 * Math.Log10(Math.Max(complex_Wert.Magnitude, Double.Epsilon)))
                         y_data_Matix(zeiger_y, zeiger_x, 1) = CDec(180 / Math.PI * complex_Wert.Phase)
                         y_data_Matix(zeiger_y, zeiger_x, 2) = CDec(complex_Wert.Magnitude)
                         y_data_Matix(zeiger_y, zeiger_x, 3) = CDec(complex_Wert.Real)
@@ -382,9 +382,9 @@ Partial Public Class Container_S_Parameter
                     End If
                 Next
             Catch ex As Exception
-                ' Copies the previous frequency row as in the Z conversion, so this path also
-                ' needs zeiger_y >= 1.
-                For zeiger_x = 0 To UBound(matrix_z, 2)
+                ' Copies the previous frequency row as in the Z conversion. At the first point
+                ' nothing is copied.
+                For zeiger_x = 0 To If(zeiger_y > 0, UBound(matrix_z, 2), -1)
                     ' letzten wert aus y_data (Wert vorher) übernehmen
 
                     y_data_Matix(zeiger_y, zeiger_x, 0) = y_data_Matix(zeiger_y - 1, zeiger_x, 0)
