@@ -291,9 +291,9 @@ Partial Public Class Container_S_Parameter
 
         'Frequenz|  R E (Wert)  | I M Wert
         For ii = 0 To UBound(Daten_Knoten.x_data_Node) Step 1
-            ' This stops at the first x that is not below f_ende, so x must be ascending. A point
-            ' exactly equal to f_ende is never written.
-            If Daten_Knoten.x_data_Node(ii) >= f_ende Then Exit For
+            ' This stops at the first x above f_ende, so x must be ascending. A point
+            ' exactly equal to f_ende is still written.
+            If Daten_Knoten.x_data_Node(ii) > f_ende Then Exit For
             If (Daten_Knoten.x_data_Node(ii) >= f_start) And (Daten_Knoten.x_data_Node(ii) <= f_ende) Then
                 ' x is scaled by 1e6, so 2.4 is written as 2400000.
                 frequenz_Wert = (Daten_Knoten.x_data_Node(ii) * 1000000.0)
