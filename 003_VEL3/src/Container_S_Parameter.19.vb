@@ -8,7 +8,7 @@ Partial Public Class Container_S_Parameter
     Public Sub Berechne_Z_aus_S(ByVal S_Parameter_Datenpunkte As Array, ByVal Ziel_impedanz As Double, ByRef Z_Parameter_Datenpunkte(,,) As Double)
         Dim anzahl_ports As Integer
 
-        anzahl_ports = UBound(S_Parameter_Datenpunkte, 2) + 1                               'calc number of ports ( eg. Zxx from 0 to max 3 then ports = 4 
+        anzahl_ports = CInt(Math.Sqrt(UBound(S_Parameter_Datenpunkte, 2) + 1))              'calc number of ports ( eg. Zxx from 0 to max 3 then ports = 2 
 
         Dim A_single_9x9 As MathNet.Numerics.LinearAlgebra.Complex32.Matrix
         Dim Test As System.Numerics.Complex = New System.Numerics.Complex(1, 0)
@@ -31,7 +31,7 @@ Partial Public Class Container_S_Parameter
 
         ' The output is shaped as point, entry and five value columns: dB, phase in degrees,
         ' magnitude, real and imaginary.
-        ReDim Z_Parameter_Datenpunkte(S_Anzahl_koordinaten, anzahl_ports - 1, 4)
+        ReDim Z_Parameter_Datenpunkte(S_Anzahl_koordinaten, UBound(S_Parameter_Datenpunkte, 2), 4)
 
         For tx As Integer = 0 To S_Anzahl_koordinaten Step 1
             ' DoEvents keeps the window responsive during long files, but it also lets other UI
@@ -247,7 +247,7 @@ Partial Public Class Container_S_Parameter
         neue_KnotenID = neue_KnotenID + 78
         Dim neuer_Knoten_info_text_db As String = "Freq start : " & TextBox_F_Start.Text & "MHz ||  " & _
             "Freq end : " & TextBox_F_Ende.Text & "MHz ||  " & _
-            "pole from user : " & Anzahl_der_Pole_TextBox.Text & "/is: " & max_pole & " || iter : " & Anzahl_der_Pole_TextBox.Text
+            "pole from user : " & Anzahl_der_Pole_TextBox.Text & "/is: " & max_pole & " || iter : " & RLC_VektorFit_Max_Iteration_TextBox.Text
         Erzeuge_nur_einen_beliebigen_Unterknoten(Knoten_gefunden, "Z_orginal", "Z_orginal", "Z", _
                                                  my_freq_paramter, Z_re_parameter_data, Z_im_parameter_data, Z_db_parameter_data, Z_magni_parameter_data, Z_phase_parameter_data, _
                                                  Knoten_ID_Nummer, "Z", "Test", Knoten_gefunden, 0, 1, neue_KnotenID, neuer_Knoten_info_text_db)
@@ -367,7 +367,7 @@ Partial Public Class Container_S_Parameter
 
                 neuer_Knoten_info_text_db = "Freq start : " & TextBox_F_Start.Text & "MHz ||  " & _
                     "Freq end : " & TextBox_F_Ende.Text & "MHz ||  " & _
-                    "pole from user : " & Anzahl_der_Pole_TextBox.Text & "/is: " & max_pole & " || iter : " & Anzahl_der_Pole_TextBox.Text
+                    "pole from user : " & Anzahl_der_Pole_TextBox.Text & "/is: " & max_pole & " || iter : " & RLC_VektorFit_Max_Iteration_TextBox.Text
                 Erzeuge_nur_einen_beliebigen_Unterknoten(neu_erstellter_Folder_Knoten, "FitData_pole_" & max_pole, "FitData_pole" & max_pole, "Z", _
                                                          f_data_freq_out_para, f_data_mag_in_para, f_data_mag_out_para, f_data_rest_error_out_para, f_data_deg_in_para, f_data_deg_out_para, _
                                                          Knoten_ID_Nummer, "Z", "Test", neu_erstellter_Folder_Knoten, 2, 1, neue_KnotenID, neuer_Knoten_info_text_db)
@@ -439,14 +439,14 @@ Partial Public Class Container_S_Parameter
 
                 neuer_Knoten_info_text_db = "Freq start : " & TextBox_F_Start.Text & "MHz ||  " & _
                        "Freq end : " & TextBox_F_Ende.Text & "MHz ||  " & _
-                       "pole from user : " & Anzahl_der_Pole_TextBox.Text & "/is: " & max_pole & " || iter : " & Anzahl_der_Pole_TextBox.Text
+                       "pole from user : " & Anzahl_der_Pole_TextBox.Text & "/is: " & max_pole & " || iter : " & RLC_VektorFit_Max_Iteration_TextBox.Text
                 Erzeuge_nur_einen_beliebigen_Unterknoten(neu_erstellter_Folder_Knoten, "RLC_calc_" & max_pole, "RLC_calc_" & max_pole, "Error2", freq_para, z_re_para, z_im_para, z_phase_para, z_mag_para, z_db_para, _
                                                          Knoten_ID_Nummer, "Z", "Test", neu_erstellter_Folder_Knoten, 1, 1, neue_KnotenID, neuer_Knoten_info_text_db)
 
 
                 neuer_Knoten_info_text_db = "Freq start : " & TextBox_F_Start.Text & "MHz ||  " & _
                               "Freq end : " & TextBox_F_Ende.Text & "MHz ||  " & _
-                              "pole from user : " & Anzahl_der_Pole_TextBox.Text & "/is: " & max_pole & " || iter : " & Anzahl_der_Pole_TextBox.Text
+                              "pole from user : " & Anzahl_der_Pole_TextBox.Text & "/is: " & max_pole & " || iter : " & RLC_VektorFit_Max_Iteration_TextBox.Text
                 Erzeuge_nur_einen_beliebigen_Unterknoten(neu_erstellter_Folder_Knoten, "error_calc_" & max_pole, "error_calc_" & max_pole, "Error1", freq_para, RLC_Model_re, RLC_Model_im, RLC_Model_phase, RLC_Model_mag, RLC_Model_db, _
                                                          Knoten_ID_Nummer, "Z", "Test", neu_erstellter_Folder_Knoten, 0, 1, neue_KnotenID, neuer_Knoten_info_text_db)
 
@@ -463,9 +463,9 @@ Partial Public Class Container_S_Parameter
                     sum_diff_db += xy
 
                 Next
-                ' This divides by the last index, not by the point count. With 101 frequency
-                ' points the sum is divided by 100. With a single point the divisor is zero.
-                sum_diff_db /= UBound(freq_para)      ' mean value , average
+                ' This divides by the point count. With 101 frequency
+                ' points the sum is divided by 101.
+                sum_diff_db /= (UBound(freq_para) + 1)      ' mean value , average
 
                 ' This is the length of the averaged complex pair. Averages of 3 and 4 give 5.
                 py_mag_sum(UBound(py_mag_sum)) = Math.Sqrt(sum_diff_db.Real ^ 2 + sum_diff_db.Imaginary ^ 2)
@@ -498,7 +498,7 @@ Partial Public Class Container_S_Parameter
 
             neuer_Knoten_info_text_db = "Freq start : " & TextBox_F_Start.Text & "MHz ||  " & _
                   "Freq end : " & TextBox_F_Ende.Text & "MHz ||  " & _
-                  "pole from user : " & Anzahl_der_Pole_TextBox.Text & "/is: " & max_pole & " || iter : " & Anzahl_der_Pole_TextBox.Text
+                  "pole from user : " & Anzahl_der_Pole_TextBox.Text & "/is: " & max_pole & " || iter : " & RLC_VektorFit_Max_Iteration_TextBox.Text
             ' The summary node goes under the parent of the fit folder, next to it, with pole
             ' numbers on the x axis.
             Erzeuge_nur_einen_beliebigen_Unterknoten(neu_erstellter_Folder_Knoten.Parent, "error_calc", "error_calc", "Error2", py_pole_num, py_mag_sum, py_error_mag, py_mag_sum, py_error_mag, py_mag_sum, _
