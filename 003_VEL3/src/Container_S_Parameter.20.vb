@@ -36,9 +36,9 @@ Partial Public Class Container_S_Parameter
                 Fit_file_name = Fit_file_name & ".lib"
             End If
 
-            ' Every "lib" in the whole path is replaced, not only the extension. D:\x\RLC_a.lib
-            ' gives D:\x\RLC_a.asy.
-            asy_FileName = Replace(Fit_file_name, "lib", "asy")
+            ' Every "lib" in the file name is replaced, not only the extension, and the folder is
+            ' kept. D:\x\RLC_a.lib gives D:\x\RLC_a.asy.
+            asy_FileName = IO.Path.Combine(IO.Path.GetDirectoryName(Fit_file_name), Replace(IO.Path.GetFileName(Fit_file_name), "lib", "asy"))
             lib_file_Name = nur_FileName(Fit_file_name)
 
 
@@ -329,7 +329,7 @@ Partial Public Class Container_S_Parameter
             Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
             Nachricht_symbol_dBuv = 5
             Meine_Nachricht_S_Par(Nachrichten_ListView_S_Par, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
-
+            Exit Sub
         End If
 
         Dim Haupt_node As New My_S_Parameter_Node
@@ -502,15 +502,16 @@ Partial Public Class Container_S_Parameter
             RE_min = 10 ^ 15
             IM_min = 10 ^ 15
 
-            ' These are references, not copies: magnitude1, phase2 and RE_data all point at
-            ' S_Data2, and phase1 and IM_data at S_Data3. The arrays made just above are
-            ' discarded, clamping one name clamps the others, and the node's MAG_LOG, MAG_Lin and
-            ' RE series share one array.
+            ' These are references, not copies: magnitude1 points at S_Data2 and phase1 at
+            ' S_Data3, so clamping one name clamps the other. phase2 holds the linear magnitude,
+            ' and RE_data and IM_data are computed from it and the phase in degrees.
             magnitude1 = S_Data2
             phase1 = S_Data3
-            phase2 = S_Data2
-            RE_data = S_Data2
-            IM_data = S_Data3
+            For lauf = 0 To UBound(S_Data1)
+                phase2(lauf) = 10 ^ (S_Data2(lauf) / 20)
+                RE_data(lauf) = phase2(lauf) * Math.Cos(S_Data3(lauf) * Math.PI / 180)
+                IM_data(lauf) = phase2(lauf) * Math.Sin(S_Data3(lauf) * Math.PI / 180)
+            Next
 
 
             For lauf = 0 To UBound(S_Data1)
