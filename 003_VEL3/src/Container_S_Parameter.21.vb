@@ -104,14 +104,15 @@ Partial Public Class Container_S_Parameter
                         '____________________________________________________________________
                         datei_inhalt_myArray = Nothing
                         Dim Nachricht_file_block As String = ""
-                        ' A non-empty message from reading the file is logged, but the node is
-                        ' still created from whatever content was returned.
+                        ' A non-empty message from reading the file is logged, and the file is
+                        ' skipped, as there is no content to build a node from.
                         open_file_only_for_view(aktueller_pfad, datei_inhalt_myArray, Nachricht_file_block)
                         If Nachricht_file_block <> "" Then
                             Nachricht_short_text_dBuv = Nachricht_file_block
                             Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
                             Nachricht_symbol_dBuv = 5
                             Meine_Nachricht_S_Par(Nachrichten_ListView_S_Par, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
+                            Continue For
                         End If
                         'neue Node erzeugen
                         Dim neu_node As New My_S_Parameter_Node
@@ -175,9 +176,9 @@ Partial Public Class Container_S_Parameter
             ' at least this many x, magnitude and phase values. The node also needs at least one
             ' child.
             Dim Anzahl_der_Elemente As Integer = Unter_node.x_data_Node.Length
-            ' VB sizes arrays by upper bound, so this holds one slot more than the point count.
-            ' That last slot is never filled but is still written by the loop at 264.
-            Dim Ausgabezeile(Anzahl_der_Elemente) As String
+            ' VB sizes arrays by upper bound, so the upper bound is the point count minus one.
+            ' Every slot is filled and written by the loop at 264.
+            Dim Ausgabezeile(Anzahl_der_Elemente - 1) As String
             Dim counter As Integer = 0
             Dim current_x_wert As Double = 0
             Dim current_y_wert1 As Double = 0
