@@ -36,7 +36,7 @@ Partial Public Class Container_S_Parameter
                                     If y_Achse_Phase_Log_S_Parameter = True And CDbl(TextBox_Phase_Min_S_Parameter.Text) <= 0 Then
                                         TextBox_Phase_Min_S_Parameter.Text = "0.1"
                                     End If
-                                    If x_Achse_Log_S_Parameter = True And x_Achse_Start_Wert_S_Parameter <= 0 Then x_Achse_Start_Wert_S_Parameter = 1
+                                    If x_Achse_Log_S_Parameter = True And CDbl(TextBox_Frequenz_Min_S_Parameter.Text) <= 0 Then TextBox_Frequenz_Min_S_Parameter.Text = "1"
                                     ' A range with min greater than or equal to max falls back to
                                     ' 0.1 to 1000, so equal values also reset it.
                                     If CDbl(TextBox_Frequenz_Min_S_Parameter.Text) >= CDbl(TextBox_Frequenz_Max_S_Parameter.Text) Then
@@ -63,7 +63,7 @@ Partial Public Class Container_S_Parameter
                                     End If
                                     y_Achse_Start_Wert_Mag_S_Parameter = CDbl(TextBox_Mag_Min_S_Parameter.Text)
                                     y_Achse_Ende_Wert_Mag_S_Parameter = CDbl(TextBox_Mag_Max_S_Parameter.Text)
-                                    If y_Achse_Mag_Log_S_Parameter = True Then
+                                    If y_Achse_Phase_Log_S_Parameter = True Then
                                         If CDbl(TextBox_Phase_Min_S_Parameter.Text) >= CDbl(TextBox_Phase_Max_S_Parameter.Text) Then
                                             TextBox_Phase_Min_S_Parameter.Text = "0.1"
                                             TextBox_Phase_Max_S_Parameter.Text = "1"
@@ -415,6 +415,10 @@ Partial Public Class Container_S_Parameter
                     If TextBox_Mag_Min_S_Parameter.Text.Length >= 10 Then TextBox_Mag_Min_S_Parameter.Text = CSng(my_round(magnitude_min, "ab", 1)).ToString
                     TextBox_Mag_Max_S_Parameter.Text = my_round(magnitude_max, "auf", 1).ToString
                     If TextBox_Mag_Max_S_Parameter.Text.Length >= 10 Then TextBox_Mag_Max_S_Parameter.Text = CSng(my_round(magnitude_max, "auf", 1)).ToString
+                    TextBox_Phase_Min_S_Parameter.Text = my_round(phase_min, "ab", 1).ToString
+                    If TextBox_Phase_Min_S_Parameter.Text.Length >= 10 Then TextBox_Phase_Min_S_Parameter.Text = CSng(my_round(phase_min, "ab", 1)).ToString
+                    TextBox_Phase_Max_S_Parameter.Text = my_round(phase_max, "auf", 1).ToString
+                    If TextBox_Phase_Max_S_Parameter.Text.Length >= 10 Then TextBox_Phase_Max_S_Parameter.Text = CSng(my_round(phase_max, "auf", 1)).ToString
                     If ist_ein_S_Parameter = "S" And Was_wird_Angezeigt_MAG_LOG_LIN_RE_IM = "LOG" Then
                         TextBox_Phase_Min_S_Parameter.Text = "-180"
                         TextBox_Phase_Max_S_Parameter.Text = "180"
@@ -423,15 +427,8 @@ Partial Public Class Container_S_Parameter
                         TextBox_Phase_Min_S_Parameter.Text = "-180"
                         TextBox_Phase_Max_S_Parameter.Text = "180"
                     End If
-                    TextBox_Phase_Min_S_Parameter.Text = my_round(phase_min, "ab", 1).ToString
-                    If TextBox_Phase_Min_S_Parameter.Text.Length >= 10 Then TextBox_Phase_Min_S_Parameter.Text = CSng(my_round(phase_min, "ab", 1)).ToString
-                    TextBox_Phase_Max_S_Parameter.Text = my_round(phase_max, "auf", 1).ToString
-                    If TextBox_Phase_Max_S_Parameter.Text.Length >= 10 Then TextBox_Phase_Max_S_Parameter.Text = CSng(my_round(phase_max, "auf", 1)).ToString
                 End If
 
-
-                TextBox_Frequenz_Min_S_Parameter.Text = frequenz_min.ToString
-                TextBox_Frequenz_Max_S_Parameter.Text = frequenz_max.ToString
 
                 ' The chart is redrawn only once, after all limit boxes have been filled.
                 alle_zeichnen_S_Parameter_Daten(PictureBox_Mag_S_Parameter, False)
