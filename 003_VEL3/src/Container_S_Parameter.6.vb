@@ -43,7 +43,7 @@ Partial Public Class Container_S_Parameter
                      x_Achse_Log_S_Parameter = RadioButton_X_Achse_Log_S_Parameter.Checked
                      y_Achse_Mag_Log_S_Parameter = RadioButton_log_Mag_S_Parameter.Checked
                      y_Achse_Phase_Log_S_Parameter = RadioButton_Log_Phase_S_Parameter.Checked
-                     If x_Achse_Log_S_Parameter = True And x_Achse_Start_Wert_S_Parameter <= 0.0 Then x_Achse_Start_Wert_S_Parameter = 1
+                     If x_Achse_Log_S_Parameter = True And CDbl(TextBox_Frequenz_Min_S_Parameter.Text) <= 0.0 Then TextBox_Frequenz_Min_S_Parameter.Text = "1"
                      ' A log axis cannot start at zero or below. These corrections run before the
                      ' min/max checks so that those checks compare the corrected minimum. Example:
                      ' log magnitude min 0 with max 1 becomes 1e-6 to 1.
@@ -373,6 +373,7 @@ Partial Public Class Container_S_Parameter
                                                       x_Achse_Start_Wert_S_Parameter, x_Achse_Ende_Wert_S_Parameter,
                                                       y_Achse_Start_Wert_Phase_S_Parameter, y_Achse_Ende_Wert_Phase_S_Parameter,
                                                       tausender, beschriftung_y_Achse_Phasen_Daten, Schriftart_KO)
+                     Schriftart_KO.Dispose()
 
                      If Akt_Data_Node(0) IsNot Nothing Then
 
@@ -552,6 +553,8 @@ Partial Public Class Container_S_Parameter
                                                                     False, False)
                               Next
                            End If
+
+                           Strich_Art.Dispose()
 
                            ' Each loop writes into the spare last slot and then adds a new one, so
                            ' the arrays always end with one unused slot. This drops that slot.
