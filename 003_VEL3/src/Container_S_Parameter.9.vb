@@ -162,6 +162,7 @@ Partial Public Class Container_S_Parameter
 
                     ' Every chosen file is loaded in turn and gets its own ok or error message.
                     For r = 0 To x_insert_intex
+                        Fehler = ""
                         lese_sNp_file_neu(OpenFileDialog1.FileNames(r), Fehler)
 
                         If Fehler = "" Then
@@ -456,7 +457,7 @@ Partial Public Class Container_S_Parameter
         ' The format is upper-cased, so "ma" and "db" match too. Any other format is read as real
         ' and imaginary parts.
         Dim Daten_Format As String = SI_Format.ToUpper
-        Dim Anzahl_Werte As Integer = 2 ^ Port_Anzahl - 1
+        Dim Anzahl_Werte As Integer = Port_Anzahl ^ 2
         Dim Letzte_Zeile As Integer = Daten_zeilen.Count - 1
         Dim Matrix_Zeile, Matrix_Spalte, Zeilen_Nr, Wert_Nr As Integer
         Dim S_Werte(Letzte_Zeile, Anzahl_Werte - 1, 1) As Decimal
@@ -479,14 +480,14 @@ Partial Public Class Container_S_Parameter
             ' values after it.
             For Wert_Nr = 1 To UBound(Werte) Step 2
                 If Daten_Format = "MA" Then
-                    Z_Werte(Zeilen_Nr, Wert_Nr - 1, 0) = Mag_lin_Phase_in_re_complex(Werte(Wert_Nr).ToString & "i" & Werte(Wert_Nr + 1).ToString)
-                    Z_Werte(Zeilen_Nr, Wert_Nr - 1, 1) = Mag_lin_Phase_in_im_complex(Werte(Wert_Nr).ToString & "i" & Werte(Wert_Nr + 1).ToString)
+                    Z_Werte(Zeilen_Nr, (Wert_Nr - 1) \ 2, 0) = Mag_lin_Phase_in_re_complex(Werte(Wert_Nr).ToString & "i" & Werte(Wert_Nr + 1).ToString)
+                    Z_Werte(Zeilen_Nr, (Wert_Nr - 1) \ 2, 1) = Mag_lin_Phase_in_im_complex(Werte(Wert_Nr).ToString & "i" & Werte(Wert_Nr + 1).ToString)
                 ElseIf Daten_Format = "DB" Then
-                    Z_Werte(Zeilen_Nr, Wert_Nr - 1, 0) = Mag_dB_Phase_in_re_complex(Werte(Wert_Nr).ToString & "i" & Werte(Wert_Nr + 1).ToString)
-                    Z_Werte(Zeilen_Nr, Wert_Nr - 1, 1) = Mag_dB_Phase_in_im_complex(Werte(Wert_Nr).ToString & "i" & Werte(Wert_Nr + 1).ToString)
+                    Z_Werte(Zeilen_Nr, (Wert_Nr - 1) \ 2, 0) = Mag_dB_Phase_in_re_complex(Werte(Wert_Nr).ToString & "i" & Werte(Wert_Nr + 1).ToString)
+                    Z_Werte(Zeilen_Nr, (Wert_Nr - 1) \ 2, 1) = Mag_dB_Phase_in_im_complex(Werte(Wert_Nr).ToString & "i" & Werte(Wert_Nr + 1).ToString)
                 Else
-                    Z_Werte(Zeilen_Nr, Wert_Nr - 1, 0) = Werte(Wert_Nr)
-                    Z_Werte(Zeilen_Nr, Wert_Nr - 1, 1) = Werte(Wert_Nr + 1)
+                    Z_Werte(Zeilen_Nr, (Wert_Nr - 1) \ 2, 0) = Werte(Wert_Nr)
+                    Z_Werte(Zeilen_Nr, (Wert_Nr - 1) \ 2, 1) = Werte(Wert_Nr + 1)
                 End If
             Next Wert_Nr
         Next Zeilen_Nr
