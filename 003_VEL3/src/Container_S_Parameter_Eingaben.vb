@@ -15,6 +15,8 @@ Public Class Container_S_Parameter_Eingaben
     Dim Kopf_zeilen_Info(0) As String
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Dim anzahl_pins As Integer
+        If Not Integer.TryParse(TextBox_Anzahl_Pins.Text, anzahl_pins) Then Exit Sub
         Me.Top = 100
         Me.Left = 200
         Me.Width = 750
@@ -22,10 +24,9 @@ Public Class Container_S_Parameter_Eingaben
         Start_sNp_Panel1.Visible = False
         Container_fuer_Eingabe_nur_die_Info_sNp_Daten_Panel1.Visible = True
         Container_fuer_Eingabe_sNp_Daten_Panel1.Visible = True
-        Dim anzahl_pins As Integer = CInt(TextBox_Anzahl_Pins.Text)
         Dim anzahl_2_port_daten As Integer
         ' Three pins give 3 pairs and four pins give 6. Since n(n-1) is always even, the division
-        ' is exact. CInt throws on non-numeric text.
+        ' is exact. Non-numeric text is rejected before the panels change.
         anzahl_2_port_daten = anzahl_pins * (anzahl_pins - 1) / 2
         LabelDaten_Varianten.Text = "Daten Varianten : " & anzahl_2_port_daten
         Label_Anzahl_der_Pins.Text = "Anzahl der Pin's :  " & TextBox_Anzahl_Pins.Text
@@ -313,7 +314,7 @@ Public Class Container_S_Parameter_Eingaben
             Container_S_Parameter.ProgressBar_S_Parameter.Visible = True
             Container_S_Parameter.lbl_Fortschritt_S_Parameter.Text = ""
             Container_S_Parameter.ProgressBar_S_Parameter.Minimum = 0
-            Container_S_Parameter.ProgressBar_S_Parameter.Maximum = CInt(TextBox_Anzahl_Pins.Text)
+            Container_S_Parameter.ProgressBar_S_Parameter.Maximum = Anzahl_der_Kombination
             Container_S_Parameter.lbl_Fortschritt_S_Parameter.Text = "Ermittle nötige Datenpunkte....."
 
             Dim file_eingabe_data_path As String
@@ -366,6 +367,7 @@ Public Class Container_S_Parameter_Eingaben
                     riecher_sp = riecher_sp + 1
                     Container_S_Parameter.ProgressBar_S_Parameter.Value = riecher_sp
 
+                    Array.Clear(Array_S_Parameter, 0, Array_S_Parameter.Length)
                     oeffne_s2p_file(Eingabe_data_name, Array_S_Parameter)
 
                     Kopf_zeilen_Info(UBound(Kopf_zeilen_Info)) = "! " & Eingabe_data_name
@@ -393,7 +395,7 @@ Public Class Container_S_Parameter_Eingaben
             Kopf_zeilen_Info(UBound(Kopf_zeilen_Info)) = "! "
             ReDim Preserve Kopf_zeilen_Info(UBound(Kopf_zeilen_Info) + 1)
 
-            Dim anzahl_pins As Integer = CInt(TextBox_Anzahl_Pins.Text)
+            Dim anzahl_pins As Integer = CInt((1 + Math.Sqrt(1 + 8 * Anzahl_der_Kombination)) / 2)
             Dim anzahl_2_port_daten As Integer
             anzahl_2_port_daten = anzahl_pins * (anzahl_pins - 1) / 2
             LabelDaten_Varianten.Text = "Daten Varianten : " & anzahl_2_port_daten
