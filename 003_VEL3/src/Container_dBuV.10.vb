@@ -25,7 +25,7 @@ Partial Public Class Container_dBuV
             Dim Data_Name As String
             ' Save_Name is used below as a plain prefix for both the data folder and the .3dm
             ' path. What remains after this replace must therefore end with the path separator.
-            Save_Name = Replace(Save_Name, nur_FileName(Save_Name), "")
+            Save_Name = Strings.Left(Save_Name, Len(Save_Name) - Len(nur_FileName(Save_Name)))
             Dim Data_Name3dm As String = nur_FileName_ohne_Extension(dBuV_SaveFileDialog.FileName)
             ' If Data_Name3dm is "run1", the data folder becomes Save_Name & "run1_VEL3DData",
             ' beside the project file.
@@ -200,6 +200,7 @@ Partial Public Class Container_dBuV
             ' may read it but not write to it.
             Dim DataFile As FileStream = New FileStream(Save_Data & "\Data\Settings\" & "envoiroment_dB.ini", FileMode.Create, FileAccess.ReadWrite, FileShare.Read)
             Dim writer As StreamWriter = New StreamWriter(DataFile)
+            Try
             ' Readers depend on this exact line order: header, min amplitude, max amplitude, min
             ' time, max time. The frequency block follows the same order, with frequency in place
             ' of time.
@@ -263,12 +264,14 @@ Partial Public Class Container_dBuV
                 writer.WriteLine(Welche_dBuV_Ergebnisse_wurden_Selektiert(i).ToString)
             Next
             writer.WriteLine("end save selected nodes")
+            Finally
             ' Closing the writer flushes its buffered text into the file. Without this, the last
             ' lines could be missing.
             writer.Close()
             DataFile.Close()
             writer.Dispose()
             DataFile.Dispose()
+            End Try
 
             System.Threading.Thread.Sleep(1000)
             Dim Anzahl_file_Ordner As Integer
