@@ -684,6 +684,8 @@ Ausstieg:
 5000:
         MessageBox.Show(ErrorToString(), "error in save scan settings", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
+        FileClose(FileNr)
+
     End Sub
 
 #End Region
