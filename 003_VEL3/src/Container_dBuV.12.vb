@@ -274,8 +274,8 @@ Partial Public Class Container_dBuV
   Sub pb_plus_tool_tip_dummy(ByVal sender As System.Object, ByVal e As System.EventArgs)
     Dim pb_temp As PictureBox
     pb_temp = sender
-    Dim toolTip1 As New ToolTip()
-    ' A fresh ToolTip is created on each hover. The flag lets it show only once until a click on a
+    Static toolTip1 As New ToolTip()
+    ' One ToolTip is kept and reused on each hover. The flag lets it show only once until a click on a
     ' row button resets the flag.
     If tool_tip_plus = False Then toolTip1.Show("add frequency range", pb_temp)
     tool_tip_plus = True
@@ -308,7 +308,7 @@ Partial Public Class Container_dBuV
   Sub pb_minus_tool_tip_dummy(ByVal sender As System.Object, ByVal e As System.EventArgs)
     Dim pb_temp As PictureBox
     pb_temp = sender
-    Dim toolTip1 As New ToolTip()
+    Static toolTip1 As New ToolTip()
     If tool_tip_minus = False Then toolTip1.Show("delete frequency range", pb_temp)
     tool_tip_minus = True
   End Sub
@@ -346,6 +346,7 @@ Partial Public Class Container_dBuV
       ' buttons.
       If DataGridView1.RowCount > 1 Then baue_eingabe_grid_auf(10, DataGridView1.RowCount - 1)
       Zeile_Loeschen()
+      prüfe_Scan_Tabelle()
 
       '**************************************************************************
 
@@ -356,7 +357,7 @@ Partial Public Class Container_dBuV
   Sub pb_insert_tool_tip_dummy(ByVal sender As System.Object, ByVal e As System.EventArgs)
     Dim pb_temp As PictureBox
     pb_temp = sender
-    Dim toolTip1 As New ToolTip()
+    Static toolTip1 As New ToolTip()
 
     If tool_tip_insert = False Then toolTip1.Show("insert frequency range", pb_temp)
     tool_tip_insert = True
@@ -382,8 +383,23 @@ Partial Public Class Container_dBuV
       zeile = CInt(pb_temp.Tag.ToString) + 1
 
       Call schreibe_Daten_nach_Array()
+      If DataGridView1.RowCount <= 8 Then
+        For i As Integer = UBound(Daten_Simulation_Array, 1) To zeile + 1 Step -1
+          For spalte As Integer = 0 To UBound(Daten_Simulation_Array, 2)
+            Daten_Simulation_Array(i, spalte) = Daten_Simulation_Array(i - 1, spalte)
+          Next
+        Next
+        For spalte As Integer = 0 To 4
+          Daten_Simulation_Array(zeile, spalte) = ""
+        Next
+        Daten_Simulation_Array(zeile, 5) = "0"
+        Daten_Simulation_Array(zeile, 6) = "0"
+        Daten_Simulation_Array(zeile, 7) = "res"
+        Daten_Simulation_Array(zeile, 8) = "res"
+        Daten_Simulation_Array(zeile, 9) = "res"
+      End If
       Zeile_add()
-      ' The array is written again after Zeile_add so the newly appended, empty row is stored as
+      ' The array is written again after Zeile_add so the newly inserted, empty row is stored as
       ' well.
       schreibe_Daten_nach_Array()
 
@@ -657,7 +673,7 @@ Partial Public Class Container_dBuV
       Next
     Next
 
-    For zeile = 1 To DataGridView1.RowCount - 1
+    For zeile = 0 To DataGridView1.RowCount - 1
       With DataGridView1
         F_Start_Text = .Rows(zeile).Cells(0).Value
         F_Start_Farbe = .Rows(zeile).Cells(0).Style.BackColor
