@@ -124,6 +124,9 @@ Partial Public Class Container_dBuV
         Clipboard.SetImage(Scan_Tab_bm)
 
         gfxScan_Tab.Dispose()
+        fnt.Dispose()
+        Stift_Außen.Dispose()
+        Stift_Line_Color.Dispose()
 
         Nachricht_short_text_dBuv = "copy to clipboard...ok"
         Nachricht_full_text_dBuv = "copy to clipboard...ok"
@@ -134,6 +137,11 @@ Partial Public Class Container_dBuV
         Exit Sub
 
 500:
+        gfxScan_Tab.Dispose()
+        fnt.Dispose()
+        Stift_Außen.Dispose()
+        Stift_Line_Color.Dispose()
+        Scan_Tab_bm.Dispose()
         Nachricht_short_text_dBuv = "copy to clipboard...error"
         Nachricht_full_text_dBuv = "copy to clipboard...error"
         Nachricht_symbol_dBuv = 5
@@ -285,7 +293,7 @@ Partial Public Class Container_dBuV
                                     Exit For
 
                                 Else
-                                    Nachricht_short_text_dBuv = "error in line : " & j + 4 & " , please check format, ....in file " & nur_FileName(OpenFileDialog1.FileNames(i))
+                                    Nachricht_short_text_dBuv = "error in line : " & j + 1 & " , please check format, ....in file " & nur_FileName(OpenFileDialog1.FileNames(i))
                                     Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
                                     Nachricht_symbol_dBuv = 5
                                     Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
