@@ -185,7 +185,7 @@ Partial Public Class Container_dBuV
 
                 sep_split = File_stream(CounterFileStreamY).Split(seps, StringSplitOptions.RemoveEmptyEntries)
 
-                If UBound(sep_split) >= 1 AndAlso IsNumeric(sep_split(0)) And IsNumeric(sep_split(1)) Then
+                If UBound(sep_split) >= 1 AndAlso IsNumeric(sep_split(0)) AndAlso IsNumeric(sep_split(1)) Then
 
                     ' Version 2 values are scaled: for example "150000" and "123" give 150 MHz and
                     ' 12.3 dB.
@@ -210,7 +210,7 @@ Partial Public Class Container_dBuV
 
                     sep_split = File_stream(CounterFileStreamY).Split(seps, StringSplitOptions.RemoveEmptyEntries)
 
-                    If UBound(sep_split) >= 1 AndAlso IsNumeric(sep_split(0)) And IsNumeric(sep_split(1)) Then
+                    If UBound(sep_split) >= 1 AndAlso IsNumeric(sep_split(0)) AndAlso IsNumeric(sep_split(1)) Then
 
                         f_MHz(UBound(f_MHz)) = sep_split(0)
                         y1_dB(UBound(y1_dB)) = sep_split(1)
@@ -231,7 +231,7 @@ Partial Public Class Container_dBuV
 
                     sep_split = File_stream(CounterFileStreamY).Split(seps, StringSplitOptions.RemoveEmptyEntries)
 
-                    If UBound(sep_split) >= 2 AndAlso IsNumeric(sep_split(0)) And IsNumeric(sep_split(1)) And IsNumeric(sep_split(2)) Then
+                    If UBound(sep_split) >= 2 AndAlso IsNumeric(sep_split(0)) AndAlso IsNumeric(sep_split(1)) AndAlso IsNumeric(sep_split(2)) Then
 
                         f_MHz(UBound(f_MHz)) = sep_split(0)
                         y1_dB(UBound(y1_dB)) = sep_split(1)
