@@ -60,7 +60,7 @@ Partial Public Class Container_dBuV
             For x = 0 To laenge - 1
                 faktornenner = 2 * Math.PI * (x - 0) / (laenge - 1)
 
-                faktornenner = 0.42 + 0.5 * Math.Cos(2 * Math.PI * (x - 0) / (laenge - 1)) + 0.08 * Math.Cos(2 * 2 * Math.PI * (x - 0) / (laenge - 1))
+                faktornenner = 0.58 + 0.5 * Math.Cos(2 * Math.PI * (x - 0) / (laenge - 1)) - 0.08 * Math.Cos(2 * 2 * Math.PI * (x - 0) / (laenge - 1))
                 faktornenner = 1 - faktornenner
                 y = faktornenner * p_box.Height
                 g.DrawArc(System.Drawing.Pens.DarkKhaki, x, p_box.Height - y, 1, 1, 0, 360)
@@ -149,10 +149,9 @@ Partial Public Class Container_dBuV
 
         ComboBox_für_Bandbreite.Items.Clear()
 
-        ' Fewer than three pieces, meaning at most one line break, counts as an empty list. A
-        ' single line "9", or the two lines "0.2" and "9", both fall back to the defaults 0.2, 9
+        ' An empty or blank TextBox counts as an empty list and falls back to the defaults 0.2, 9
         ' and 120.
-        If UBound(sep) <= 1 Then
+        If verfügbare_Band_Breiten_TextBox.Text.Trim() = "" Then
             Nachricht_short_text_dBuv = "no bandwidth found, set to default !"
             Nachricht_full_text_dBuv = "keine Bandbreiten in der Liste !, Setzte Bandbreiten auf default !"
             Nachricht_symbol_dBuv = 2
@@ -227,8 +226,7 @@ Partial Public Class Container_dBuV
 
         ' Every child of the first root node must be a My_dBuV_Node, or the For Each cast throws
         ' InvalidCastException, and without a root node Nodes(0) throws. If no child carries the
-        ' selection colour, the loop runs to the end and the variable keeps the last child, so the
-        ' Nothing check below only catches an empty child list.
+        ' selection colour, the variable is reset to Nothing after the loop.
         For Each MyBase_Zeit_dBuV_Knoten In TreeView_dBuV.Nodes(0).Nodes
             ' The selected signal is recognised by its back colour, not by SelectedNode. Color
             ' equality also compares the colour name, so the marking colour must come from the
@@ -238,6 +236,7 @@ Partial Public Class Container_dBuV
                 Exit For
             End If
         Next
+        If MyBase_Zeit_dBuV_Knoten IsNot Nothing AndAlso MyBase_Zeit_dBuV_Knoten.BackColor <> Knoten_Selektiert_Back_Farbe_dBuV Then MyBase_Zeit_dBuV_Knoten = Nothing
 
 
 
