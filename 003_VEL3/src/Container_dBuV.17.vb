@@ -334,14 +334,14 @@ Partial Public Class Container_dBuV
         Dim node As My_dBuV_Node = Nothing
 
         ' When no child has the selection colour, node keeps the last child enumerated. The check
-        ' below therefore returns only when the root has no children.
+        ' below therefore also tests the colour of the node found.
         For Each node In TreeView_dBuV.Nodes(0).Nodes
             If node.BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then
                 Exit For
             End If
         Next
 
-        If node Is Nothing Then Exit Sub
+        If node Is Nothing OrElse node.BackColor <> Knoten_Selektiert_Back_Farbe_dBuV Then Exit Sub
 
         re_Sample_Zeit_Daten_Panel5.Dock = DockStyle.Fill
         re_Sample_Zeit_Daten_Panel5.Visible = True
@@ -401,7 +401,7 @@ Partial Public Class Container_dBuV
             MessageBox.Show("max sample points... 50e6", "info", MessageBoxButtons.OK, MessageBoxIcon.Information)
             punkte = 50000000
             delta_time = (SignalTimeArray_x(UBound(SignalTimeArray_x)) - SignalTimeArray_x(LBound(SignalTimeArray_x))) / punkte
-            re_sample_TextBox_eingabe_in_MHz.Text = CInt(1 / delta_time / 1000000.0)
+            re_sample_TextBox_eingabe_in_MHz.Text = CInt(1 / delta_time / 2 / 1000000.0)
         End If
 
         re_sample_Label4.Text = "=> " & Convert.ToInt32(punkte).ToString & " points"
@@ -419,14 +419,14 @@ Partial Public Class Container_dBuV
         Dim punkte As Decimal
 
         If IsNumeric(re_sample_TextBox_eingabe_in_punkte.Text) = False Then
-            Label5.Text = "=> --- MHz"
+            re_sample_Label5.Text = "=> --- MHz"
             re_sampling_Label_pkt.Text = "-"
 
             Exit Sub
         End If
 
         If CDbl(re_sample_TextBox_eingabe_in_punkte.Text) = 0 Then
-            Label5.Text = "=> --- MHz"
+            re_sample_Label5.Text = "=> --- MHz"
             re_sampling_Label_pkt.Text = "-"
 
             Exit Sub
@@ -435,7 +435,7 @@ Partial Public Class Container_dBuV
         punkte = CDbl(re_sample_TextBox_eingabe_in_punkte.Text)
         ' Counts below 100 are treated as no input.
         If punkte < 100 Then
-            Label5.Text = "=> --- MHz"
+            re_sample_Label5.Text = "=> --- MHz"
             re_sampling_Label_pkt.Text = "-"
 
             Exit Sub
