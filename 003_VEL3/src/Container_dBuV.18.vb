@@ -129,7 +129,7 @@ Partial Public Class Container_dBuV
                 ProgressBar1_dBuV.Value = c
                 ProgressBar1_dBuV.Refresh()
                 My.Application.DoEvents()
-                minimale_zeit_diff = selektierte_Knoten_rauschen(a).x_data_Node(c + 1) - selektierte_Knoten_rauschen(a).x_data_Node(c)
+                minimale_zeit_diff = Math.Min(minimale_zeit_diff, selektierte_Knoten_rauschen(a).x_data_Node(c + 1) - selektierte_Knoten_rauschen(a).x_data_Node(c))
                 If selektierte_Knoten_rauschen(a).x_data_Node(c + 1) - selektierte_Knoten_rauschen(a).x_data_Node(c) < minimale_zeit_diff Then
                     minimale_zeit_diff = selektierte_Knoten_rauschen(a).x_data_Node(c + 1) - selektierte_Knoten_rauschen(a).x_data_Node(c)
                 End If
@@ -434,11 +434,10 @@ Partial Public Class Container_dBuV
 
                     Label1_dBuV.Text = "wait create new node ......"
                     Label1_dBuV.Refresh()
-                    ' The y range and time steps are taken from Knoten_Selektiert, not from
-                    ' ausgewaehlte_Knoten(a).
-                    erzeuge_einen_Knoten_Zeitsignal(Name_of_Signal, Neue_x_Array, Neue_y_Array, Knoten_Selektiert.y1_min_data_Node, _
-                                                    Knoten_Selektiert.y1_max_data_Node, "", _
-                                                    Knoten_Selektiert.x_data_Node_minimaler_Zeitschritt, Knoten_Selektiert.x_data_Node_maximaler_Zeitschritt)
+                    ' The y range and time steps are taken from ausgewaehlte_Knoten(a).
+                    erzeuge_einen_Knoten_Zeitsignal(Name_of_Signal, Neue_x_Array, Neue_y_Array, ausgewaehlte_Knoten(a).y1_min_data_Node, _
+                                                    ausgewaehlte_Knoten(a).y1_max_data_Node, "", _
+                                                    ausgewaehlte_Knoten(a).x_data_Node_minimaler_Zeitschritt, ausgewaehlte_Knoten(a).x_data_Node_maximaler_Zeitschritt)
 
                     GC.Collect()
                 Next
@@ -462,7 +461,7 @@ Partial Public Class Container_dBuV
         x_Neues_SignalTimeArray = knoten.x_data_Node
         y_Neues_SignalTimeArray = knoten.y1_data_Node
         Dim normal_x_Nodes_InSelectedPictureBoxArray() As Decimal = knoten.x_data_Node
-        Dim normal_y_Nodes_InSelectedPictureBoxArray() As Decimal = knoten.y1_data_Node
+        Dim normal_y_Nodes_InSelectedPictureBoxArray() As Decimal = CType(knoten.y1_data_Node.Clone(), Decimal())
 
         'die Eingabe auf Vormzahl und Exponent untersuchen
         filter_Signal_TextBox1.Text = Replace(filter_Signal_TextBox1.Text, ",", ".")
@@ -489,8 +488,8 @@ Partial Public Class Container_dBuV
         For ziel_zeit_ende = 1 To UBound(normal_x_Nodes_InSelectedPictureBoxArray)
             My.Application.DoEvents()
             ProgressBar1_dBuV.Value = ziel_zeit_ende
-            ' normal_y_Nodes_InSelectedPictureBoxArray refers to the same array as
-            ' knoten.y1_data_Node, so this first pass already flattens the node data. A sample
+            ' normal_y_Nodes_InSelectedPictureBoxArray is a copy of knoten.y1_data_Node, so this
+            ' first pass flattens the copy only. A sample
             ' within the band of its predecessor takes the predecessor's value, and a counts these
             ' samples.
             If normal_y_Nodes_InSelectedPictureBoxArray(ziel_zeit_ende) < (normal_y_Nodes_InSelectedPictureBoxArray(ziel_zeit_ende - 1)) + einfach_Punkte_plus_minus_Prozent And normal_y_Nodes_InSelectedPictureBoxArray(ziel_zeit_ende) > normal_y_Nodes_InSelectedPictureBoxArray(ziel_zeit_ende - 1) - einfach_Punkte_plus_minus_Prozent Then
@@ -517,24 +516,25 @@ Partial Public Class Container_dBuV
         ProgressBar1_dBuV.Maximum = UBound(knoten.x_data_Node)
         ProgressBar1_dBuV.Value = 0
         a = 1
+        Dim y_Daten_gefiltert() As Decimal = CType(knoten.y1_data_Node.Clone(), Decimal())
         For ziel_zeit_ende = 1 To UBound(knoten.x_data_Node)
             My.Application.DoEvents()
             ProgressBar1_dBuV.Value = ziel_zeit_ende
-            If knoten.y1_data_Node(ziel_zeit_ende) < (knoten.y1_data_Node(ziel_zeit_ende - 1)) + einfach_Punkte_plus_minus_Prozent _
-                And knoten.y1_data_Node(ziel_zeit_ende) > knoten.y1_data_Node(ziel_zeit_ende - 1) - einfach_Punkte_plus_minus_Prozent Then
-                ' This writes into the source node's own y data, so the node's signal is flattened
-                ' as well as the result.
-                knoten.y1_data_Node(ziel_zeit_ende) = knoten.y1_data_Node(ziel_zeit_ende - 1)
+            If y_Daten_gefiltert(ziel_zeit_ende) < (y_Daten_gefiltert(ziel_zeit_ende - 1)) + einfach_Punkte_plus_minus_Prozent _
+                And y_Daten_gefiltert(ziel_zeit_ende) > y_Daten_gefiltert(ziel_zeit_ende - 1) - einfach_Punkte_plus_minus_Prozent Then
+                ' This writes into a copy of the source node's y data, so only the result is
+                ' flattened.
+                y_Daten_gefiltert(ziel_zeit_ende) = y_Daten_gefiltert(ziel_zeit_ende - 1)
                 ' The kept point is the previous sample, not the current one.
                 Neues_Array_x_filter_Signal_1(a) = knoten.x_data_Node(ziel_zeit_ende - 1)
-                Neues_Array_y_filter_Signal_1(a) = knoten.y1_data_Node(ziel_zeit_ende - 1)
+                Neues_Array_y_filter_Signal_1(a) = y_Daten_gefiltert(ziel_zeit_ende - 1)
                 a += 1
             End If
         Next
         Neues_Array_x_filter_Signal_1(0) = knoten.x_data_Node(0)
-        Neues_Array_y_filter_Signal_1(0) = knoten.y1_data_Node(0)
+        Neues_Array_y_filter_Signal_1(0) = y_Daten_gefiltert(0)
         Neues_Array_x_filter_Signal_1(UBound(Neues_Array_x_filter_Signal_1)) = knoten.x_data_Node(UBound(knoten.x_data_Node))
-        Neues_Array_y_filter_Signal_1(UBound(Neues_Array_y_filter_Signal_1)) = knoten.y1_data_Node(UBound(knoten.y1_data_Node))
+        Neues_Array_y_filter_Signal_1(UBound(Neues_Array_y_filter_Signal_1)) = y_Daten_gefiltert(UBound(y_Daten_gefiltert))
         Label1_dBuV.Text = "filter Zeitsignal ende"
         Label1_dBuV.Refresh()
 
