@@ -34,8 +34,8 @@ Partial Public Class Container_dBuV
             maus_knopf_Ergebnis = "rechts"
 
         End If
-        ' The press point is stored for every button. For a left drag, MouseUp reads it as the
-        ' corner with the lowest frequency and the highest amplitude.
+        ' The press point is stored for every button. For a left drag, MouseUp reads it as one
+        ' corner of the zoom rectangle.
         dBuV_Ergebnisse_ersterPoint_Zomm = e.Location
 
 
@@ -90,10 +90,8 @@ Partial Public Class Container_dBuV
                     Dim x_Wert_dBuV_Ergebnisse_max As Double = 0
                     Dim y_Wert_dBuV_Ergebnisse_min As Double = 0
 
-                    ' Pixel y grows downward, so the press point yields the smallest frequency and
-                    ' the largest amplitude, and the release point the largest frequency and the
-                    ' smallest amplitude. The drag is read as running from upper left to lower
-                    ' right.
+                    ' Pixel y grows downward. Both corners are converted first and then put in
+                    ' order, so the drag may run in any direction.
                     Berechne_Markerdaten_aus_pixel_in_Werte(PictureBox_dBuV_Ergebnisse, dBuV_Ergebnisse_ersterPoint_Zomm.X, dBuV_Ergebnisse_ersterPoint_Zomm.Y,
                                                              Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, True, False,
                                                               x_Achse_Start_Wert_dBuV_Ergebnisse, x_Achse_Ende_Wert_dBuV_Ergebnisse, y_Achse_Start_Wert_Mag_dBuV_Ergebnisse, y_Achse_Ende_Wert_Mag_dBuV_Ergebnisse,
@@ -103,6 +101,17 @@ Partial Public Class Container_dBuV
                                                               Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, True, False,
                                                             x_Achse_Start_Wert_dBuV_Ergebnisse, x_Achse_Ende_Wert_dBuV_Ergebnisse, y_Achse_Start_Wert_Mag_dBuV_Ergebnisse, y_Achse_Ende_Wert_Mag_dBuV_Ergebnisse,
                                                             x_Wert_dBuV_Ergebnisse_max, y_Wert_dBuV_Ergebnisse_min)
+
+                    If x_Wert_dBuV_Ergebnisse_min > x_Wert_dBuV_Ergebnisse_max Then
+                        Dim x_tmp As Double = x_Wert_dBuV_Ergebnisse_min
+                        x_Wert_dBuV_Ergebnisse_min = x_Wert_dBuV_Ergebnisse_max
+                        x_Wert_dBuV_Ergebnisse_max = x_tmp
+                    End If
+                    If y_Wert_dBuV_Ergebnisse_min > y_Wert_dBuV_Ergebnisse_max Then
+                        Dim y_tmp As Double = y_Wert_dBuV_Ergebnisse_min
+                        y_Wert_dBuV_Ergebnisse_min = y_Wert_dBuV_Ergebnisse_max
+                        y_Wert_dBuV_Ergebnisse_max = y_tmp
+                    End If
 
                     ' Each limit is written only if it lies inside the current axis range, so a
                     ' rectangle reaching past a plot edge keeps that edge. Example: with the x
@@ -291,6 +300,7 @@ Partial Public Class Container_dBuV
 
                     End If
                 End If
+                font_marker.Dispose()
             End If
 
         End If
