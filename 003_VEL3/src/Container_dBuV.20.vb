@@ -139,7 +139,7 @@ Partial Public Class Container_dBuV
                 h(4) = UBound(sig_Ausgabe2_x_mhz) + 25 ' Anzahl Zeilen
                 h(5) = "vel 3.0 beta develop ///"
 
-                h(7) = "|||||0|0|res|res|res|"
+                h(6) = "|||||0|0|res|res|res|"
                 h(7) = "|||||0|0|res|res|res|"
                 h(8) = "|||||0|0|res|res|res|"
                 h(9) = "|||||0|0|res|res|res|"
@@ -259,12 +259,12 @@ Partial Public Class Container_dBuV
                 ProgressBar1_dBuV.Value = 0
             End If
 
-            ' With fewer than three samples the loop does not run and 1E9 is shown as the
+            ' With fewer than two samples the loop does not run and 1E9 is shown as the
             ' step.
             Dim minimaler_zeitschritt As Decimal = 1000000000
             Dim ix As Integer
 
-            For ix = 1 To UBound(selektierte_Knoten(0).x_data_Node, 1) - 1
+            For ix = 1 To UBound(selektierte_Knoten(0).x_data_Node, 1)
                 If ix >= ProgressBar1_dBuV.Maximum Then
                     ProgressBar1_dBuV.Maximum = ix + 100
                 End If
