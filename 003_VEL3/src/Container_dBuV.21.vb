@@ -73,16 +73,22 @@ Partial Public Class Container_dBuV
             ' wenn es ist nicht gefunden
             If start = 0 Then
                 MessageBox.Show("no start data line found !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Linke_Maus_Taste_blockiert = False
+                Label1_dBuV.Visible = False
+                ProgressBar1_dBuV.Visible = False
                 Exit Sub
             End If
 
             'bei 'Real' Data wird abgebrochen
-            For k As Integer = 0 To 50
+            For k As Integer = 0 To Math.Min(50, UBound(clip_XY_Data))
                 If InStr(clip_XY_Data(k), "Plot type") Then
 
                     temp = clip_XY_Data(k).Split(Seperator, StringSplitOptions.RemoveEmptyEntries)
 
                     If temp(2) = "Real" Then
+                        Linke_Maus_Taste_blockiert = False
+                        Label1_dBuV.Visible = False
+                        ProgressBar1_dBuV.Visible = False
                         Exit Sub
                     End If
                 End If
@@ -107,14 +113,14 @@ Partial Public Class Container_dBuV
 
             ' Plotlabel suchen 
             For i As Integer = 1 To start
-                ' The last "Curvelabel" line before the data wins. With more than six tokens,
+                ' The last "Curvelabel" line before the data wins. With more than seven tokens,
                 ' tokens 2 to 5 are joined without spaces and tokens 6 and 7 follow with spaces;
                 ' otherwise only token 2 is used.
                 If InStr(clip_XY_Data(i), "Curvelabel") Then
 
                     temp = clip_XY_Data(i).Split(Seperator, StringSplitOptions.RemoveEmptyEntries)
 
-                    If UBound(temp) > 5 Then
+                    If UBound(temp) > 6 Then
                         Plotlabel_x = "CST import " & temp(2) & temp(3) & temp(4) & temp(5) & " " & temp(6) & " " & temp(7)
                     Else
                         Plotlabel_x = "CST import " & temp(2)
@@ -123,15 +129,14 @@ Partial Public Class Container_dBuV
                 End If
             Next
 
-            ' Each array holds (number of lines - 20) entries, but the loop below fills only
-            ' (UBound - start) of them, and entries after the last data point stay 0. For example,
-            ' 100 lines with start 25 give 80 entries, of which 74 are filled.
-            Dim Array_x(UBound(clip_XY_Data) - 20) As Decimal
-            Dim Array_y1(UBound(clip_XY_Data) - 20) As Decimal
-            Dim Array_y2(UBound(clip_XY_Data) - 20) As Decimal
+            ' Each array holds (UBound - start) entries, one for each data line the loop below
+            ' fills. For example, 100 lines with start 25 give 74 entries.
+            Dim Array_x(UBound(clip_XY_Data) - start - 1) As Decimal
+            Dim Array_y1(UBound(clip_XY_Data) - start - 1) As Decimal
+            Dim Array_y2(UBound(clip_XY_Data) - start - 1) As Decimal
 
-            Dim phase_fehler() As Decimal = New Decimal(UBound(clip_XY_Data) - 20) {}
-            Dim frequ_fehler() As Decimal = New Decimal(UBound(clip_XY_Data) - 20) {}
+            Dim phase_fehler() As Decimal = New Decimal(UBound(clip_XY_Data) - start - 1) {}
+            Dim frequ_fehler() As Decimal = New Decimal(UBound(clip_XY_Data) - start - 1) {}
 
             Dim beschreibung_array(25) As String
 
@@ -139,14 +144,14 @@ Partial Public Class Container_dBuV
             ProgressBar1_dBuV.Maximum = UBound(clip_XY_Data)
             ProgressBar1_dBuV.Value = 0
 
-            For i As Integer = 19 To UBound(clip_XY_Data) - 1
+            For i As Integer = start To UBound(clip_XY_Data) - 1
 
                 ' DoEvents repaints the label and progress bar and also processes user input while
                 ' the loop runs.
                 My.Application.DoEvents()
 
                 ' Decimal commas become dots before the split, so "12,5" and "12.5" give the same
-                ' text. Lines before index 19 are left as they are.
+                ' text. Lines before the first data line are left as they are.
                 clip_XY_Data(i) = Replace(clip_XY_Data(i), ",", ".")
 
                 ProgressBar1_dBuV.Value = i
@@ -329,16 +334,22 @@ Partial Public Class Container_dBuV
             ' wenn es ist nicht gefunden
             If start = 0 Then
                 MessageBox.Show("no start data line found !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Linke_Maus_Taste_blockiert = False
+                Label1_dBuV.Visible = False
+                ProgressBar1_dBuV.Visible = False
                 Exit Sub
             End If
 
             'bei 'Real' Data wird abgebrochen
-            For k As Integer = 0 To 50
+            For k As Integer = 0 To Math.Min(50, UBound(clip_XY_Data))
                 If InStr(clip_XY_Data(k), "Plot type") Then
 
                     temp = clip_XY_Data(k).Split(Seperator, StringSplitOptions.RemoveEmptyEntries)
 
                     If temp(2) = "Real" Then
+                        Linke_Maus_Taste_blockiert = False
+                        Label1_dBuV.Visible = False
+                        ProgressBar1_dBuV.Visible = False
                         Exit Sub
                     End If
                 End If
@@ -364,7 +375,7 @@ Partial Public Class Container_dBuV
 
                     temp = clip_XY_Data(i).Split(Seperator, StringSplitOptions.RemoveEmptyEntries)
 
-                    If UBound(temp) > 5 Then
+                    If UBound(temp) > 6 Then
                         Plotlabel_x = "CST import " & temp(2) & temp(3) & temp(4) & temp(5) & " " & temp(6) & " " & temp(7)
                     Else
                         Plotlabel_x = "CST import " & temp(2)
@@ -373,19 +384,19 @@ Partial Public Class Container_dBuV
                 End If
             Next
 
-            Dim Array_x(UBound(clip_XY_Data) - 20) As Decimal
-            Dim Array_y1(UBound(clip_XY_Data) - 20) As Decimal
-            Dim Array_y2(UBound(clip_XY_Data) - 20) As Decimal
+            Dim Array_x(UBound(clip_XY_Data) - start - 1) As Decimal
+            Dim Array_y1(UBound(clip_XY_Data) - start - 1) As Decimal
+            Dim Array_y2(UBound(clip_XY_Data) - start - 1) As Decimal
 
-            Dim phase_fehler() As Decimal = New Decimal(UBound(clip_XY_Data) - 20) {}
-            Dim frequ_fehler() As Decimal = New Decimal(UBound(clip_XY_Data) - 20) {}
+            Dim phase_fehler() As Decimal = New Decimal(UBound(clip_XY_Data) - start - 1) {}
+            Dim frequ_fehler() As Decimal = New Decimal(UBound(clip_XY_Data) - start - 1) {}
 
             Dim beschreibung_array(25) As String
 
             ProgressBar1_dBuV.Maximum = UBound(clip_XY_Data)
             ProgressBar1_dBuV.Value = 0
 
-            For i As Integer = 19 To UBound(clip_XY_Data) - 1
+            For i As Integer = start To UBound(clip_XY_Data) - 1
 
                 My.Application.DoEvents()
 
