@@ -25,10 +25,12 @@ Partial Public Class Container_dBuV
         aktueller_Node = Nothing
 
         Dim neuer_Knoten_GEN As New My_dBuV_Node
-        neuer_Knoten_GEN.Text = Prüfe_Knoten_Name(TreeView_dBuV.Nodes(0), nur_FileName_ohne_Extension(IO.Path.GetFileName(File_Pfad_Name))) & KnotenNamen_Erweiterung_bei_Step
+        Dim Basis_Name As String = nur_FileName_ohne_Extension(IO.Path.GetFileName(File_Pfad_Name))
+        Basis_Name = Replace(Replace(Replace(Basis_Name, "-", "_"), ".", "_"), " ", "_")
+        neuer_Knoten_GEN.Text = Prüfe_Knoten_Name(TreeView_dBuV.Nodes(0), Basis_Name) & KnotenNamen_Erweiterung_bei_Step
 
         ' Replaces "-", "." and blanks with "_", so "run-1 a.b" becomes "run_1_a_b".
-        ' Prüfe_Knoten_Name sees the name before this replacement.
+        ' Prüfe_Knoten_Name sees the file name after the same replacement.
         neuer_Knoten_GEN.Text = Replace(neuer_Knoten_GEN.Text, "-", "_")
         neuer_Knoten_GEN.Text = Replace(neuer_Knoten_GEN.Text, ".", "_")
         neuer_Knoten_GEN.Text = Replace(neuer_Knoten_GEN.Text, " ", "_")
@@ -70,6 +72,7 @@ Partial Public Class Container_dBuV
         neuer_Knoten_GEN.ForeColor = Knoten_Selektiert_Fore_Farbe_dBuV
 
         TreeView_dBuV.Nodes(0).Nodes.Add(neuer_Knoten_GEN)
+        Welche_dBuV_Zeitsignale_wurden_Selektiert.Add(neuer_Knoten_GEN.Text)
         aktueller_Node = neuer_Knoten_GEN
 
         TreeView_dBuV.Nodes(0).Expand()
@@ -202,8 +205,13 @@ Partial Public Class Container_dBuV
             End If
 
             Dim Zeit_Komprimiert_aktiv As Boolean = dBuV_Melde_Fenster.Zeit_Komprimiert_CheckBox1.Checked
-            ' Implicit conversion; text that is not an integer throws InvalidCastException here.
-            Dim Zeit_Komprimiert_anz_indices As Integer = dBuV_Melde_Fenster.Zeit_Komprimiert_TextBox1.Text
+            ' Implicit conversion; text that is not numeric leaves compression off for this draw.
+            Dim Zeit_Komprimiert_anz_indices As Integer = 0
+            If IsNumeric(dBuV_Melde_Fenster.Zeit_Komprimiert_TextBox1.Text) Then
+                Zeit_Komprimiert_anz_indices = dBuV_Melde_Fenster.Zeit_Komprimiert_TextBox1.Text
+            Else
+                Zeit_Komprimiert_aktiv = False
+            End If
 
             Dim i As Integer
             If Selektierte_Zeitknoten(0) Is Nothing = False Then
@@ -252,6 +260,8 @@ Partial Public Class Container_dBuV
             End If
 
 
+            strich1.Dispose()
+
             PictureBox_dBuV_Zeitdaten_Legende.Visible = True
             ' The legend is drawn after all curves, from the arrays filled above.
             zeichne_2D_legende(PictureBox_dBuV_Zeitdaten_Legende, Label_Namen_In_der_Legende, Zeitknoten_Array_Farbe)
@@ -263,6 +273,11 @@ Partial Public Class Container_dBuV
 
             Cursor.Current = Cursors.Default
 
+        Else
+            ProgressBar1_dBuV.Style = ProgressBarStyle.Blocks
+            Label1_dBuV.Visible = False
+            ProgressBar1_dBuV.Visible = False
+            Cursor.Current = Cursors.Default
         End If
 
     End Sub
