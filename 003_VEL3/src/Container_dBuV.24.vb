@@ -294,7 +294,7 @@ Partial Public Class Container_dBuV
     Private Sub TreeView_dBuV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TreeView_dBuV.KeyDown
         ' e.Control.ToString yields "True" or "False", which CBool turns back into a Boolean.
         STRG_press_dBuV = CBool(e.Control.ToString)
-        STRG_Taste_Start = True
+        STRG_Taste_Start = e.Control
         ' Space rescales the chart of the active tab: index 0 is time data, index 1 is results.
         If e.KeyValue = Keys.Space Then
             If TabControl1.SelectedIndex = 0 Then
