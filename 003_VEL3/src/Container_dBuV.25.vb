@@ -501,7 +501,7 @@ Partial Public Class Container_dBuV
                             Grenzwerte_dBuV_ContextMenuStrip.Items(5).Visible = False
 
                             '############################## Rotes_Rauschen_dBuV_ToolStripMenuItem #########
-                            Grenzwerte_dBuV_ContextMenuStrip.Items(6).Enabled = False
+                            Grenzwerte_dBuV_ContextMenuStrip.Items(6).Visible = False
                             '############################## zoomme_bis_zum_ersten_dBuV_ToolStripMenuItem #########
                             Grenzwerte_dBuV_ContextMenuStrip.Items(7).Visible = False
                             '############################## Entferne_den_DC_und_langsame_Frequenzen_dBuV_ToolStripMenuItem #########
@@ -512,10 +512,8 @@ Partial Public Class Container_dBuV
                             Grenzwerte_dBuV_ContextMenuStrip.Items(10).Visible = False
 
 
-                            ' Item 6 is disabled here rather than shown. Nothing in this method
-                            ' sets Enabled back to True, so after this menu has opened on
-                            ' Hauptknoten_2, item 6 stays disabled when the Grenzwert branch makes
-                            ' it visible.
+                            ' Item 6 is hidden here like the other items that do not apply to the
+                            ' header, and the Grenzwert branch makes it visible again.
                             Grenzwerte_dBuV_ContextMenuStrip.Show(TreeView_dBuV, e.X, e.Y)
                         End If
                         '############################## Grenzwert im TreeView_dBuV #################################
