@@ -112,10 +112,10 @@ weiter_mit_Datei:
         End If
 
         ' x_min and x_max collect the y values, and y_min and y_max collect the smallest and
-        ' largest step between neighbouring x values. Because x_max starts at 1e-15, all-negative
-        ' levels leave it at 1e-15.
+        ' largest step between neighbouring x values. x_max starts at -1e15, so all-negative
+        ' levels are taken in as well.
         Dim x_min As Double = 1.0E+15
-        Dim x_max As Double = 1.0E-15
+        Dim x_max As Double = -1.0E+15
         Dim y_min As Double = 1.0E+15
         Dim y_max As Double = 1.0E-15
         '+++++++++++ Achsen einteilen
