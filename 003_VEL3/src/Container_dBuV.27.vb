@@ -50,7 +50,7 @@ Partial Public Class Container_dBuV
 
 
         '-----------------------------------------------------------------------------------------
-        If TreeView_dBuV.Nodes(3).BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then
+        If TreeView_dBuV.Nodes(2).BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then
             'beim Einhängen wird alles auf Selektiere gesetzt, wenn es aktielle selektiert altes selektiert kopiert werden soll
             For Each aktueller_Node In TreeView_dBuV.Nodes(2).Nodes
                 aktuelle_Limit_Nodes(UBound(aktuelle_Limit_Nodes)) = aktueller_Node
@@ -219,11 +219,13 @@ Partial Public Class Container_dBuV
 
             Dim Ergebnisse_Komprimiert_CheckBox_Checked As Boolean
             Ergebnisse_Komprimiert_CheckBox_Checked = dBuV_Melde_Fenster.Ergebnisse_Komprimiert_CheckBox.Checked
-            ' The text is converted to Integer on every redraw, even with compression switched
-            ' off. Non-numeric text makes the redraw fail here.
+            ' The text is converted to Integer only with compression switched on. Non-numeric
+            ' text then makes the redraw fail here.
             Dim Ergebnisse_Komprimiert_TextBox1_Text As Integer
 
-            Ergebnisse_Komprimiert_TextBox1_Text = dBuV_Melde_Fenster.Ergebnisse_Komprimiert_TextBox1.Text
+            If Ergebnisse_Komprimiert_CheckBox_Checked Then
+                Ergebnisse_Komprimiert_TextBox1_Text = dBuV_Melde_Fenster.Ergebnisse_Komprimiert_TextBox1.Text
+            End If
 
 
             '-------------------------------------------------------------------------------------
@@ -426,6 +428,7 @@ Partial Public Class Container_dBuV
                 PictureBox_dBuV_Ergebnisse_Legende.Visible = True
                 zeichne_2D_legende(PictureBox_dBuV_Ergebnisse_Legende, Legenden_Items, Legende_Farbe)
             End If
+            Stift.Dispose()
         End If
     End Sub
 
