@@ -85,6 +85,7 @@ Partial Public Class Container_dBuV
                                          Nachricht_short_text_dBuv, _
                                          Nachricht_full_text_dBuv)
                     FFT_läuft = False 'Berechnung stop
+                    DataGridView1.Enabled = True 'wegen dem datenlock !
                     Exit Sub
 
                 End If
@@ -99,6 +100,7 @@ Partial Public Class Container_dBuV
                                          Nachricht_short_text_dBuv, _
                                          Nachricht_full_text_dBuv)
                     FFT_läuft = False  'Berechnung stop
+                    DataGridView1.Enabled = True 'wegen dem datenlock !
                     Exit Sub
                 End If
 
@@ -120,6 +122,7 @@ Partial Public Class Container_dBuV
                                          Nachricht_short_text_dBuv, _
                                          Nachricht_full_text_dBuv)
                     FFT_läuft = False  'Berechnung stop
+                    DataGridView1.Enabled = True 'wegen dem datenlock !
                     Exit Sub
                 End If
 
@@ -305,6 +308,7 @@ Partial Public Class Container_dBuV
                         Label2_dBuV.Visible = False
                         ProgressBar1_dBuV.Visible = False
                         ProgressBar2_dBuV.Visible = False
+                        DataGridView1.Enabled = True 'wegen dem datenlock !
 
                         Exit Sub
                     End If
@@ -327,6 +331,7 @@ Partial Public Class Container_dBuV
                                             Nachricht_full_text_dBuv)
 
                         FFT_läuft = False  'Berechnung stop
+                        DataGridView1.Enabled = True 'wegen dem datenlock !
                         Exit Sub
 
                     End If
@@ -352,6 +357,7 @@ Partial Public Class Container_dBuV
                         Label2_dBuV.Visible = False
                         ProgressBar1_dBuV.Visible = False
                         ProgressBar2_dBuV.Visible = False
+                        DataGridView1.Enabled = True 'wegen dem datenlock !
                         Exit Sub
 
 
@@ -367,6 +373,7 @@ Partial Public Class Container_dBuV
                                             Nachricht_full_text_dBuv)
 
                         FFT_läuft = False  'Berechnung stop
+                        DataGridView1.Enabled = True 'wegen dem datenlock !
                         Exit Sub
 
                     End If
