@@ -29,7 +29,9 @@ Public Class Material_Data
         Dim Filepath_Name = Application.StartupPath
 
         If Not Filepath_Name.EndsWith("\") Then Filepath_Name += "\"
-        lvw_SaveData(MaterialList, Filepath_Name & "data\" & "VEL3_Material.dat")
+        If Not lvw_SaveData(MaterialList, Filepath_Name & "data\" & "VEL3_Material.dat") Then
+            MessageBox.Show("material data could not be saved !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
 
     End Sub
 
