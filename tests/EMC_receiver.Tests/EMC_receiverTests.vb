@@ -78,4 +78,14 @@ Public Class EMC_receiverTests
         Assert.True(spitze(3) > 60, "qp = " & spitze(3))
     End Sub
 
+    <Fact>
+    Public Sub Fehlende_Einstellungen_und_Zeitsignal_werden_gemeldet()
+        Dim fehlt = IO.Path.Combine(Tmp, "fehlt.txt")
+        Lese_Settings(fehlt)
+        lese_time_Signal(fehlt)
+        Dim log = Global.EMC_receiver.My.MyProject.Forms.Main_Window_for_FFT.Log_Data_TextBox.Text
+        Assert.Contains("error, Settings konnten nicht gelesen werden...", log)
+        Assert.Contains("error, Zeitsignal konnte nicht gelesen werden...", log)
+    End Sub
+
 End Class
