@@ -25,6 +25,15 @@ Public Class Modul3DTests
     End Sub
 
     <Fact>
+    Public Sub Log_Grid_Sweep_beginnt_beim_Startwert()
+        ' start 1: steps of 1 up to the decade 10, then of 10; a start on the grid (100) is kept
+        Dim f As Array = Container_3D_Module.erzeuge_Frequenz_Array_3D_Simualtion(1, 100, 0, "Log Grid sweep")
+        Assert.Equal(New Decimal() {1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 20, 30, 40, 50, 60, 70, 80, 90, 100}, CType(f, Decimal()))
+        f = Container_3D_Module.erzeuge_Frequenz_Array_3D_Simualtion(100, 1000, 0, "Log Grid sweep")
+        Assert.Equal(New Decimal() {100, 200, 300, 400, 500, 600, 700, 800, 900, 1000}, CType(f, Decimal()))
+    End Sub
+
+    <Fact>
     Public Sub Stroeme_aus_NEC_Ausgabe()
         ' rows of the nec2c currents table; tag 1 (plain wires) is skipped, tags 200/201 are matched
         Directory.CreateDirectory(Ordner)
