@@ -173,6 +173,48 @@ Public Class ModelleTests
     End Sub
 
     <Fact>
+    Public Sub Kondensator_Import_mit_Leerzeichenzeile_zwischen_den_Daten()
+        Dim c = Modelle()
+        Dim n = Kondensator_Import(c, "C_Luecke", "0 1e-6" & vbLf & " " & vbLf & "10 8.5e-7" & vbLf & "20 6e-7" & vbLf)
+        Assert.Equal({0D, 10D, 20D}, n.Modelle_x_data_Node)
+        Assert.Equal(0.0000006D, n.Modelle_y1_data_Node(2))
+    End Sub
+
+    <Fact>
+    Public Sub Kondensator_PEDA_Fit_mit_auf_8_Stellen_begrenzten_Koeffizienten()
+        Dim c = Modelle()
+        Dim kurve As New Text.StringBuilder
+        For x As Double = 0 To 50 Step 2.5
+            kurve.AppendLine(String.Format(Globalization.CultureInfo.InvariantCulture, "{0} {1}", x, 0.000001 + 2 * 0.0002 / Math.PI * 20 / (4 * x * x + 400) - 0.00000001 * x))
+        Next
+        Dim n = Kondensator_Import(c, "C_Peda_8", kurve.ToString())
+        c.Modelle_Kondensator_CheckBox1.Checked = True
+        c.Modelle_Kondensator_TextBox7.Text = "8"
+        Try
+            ' ToString("E") gives six digits after the point: fewer than 8, so all four stay whole
+            Assert.Equal(4, Text.RegularExpressions.Regex.Matches(Fit(c, n, 0).Modelle_Fitting_String_Kondensator, "\d\.\d{6}E[-+]\d{3}[*)]").Count)
+        Finally
+            c.Modelle_Kondensator_CheckBox1.Checked = False
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Kondensator_LTspice_Testbench_unter_deutscher_Locale()
+        Dim c = Modelle()
+        Dim n = Kondensator_Import(c, "Cap_de", "0 1e-6" & vbLf & "0.5 1.1e-6" & vbLf & "1 1.2e-6" & vbLf & "1.5 1.3e-6" & vbLf & "2.5 1.4e-6" & vbLf)
+        Klick(c, Fit(c, n, 2))
+        Antworte(c.SaveFileDialog1, Path.Combine(Tmp, "Cap_de.asc"))
+        Dim kultur = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Rufe(c, "ToolStripMenuItem8_Click")
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = kultur
+        End Try
+        Assert.Contains("!.step param U_DC -2.5 2.5 0.1" & vbCrLf, File.ReadAllText(Path.Combine(Tmp, "Test_Bench_Cap_de.asc")))
+    End Sub
+
+    <Fact>
     Public Sub Kondensator_Solver_Einstellungen()
         Dim c = Modelle()
         Rufe(c, "Button7_Click_1")
@@ -310,6 +352,34 @@ Public Class ModelleTests
         Rufe(c, "create_Spice_Modell_Button_Click")
         Assert.Contains(".SUBCKT", File.ReadAllText(Path.Combine(Tmp, "Ring_z.lib")))
         Assert.True(File.Exists(Path.Combine(Tmp, "Ring_z.asy")))
+    End Sub
+
+    <Fact>
+    Public Sub Induktor_Kerngeometrie_und_z1p_unter_deutscher_Locale()
+        Dim c = Modelle()
+        Dim ring = Induktor_Import(c, "Ring_de")
+        Klick(c, ring)
+        c.Induktor_Outer_radius_TextBox_1.Text = "20"
+        c.Induktor_Inner_radius_TextBox_1.Text = "12.5"
+        c.Induktor_Core_Lenght_TextBox_1.Text = "15"
+        Dim kultur = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Rufe(c, "inductor_preview_impedanz_Button7_Click")
+            Dim fehler = "no"
+            c.Lese_Daten_Z1P_in_den_Tree({"# MHz Z RI R 1", "1 10.5 20.25", "2 11.5 21.75"}, "Z_de", fehler)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = kultur
+        End Try
+        Assert.Equal(12.5, ring.Modell_Kern_Radius_innen)
+        ' the z1p values with decimal points, and the magnitude and phase bounds of the node
+        Dim z = Kind(c.TreeView_Modelle_parameter.Nodes(1).LastNode, "impedance from Z1P file")
+        Assert.Equal({10.5D, 11.5D}, z.y_data_Node_RE)
+        Assert.Equal(Math.Sqrt(11.5 ^ 2 + 21.75 ^ 2), CDbl(z.y_max_data_Node_MAG_LIN), 6)
+        Assert.Equal(Math.Sqrt(10.5 ^ 2 + 20.25 ^ 2), CDbl(z.y_min_data_Node_MAG_LIN), 6)
+        Assert.Equal(20 * Math.Log10(Math.Sqrt(11.5 ^ 2 + 21.75 ^ 2)), CDbl(z.y_max_data_Node_MAG_LOG), 4)
+        Assert.InRange(CDbl(z.y_min_data_Node_Phase), 0, 90)
+        Assert.InRange(CDbl(z.y_max_data_Node_Phase), 0, 90)
     End Sub
 
     <Fact>
