@@ -79,7 +79,7 @@ Module Modul_Datei_Operation
         '  Diese Funktion liefert als Ergebnis den nur_Pfad vom gesamten Pfad. 
         '    z.B. L:\verz1\verz2\abcd.asd wird L:\verz1\verz2 zurückgegeben
         '---------------------------------------------------------------------------------
-        Dim ergebnis As String = Replace(spath, nur_FileName(spath), "")
+        Dim ergebnis As String = Strings.Left(spath, Len(spath) - Len(nur_FileName(spath)))
         Return ergebnis
     End Function
     Public Function nur_FileName(ByVal spath As String) As String
