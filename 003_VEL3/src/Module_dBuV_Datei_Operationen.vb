@@ -820,8 +820,8 @@ Module Module_dBuV_Datei_Operationen
             Container_dBuV.verfügbare_Band_Breiten_TextBox.AppendText("120" & vbCrLf)
         Else
 
-            ' Files with six lines or fewer get the defaults without any message.
-            If (UBound(lines) <= 5) Then
+            ' Files with only the four header lines get the defaults without any message.
+            If (UBound(lines) <= 3) Then
                 Container_dBuV.verfügbare_Band_Breiten_TextBox.Clear()
                 Container_dBuV.verfügbare_Band_Breiten_TextBox.AppendText("0.2" & vbCrLf)
                 Container_dBuV.verfügbare_Band_Breiten_TextBox.AppendText("9" & vbCrLf)
