@@ -137,7 +137,8 @@ Public Class DbuvTests
     End Sub
 
     ' cut and repeat each add a new node per selected signal (two here); resample, noise and
-    ' filter one for the one selected signal
+    ' filter one for the one selected signal; the noise takes the smallest step of s (its written
+    ' times carry rounding, 9.9999999999997 ns), so 100 noise points fit before 1 us
     <Fact>
     Public Sub Zeitsignal_bearbeiten()
         Dim c = Fenster()
@@ -172,7 +173,28 @@ Public Class DbuvTests
         c.filter_Signal_TextBox2.Text = "100k"
         c.filter_Signal_Button1.PerformClick()
         Dim namen = String.Join(" ", c.TreeView_dBuV.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(x) x.Text & ":" & CType(x, My_dBuV_Node).x_data_Node.Length))
-        Assert.Equal("s:200 d:101 s_cut_in:51 d_cut_in:51 s_repeat_2:598 d_repeat_2:301 s_resample:101 s_offset_noise:300 s_low_pass_filter_1st_with_f_100k:199", namen)
+        Assert.Equal("s:200 d:101 s_cut_in:51 d_cut_in:51 s_repeat_2:598 d_repeat_2:301 s_resample:101 s_offset_noise:301 s_low_pass_filter_1st_with_f_100k:199", namen)
+    End Sub
+
+    ' noise on a signal with uneven steps (1, 1, 2 ns) is sampled with the smallest step; the
+    ' amplitude filter leaves its source signal as it was
+    <Fact>
+    Public Sub Rauschen_und_Amplitudenfilter()
+        Dim c = Fenster()
+        Lade(c, Datei("u.txt", "0 1" & vbLf & "1e-9 1.05" & vbLf & "2e-9 3" & vbLf & "4e-9 3.02" & vbLf))
+        Dim u = Knoten(c, 0, "u")
+        Klick(c, u)
+        c.rauschen_hinzufügen_Zeit_Daten_ToolStripMenuItem.PerformClick()
+        c.add_noise_Tend_TextBox4.Text = "10n"
+        c.add_noise_erstelle_Button1.PerformClick()
+        Dim r = Knoten(c, 0, "u_offset_noise")
+        Assert.Equal(0.000000001D, CDec(r.x_data_Node(1)) - CDec(r.x_data_Node(0)))
+        Klick(c, u)
+        c.filter_Zeit_Daten_ToolStripMenuItem.PerformClick()
+        c.filter_Signal_RadioButton1.Checked = True
+        c.filter_Signal_TextBox1.Text = "0.2"
+        c.filter_Signal_Button1.PerformClick()
+        Assert.Equal({1D, 1.05D, 3D, 3.02D}, CType(u.y1_data_Node, Decimal()))
     End Sub
 
     ' math on one time signal (factor) and on two (A op B); no operation gives a message
@@ -369,6 +391,36 @@ Public Class DbuvTests
         c.open_File_ToolStripButton1.PerformClick()
         Assert.Equal({1D, 2D, 3D}, CType(Knoten(c, 0, "p").y1_data_Node, Decimal()).Select(Function(x) Math.Round(x, 6)).ToArray())
         Assert.Equal({50D, 60D, 40D}, CType(Knoten(c, 3, "pr").y1_data_Node, Decimal()))
+        Assert.Equal({10D, 12D}, CType(CType(c.TreeView_dBuV.Nodes(1).Nodes(1).Nodes(0), My_dBuV_Node).y1_data_Node, Decimal()))
+    End Sub
+
+    ' project saved into a folder whose name holds the project file name is written there and
+    ' opens again
+    <Fact>
+    Public Sub Projekt_in_Ordner_mit_dem_Dateinamen()
+        Dim c = Fenster()
+        Lade(c, Datei("q.txt", "0 1" & vbLf & "1e-9 2" & vbLf & "2e-9 3" & vbLf))
+        Dim od = Path.Combine(Ordner, "qj.3dm_alt")
+        For Each d In {od, Path.Combine(Ordner, "_alt")}
+            If Directory.Exists(d) Then Directory.Delete(d, True)
+        Next
+        Directory.CreateDirectory(od)
+        Dim pj = Path.Combine(od, "qj.3dm")
+        Antworte(pj)
+        c.speicher_File_ToolStripButton1.PerformClick()
+        Assert.True(File.Exists(pj))
+        c.new_ToolStripButton1.PerformClick()
+        Antworte(pj)
+        c.open_File_ToolStripButton1.PerformClick()
+        Assert.Equal({1D, 2D, 3D}, CType(Knoten(c, 0, "q").y1_data_Node, Decimal()).Select(Function(x) Math.Round(x, 6)).ToArray())
+    End Sub
+
+    ' transducer file (f [MHz], dB) with a blank line between its values
+    <Fact>
+    Public Sub Transducer_mit_Leerzeile()
+        Dim c = Fenster()
+        Antworte(Datei("tl.cfd", "#f[MHz]" & vbTab & "corr[dB]" & vbLf & "0.1" & vbTab & "10" & vbLf & vbLf & "100" & vbTab & "12" & vbLf))
+        Ereignis(c.open_Transducer_file_PictureBox, "OnClick", EventArgs.Empty)
         Assert.Equal({10D, 12D}, CType(CType(c.TreeView_dBuV.Nodes(1).Nodes(1).Nodes(0), My_dBuV_Node).y1_data_Node, Decimal()))
     End Sub
 
