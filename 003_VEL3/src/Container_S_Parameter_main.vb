@@ -476,9 +476,9 @@ Partial Public Class Container_S_Parameter
                     ' appears nowhere in it.
                     If InStr(MY_full_speicher_Name, ".lib") = 0 Then MY_full_speicher_Name = MY_full_speicher_Name & ".lib"
 
-                    ' Every "lib" in the full path is replaced, not only the extension. For
-                    ' example, D:\m\RLC_a.lib becomes D:\m\RLC_a.asy.
-                    S_Modell_Name = Replace(MY_full_speicher_Name, "lib", "asy")
+                    ' Every "lib" in the file name is replaced, not only the extension, and the
+                    ' folder is kept. For example, D:\m\RLC_a.lib becomes D:\m\RLC_a.asy.
+                    S_Modell_Name = IO.Path.Combine(IO.Path.GetDirectoryName(MY_full_speicher_Name), Replace(IO.Path.GetFileName(MY_full_speicher_Name), "lib", "asy"))
                     Dim pathLibFileName As String = nur_FileName(MY_full_speicher_Name)
                     Dim Node_Name_S_Par_Node As String = child_Node.Parent.Text
 
