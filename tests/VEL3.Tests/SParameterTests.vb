@@ -102,6 +102,10 @@ Public Class SParameterTests
         Assert.Equal(0.5, CDbl(Kind(m, "S2,1").y_data_Node_IM(0)), 6)
         Assert.Equal(0.0, CDbl(Kind(m, "S2,1").y_data_Node_RE(0)), 6)
         Assert.Equal(3, c.TreeView_S_parameter.Nodes.Count)
+        ' Einheit klein geschrieben (Touchstone unterscheidet nicht): 500 khz = 0.5 MHz
+        Dim kl = Lade(c, "klein.s1p", "# khz S RI R 50" & vbLf & "500 0.1 0" & vbLf)
+        Assert.Equal(0.5, CDbl(Kind(kl, "S1,1").x_data_Node(0)), 9)
+        kl.Remove()
         ' Z und Y mit exakt 0 (Z12 = Z21 = 0): Betrag auf -1e15 dB begrenzt, alle vier Kurven da
         For Each zy In {"Z", "Y"}
             Dim n = Lade(c, "null." & zy & "2p", "# MHz " & zy & " RI R 1" & vbLf & "1 10 2 0 0 0 0 20 3" & vbLf)
@@ -156,6 +160,49 @@ Public Class SParameterTests
             Assert.Equal(0.5, CDbl(Kind(s2, "S2,1").y_data_Node_RE(0)), 4)
             Assert.Equal(0.3, CDbl(Kind(s2, "S2,2").y_data_Node_RE(0)), 4)
         Next
+    End Sub
+
+    ' Umrechnung mit exakt 0 im Ergebnis: getrennte Tore (Z12 = Z21 = 0) und Z = Z0 (S = 0)
+    <Fact>
+    Public Sub Umrechnung_mit_Nullwerten()
+        Dim c = Fenster()
+        ' S11 = 0.2, S22 = 0.3, S21 = S12 = 0: Z11 = 50*1.2/0.8, Z22 = 50*1.3/0.7, Y22 = 0.7/(50*1.3)
+        Dim s = Lade(c, "getrennt.s2p", "# MHz S RI R 50" & vbLf & "1 0.2 0 0 0 0 0 0.3 0" & vbLf & "2 0.2 0 0 0 0 0 0.3 0" & vbLf)
+        Klick(c, s)
+        c.Berechne_Z_ParameterToolStripMenuItem.PerformClick()
+        Dim z = Letzter(c)
+        Klick(c, s)
+        c.Berechne_Y_ParameterToolStripMenuItem.PerformClick()
+        Dim y = Letzter(c)
+        For i = 0 To 1
+            Assert.Equal(75.0, CDbl(Kind(z, "Z1,1").y_data_Node_RE(i)), 3)
+            Assert.Equal(50 * 1.3 / 0.7, CDbl(Kind(z, "Z2,2").y_data_Node_RE(i)), 3)
+            Assert.Equal(0.0, CDbl(Kind(z, "Z2,1").y_data_Node_RE(i)), 6)
+            Assert.Equal(0.7 / 65, CDbl(Kind(y, "Y2,2").y_data_Node_RE(i)), 6)
+        Next
+        ' 1-Port Z: 10 Ohm, dann 50 Ohm (angepasst, S = 0)
+        Dim z1 = Lade(c, "last.z1p", "# MHz Z RI R 1" & vbLf & "1 10 0" & vbLf & "2 50 0" & vbLf)
+        Klick(c, z1)
+        c.Berechne_S_ParameterToolStripMenuItem.PerformClick()
+        Dim s11 = Kind(Letzter(c), "S1,1")
+        Assert.Equal(-40 / 60, CDbl(s11.y_data_Node_RE(0)), 5)
+        Assert.Equal(0.0, CDbl(s11.y_data_Node_RE(1)), 6)
+        Assert.True(CDbl(s11.y_data_Node_MAG_LOG(1)) < -300)
+    End Sub
+
+    ' Marker (Doppelklick im Diagramm) links der ersten Frequenz der Kurve
+    <Fact>
+    Public Sub Marker_links_der_ersten_Frequenz()
+        Dim c = Fenster()
+        Dim s = Lade(c, "marker.s1p", "# MHz S RI R 50" & vbLf & "2 0.1 0" & vbLf & "50 0.5 0" & vbLf)
+        Klick(c, s)
+        c.TextBox_Frequenz_Min_S_Parameter.Text = "1"
+        c.TextBox_Frequenz_Max_S_Parameter.Text = "100"
+        c.alle_zeichnen_S_Parameter_Daten(c.PictureBox_Mag_S_Parameter, False)
+        c.marker_ToolStripMenuItem.PerformClick()
+        ' ganz links im Zeichenbereich: etwa 1 MHz, vor dem ersten Punkt (2 MHz)
+        Ereignis(c.PictureBox_Mag_S_Parameter, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, Zeichenbereich_offset_links + 1, 100, 0))
+        Assert.True(c.PictureBox_S_Parameter_Marker.Visible)
     End Sub
 
     ' R/L und R/C: Spalte 0 (MAG_LOG) = R, Spalte 1 (Phase) = L bzw. C
