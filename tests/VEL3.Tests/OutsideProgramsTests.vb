@@ -87,6 +87,10 @@ Public Class OutsideProgramsTests
                             Assert.Contains("PIN -160 0 LEFT 8", File.ReadAllLines(Path.ChangeExtension(lib_Datei, ".asy")))
                         End Sub
         Speichern(rlc_calc, Path.Combine(Path.GetTempPath(), "rlc_hand.lib"))
+        ' into a folder named lib (as LTspice's lib\sub): the .asy goes next to the .lib
+        Dim lib_ordner = Path.Combine(Path.GetTempPath(), "vel3_lib")
+        Directory.CreateDirectory(lib_ordner)
+        Speichern(rlc_calc, Path.Combine(lib_ordner, "rlc_hand.lib"))
         Rechts(knoten)
         Rufe(c, "RLCModelToolStripMenuItem_Click")
         einstellung.RadioButton_calculate_automatic_finish_when_first_solution_found.Checked = True
