@@ -537,6 +537,7 @@ Partial Public Class Container_S_Parameter
 
             End If
         End If
+        meine_schrift_große.Dispose()
     End Sub
 
     Private Sub PictureBox_Mag_S_Parameter_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles PictureBox_Mag_S_Parameter.MouseDoubleClick
