@@ -232,7 +232,7 @@ Partial Public Class Container_Modelle
         speicher_TxTBox_in_Datei(SaveFileDialog1.FileName, Model_IBIS2Spice_TextBox)
         Modelle__TextBox_Status.AppendText("save model *.lib" & vbCrLf)
 
-        If Not IBIS_Modell_PSpiceformatCheckBox1.Checked Then speicher_IBIS_2_Spice_Symbol(Replace(SaveFileDialog1.FileName, ".lib", ".asy"))
+        If Not IBIS_Modell_PSpiceformatCheckBox1.Checked Then speicher_IBIS_2_Spice_Symbol(System.IO.Path.ChangeExtension(SaveFileDialog1.FileName, ".asy"))
         Model_IBIS2Spice_TextBox.Clear()
     End Sub
 
