@@ -1089,7 +1089,7 @@ Module Modul_S_parameter
         End If
         Dim Pfad_asy As String = (Replace(Pfad, Mid(Pfad, InStrRev(Pfad, "\") + 1), "")) & (nur_FileName(Pfad)) & ".asy"
         ' The symbol path replaces ".lib" in Pfad, so Pfad is expected to carry that extension.
-        speicher_TxTBox_in_Datei(Replace(Pfad, ".lib", ".asy"), Txt_tmp)
+        speicher_TxTBox_in_Datei(System.IO.Path.ChangeExtension(Pfad, ".asy"), Txt_tmp)
         Txt_tmp.Clear()
 
 
