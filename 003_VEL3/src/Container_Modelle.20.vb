@@ -261,7 +261,7 @@ Partial Public Class Container_Modelle
 		' The expression reads I(G1), I(G2), I(C1), I(C2), I(R3) from copy 2 and I(G3), I(G4),
 		' I(C3), I(C4), I(R6) from copy 1. Renaming any of these elements silently breaks KPU and
 		' KPD.
-		Model_IBIS2Spice_TextBox.AppendText("B2 KPU 0 V=(((I(C1)-I(C2))*I(G3)/I(G1))-(I(C3)-I(C4))+I(R3)-(I(G2)/I(G4)*I(R6))) / (I(G1)-(I(G3)/I(G4)*I(G2)))" & vbCrLf)
+		Model_IBIS2Spice_TextBox.AppendText("B2 KPU 0 V=((I(C1)-I(C2))-((I(C3)-I(C4))*I(G2)/I(G4))+I(R3)-(I(G2)/I(G4)*I(R6))) / (I(G1)-(I(G3)/I(G4)*I(G2)))" & vbCrLf)
 		Model_IBIS2Spice_TextBox.AppendText(vbCrLf)
 
 		Model_IBIS2Spice_TextBox.AppendText("* PullDown  start" & vbCrLf)
@@ -391,7 +391,7 @@ Partial Public Class Container_Modelle
 		Model_IBIS2Spice_TextBox.AppendText("R1 KPD 0 1" & vbCrLf)
 		' This mirrors B2 with the roles of the two copies swapped. The result appears as the
 		' voltage at KPD across R1.
-		Model_IBIS2Spice_TextBox.AppendText("B1 KPD 0 V=(((I(C3)-I(C4))*I(G2)/I(G4))-(I(C1)-I(C2))+I(R6)+(I(G3)/I(G1)*I(R3))) / (I(G4)-(I(G2)/I(G1)*I(G3)))" & vbCrLf)
+		Model_IBIS2Spice_TextBox.AppendText("B1 KPD 0 V=((I(C3)-I(C4))-((I(C1)-I(C2))*I(G3)/I(G1))+I(R6)+(I(G3)/I(G1)*I(R3))) / (I(G4)-(I(G2)/I(G1)*I(G3)))" & vbCrLf)
 		Model_IBIS2Spice_TextBox.AppendText(vbCrLf)
 		Model_IBIS2Spice_TextBox.AppendText(vbCrLf)
 		Model_IBIS2Spice_TextBox.AppendText(".tran {t_sim}" & vbCrLf)
