@@ -563,6 +563,43 @@ Public Class ModelleTests
     End Sub
 
     <Fact>
+    Public Sub IBIS_Tabelle_mit_Leerzeile()
+        Dim c = Modelle()
+        Dim zeilen = File.ReadAllLines(IBIS_Datei(Tmp)).ToList()
+        zeilen.Insert(zeilen.IndexOf("[Pulldown]") + 2, "")
+        File.WriteAllLines(Path.Combine(Tmp, "leer_tabelle.ibs"), zeilen)
+        c.Lese_IBIS_Daten(Path.Combine(Tmp, "leer_tabelle.ibs"))
+        Dim modell As My_Modelle_Node = c.TreeView_Modelle_parameter.Nodes(7).Nodes(0).Nodes(2).Nodes(0)
+        IBIS_Klick(c, modell)
+        ' all five rows of [Pulldown], the blank line after the first one skipped
+        Assert.Equal({-3.3, 0, 1.65, 3.3, 6.6}, Enumerable.Range(0, 5).Select(Function(k) CDbl(modell.Modelle_IBIS_PullDown(0, k))))
+        Assert.Equal(4, UBound(modell.Modelle_IBIS_PullDown, 2))
+    End Sub
+
+    ' pull-up/down model in PSpice format: each TABLE statement ends its own line
+    <Fact>
+    Public Sub IBIS_Pull_up_down_Modell_im_PSpice_Format()
+        Dim c = Modelle()
+        c.Lese_IBIS_Daten(IBIS_Datei(Tmp))
+        Dim datei As My_Modelle_Node = c.TreeView_Modelle_parameter.Nodes(7).Nodes(0)
+        IBIS_Klick(c, datei.Nodes(1).Nodes(0))
+        IBIS_Klick(c, datei.Nodes(2).Nodes(0))
+        c.TabControl_IBIS_Kurven.SelectedIndex = 8
+        c.ComboBox_IBIS_2_spice_ModelArt.SelectedIndex = 1
+        c.IBIS_Modell_PSpiceformatCheckBox1.Checked = True
+        Try
+            Antworte(c.SaveFileDialog1, Path.Combine(Tmp, "treiber_pspice.lib"))
+            Rufe(c, "ToolStripButton_save_IBIS_or_SpiceModel_Click")
+            Dim zeilen = File.ReadAllLines(Path.Combine(Tmp, "treiber_pspice.lib"))
+            Assert.Equal({"G1_clp", "G2_clp", "Gipu", "Gipd"}, zeilen.Where(Function(z) z.Contains(" TABLE ")).Select(Function(z) z.Split(" "c)(0)))
+            Assert.Contains("* Clamp GND", zeilen)
+            Assert.Contains("* Pullup", zeilen)
+        Finally
+            c.IBIS_Modell_PSpiceformatCheckBox1.Checked = False
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub IBIS_K_Faktor_Ansicht_beim_Wechsel_des_Modells()
         Dim c = Modelle()
         Dim ibs = IBIS_Datei(Tmp)
