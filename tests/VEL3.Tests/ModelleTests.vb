@@ -383,6 +383,66 @@ Public Class ModelleTests
     End Sub
 
     <Fact>
+    Public Sub Induktor_RL_Spice_Modell_letztes_Segment_und_Kopplung_mit_Verlustleistung()
+        Dim c = Modelle()
+        Dim ring = Induktor_Import(c, "Ring_rl")
+        Klick(c, Kind(ring, "analytical impedance Olbrich"))
+        c.Induktor_number_of_Wire_TextBox_1.Text = "2"
+        c.power_loss_CheckBox.Checked = True
+        c.RadioButton_Syntax_LTSpice.Checked = True
+        Antworte(c.SaveFileDialog_induktor, Path.Combine(Tmp, "Ring_rl.lib"))
+        Try
+            Rufe(c, "create_Spice_Modell_Button_Click")
+        Finally
+            c.power_loss_CheckBox.Checked = False
+            c.Induktor_number_of_Wire_TextBox_1.Text = "1"
+        End Try
+        ' the log frequency points (default) end on a real point, not on an unused slot at 0 Hz
+        Dim vorschau = ring.Nodes.Cast(Of My_Modelle_Node).Single(Function(k) InStr(k.Tag, "PreView_FrequencyPoints") >= 1)
+        Dim n = UBound(vorschau.x_data_Node)
+        Assert.NotEqual(0D, vorschau.x_data_Node(n))
+        Dim zeilen = File.ReadAllLines(Path.Combine(Tmp, "Ring_rl.lib")).Select(Function(z) z.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)).ToArray()
+        ' last segment of wire 1: R = rise of the real part between the last two points times 2 wires
+        Dim r_letzt = zeilen.Single(Function(t) t.Length > 0 AndAlso t(0) = "R" & n & "1")
+        Assert.Equal(Math.Abs(CDbl(vorschau.y_data_Node_RE(n)) - CDbl(vorschau.y_data_Node_RE(n - 1))) * 2, CDbl(r_letzt(3)), 9)
+        ' with power loss the ladder names its inductors segment & wire, and K1 couples segment 1 of both wires
+        Assert.Equal({"K1", "L11", "L12", "{K_Fac}"}, zeilen.Single(Function(t) t.Length > 0 AndAlso t(0) = "K1"))
+    End Sub
+
+    <Fact>
+    Public Sub Induktor_z1p_mit_Dezimalkomma_in_der_Kultur()
+        Dim c = Modelle()
+        Dim olbrich = Kind(Induktor_Import(c, "Ring_de"), "analytical impedance Olbrich")
+        Klick(c, olbrich)
+        Dim z1p = Path.Combine(Tmp, "Ring_de.z1p")
+        Antworte(c.SaveFileDialog1, z1p)
+        Dim kultur = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Rufe(c, "Induktor_save_analytical_impedance_to_z1p_ToolStripMenuItem_Click")
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = kultur
+        End Try
+        ' Touchstone numbers carry a decimal point whatever the culture
+        Dim w = File.ReadAllLines(z1p).SkipWhile(Function(z) Not z.StartsWith("#")).ElementAt(21).Split(Chr(9)).Select(Function(t) Double.Parse(t, Globalization.CultureInfo.InvariantCulture)).ToArray()
+        Assert.Equal(CDbl(olbrich.x_data_Node(20)) * 1000000.0, w(0), 3)
+        Assert.Equal(CDbl(olbrich.y_data_Node_RE(20)), w(1), 9)
+        Assert.Equal(CDbl(olbrich.y_data_Node_IM(20)), w(2), 9)
+    End Sub
+
+    <Fact>
+    Public Sub Induktor_Vorschau_mit_gleichen_Kernradien()
+        Dim c = Modelle()
+        Dim ring = Induktor_Import(c, "Ring_gleich")
+        Klick(c, ring)
+        c.Induktor_Outer_radius_TextBox_1.Text = "7.5"
+        c.Induktor_Inner_radius_TextBox_1.Text = "7.5"
+        Rufe(c, "inductor_preview_impedanz_Button7_Click")
+        ' ln(ra/ri) = 0 gives |Z| = 0: the dB value is held at the -1e15 floor
+        Assert.Equal(-1.0E+15, CDbl(Kind(ring, "analytical impedance Stadler").y_data_Node_MAG_LOG(0)))
+    End Sub
+
+    <Fact>
     Public Sub IGBT_Bruecke_und_E_Motor_speichern()
         Dim c = Modelle()
         c.TextBox_IGBT_name.Text = "IGBT_T"
