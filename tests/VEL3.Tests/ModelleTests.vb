@@ -443,6 +443,19 @@ Public Class ModelleTests
     End Sub
 
     <Fact>
+    Public Sub Induktor_alle_Daten_loeschen_und_Gruppe_anklicken()
+        Dim c = Modelle()
+        Dim ring = Induktor_Import(c, "Ring_leer")
+        Do While ring.Nodes.Count > 0
+            Klick(c, ring.LastNode)
+            Rufe(c, "Induktor_Delete_Data_ToolStripMenuItem_Click")
+        Loop
+        ' the emptied group can still be clicked
+        Klick(c, ring)
+        Assert.Equal(0, ring.Nodes.Count)
+    End Sub
+
+    <Fact>
     Public Sub IGBT_Bruecke_und_E_Motor_speichern()
         Dim c = Modelle()
         c.TextBox_IGBT_name.Text = "IGBT_T"
