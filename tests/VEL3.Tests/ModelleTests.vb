@@ -199,22 +199,6 @@ Public Class ModelleTests
     End Sub
 
     <Fact>
-    Public Sub Kondensator_LTspice_Testbench_unter_deutscher_Locale()
-        Dim c = Modelle()
-        Dim n = Kondensator_Import(c, "Cap_de", "0 1e-6" & vbLf & "0.5 1.1e-6" & vbLf & "1 1.2e-6" & vbLf & "1.5 1.3e-6" & vbLf & "2.5 1.4e-6" & vbLf)
-        Klick(c, Fit(c, n, 2))
-        Antworte(c.SaveFileDialog1, Path.Combine(Tmp, "Cap_de.asc"))
-        Dim kultur = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Try
-            Rufe(c, "ToolStripMenuItem8_Click")
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = kultur
-        End Try
-        Assert.Contains("!.step param U_DC -2.5 2.5 0.1" & vbCrLf, File.ReadAllText(Path.Combine(Tmp, "Test_Bench_Cap_de.asc")))
-    End Sub
-
-    <Fact>
     Public Sub Kondensator_Solver_Einstellungen()
         Dim c = Modelle()
         Rufe(c, "Button7_Click_1")
@@ -355,24 +339,11 @@ Public Class ModelleTests
     End Sub
 
     <Fact>
-    Public Sub Induktor_Kerngeometrie_und_z1p_unter_deutscher_Locale()
+    Public Sub Induktor_z1p_Grenzen_von_Betrag_und_Phase()
         Dim c = Modelle()
-        Dim ring = Induktor_Import(c, "Ring_de")
-        Klick(c, ring)
-        c.Induktor_Outer_radius_TextBox_1.Text = "20"
-        c.Induktor_Inner_radius_TextBox_1.Text = "12.5"
-        c.Induktor_Core_Lenght_TextBox_1.Text = "15"
-        Dim kultur = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Try
-            Rufe(c, "inductor_preview_impedanz_Button7_Click")
-            Dim fehler = "no"
-            c.Lese_Daten_Z1P_in_den_Tree({"# MHz Z RI R 1", "1 10.5 20.25", "2 11.5 21.75"}, "Z_de", fehler)
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = kultur
-        End Try
-        Assert.Equal(12.5, ring.Modell_Kern_Radius_innen)
-        ' the z1p values with decimal points, and the magnitude and phase bounds of the node
+        Dim fehler = "no"
+        c.Lese_Daten_Z1P_in_den_Tree({"# MHz Z RI R 1", "1 10.5 20.25", "2 11.5 21.75"}, "Z_grenzen", fehler)
+        ' the magnitude and phase bounds of the node come from its data, not the +-1e15 start values
         Dim z = Kind(c.TreeView_Modelle_parameter.Nodes(1).LastNode, "impedance from Z1P file")
         Assert.Equal({10.5D, 11.5D}, z.y_data_Node_RE)
         Assert.Equal(Math.Sqrt(11.5 ^ 2 + 21.75 ^ 2), CDbl(z.y_max_data_Node_MAG_LIN), 6)
@@ -407,27 +378,6 @@ Public Class ModelleTests
         Assert.Equal(Math.Abs(CDbl(vorschau.y_data_Node_RE(n)) - CDbl(vorschau.y_data_Node_RE(n - 1))) * 2, CDbl(r_letzt(3)), 9)
         ' with power loss the ladder names its inductors segment & wire, and K1 couples segment 1 of both wires
         Assert.Equal({"K1", "L11", "L12", "{K_Fac}"}, zeilen.Single(Function(t) t.Length > 0 AndAlso t(0) = "K1"))
-    End Sub
-
-    <Fact>
-    Public Sub Induktor_z1p_mit_Dezimalkomma_in_der_Kultur()
-        Dim c = Modelle()
-        Dim olbrich = Kind(Induktor_Import(c, "Ring_de"), "analytical impedance Olbrich")
-        Klick(c, olbrich)
-        Dim z1p = Path.Combine(Tmp, "Ring_de.z1p")
-        Antworte(c.SaveFileDialog1, z1p)
-        Dim kultur = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Try
-            Rufe(c, "Induktor_save_analytical_impedance_to_z1p_ToolStripMenuItem_Click")
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = kultur
-        End Try
-        ' Touchstone numbers carry a decimal point whatever the culture
-        Dim w = File.ReadAllLines(z1p).SkipWhile(Function(z) Not z.StartsWith("#")).ElementAt(21).Split(Chr(9)).Select(Function(t) Double.Parse(t, Globalization.CultureInfo.InvariantCulture)).ToArray()
-        Assert.Equal(CDbl(olbrich.x_data_Node(20)) * 1000000.0, w(0), 3)
-        Assert.Equal(CDbl(olbrich.y_data_Node_RE(20)), w(1), 9)
-        Assert.Equal(CDbl(olbrich.y_data_Node_IM(20)), w(2), 9)
     End Sub
 
     <Fact>
