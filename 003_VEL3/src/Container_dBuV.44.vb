@@ -56,16 +56,22 @@ Partial Public Class Container_dBuV
                 Next i
                 If start_Line = 0 Then
                     MessageBox.Show("no start data line found !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Linke_Maus_Taste_blockiert = False
+                    Label1_dBuV.Visible = False
+                    ProgressBar1_dBuV.Visible = False
                     Exit Sub
                 End If
 
                 'kontrollieren ob es ein realteilsignal ist
-                For i = 0 To 50
+                For i = 0 To Math.Min(50, UBound(tmp_array_string))
                     ' A "Plot type" line whose third field is "Real" ends the import without a
                     ' message. Only data with both real and imaginary columns is taken.
                     If InStr(tmp_array_string(i), "Plot type") <> 0 Then
                         X_wert = tmp_array_string(i).Split(faktor_Zahlen_in_Datei, StringSplitOptions.RemoveEmptyEntries)
                         If X_wert(2) = "Real" Then
+                            Linke_Maus_Taste_blockiert = False
+                            Label1_dBuV.Visible = False
+                            ProgressBar1_dBuV.Visible = False
                             Exit Sub
                         End If
                     End If
@@ -106,7 +112,7 @@ Partial Public Class Container_dBuV
                     ' spaces.
                     If InStr(tmp_array_string(i), "Curvelabel") <> 0 Then
                         X_wert = tmp_array_string(i).Split(faktor_Zahlen_in_Datei, StringSplitOptions.RemoveEmptyEntries)
-                        If UBound(X_wert) > 5 Then
+                        If UBound(X_wert) > 6 Then
                             connector_string = "CST import " & X_wert(2) & X_wert(3) & X_wert(4) & X_wert(5) & " " & X_wert(6) & " " & X_wert(7)
                         Else
                             connector_string = "CST import " & X_wert(2)
@@ -116,17 +122,17 @@ Partial Public Class Container_dBuV
 
 
                 'start im speizialen array zwischen speichern
-                Dim data_read_in_x(UBound(tmp_array_string) - 20) As Decimal
-                Dim data_read_in_y(UBound(tmp_array_string) - 20) As Decimal
-                Dim data_read_in_z(UBound(tmp_array_string) - 20) As Decimal
-                Dim data_read_in_A(UBound(tmp_array_string) - 20) As Decimal
-                Dim data_read_in_B(UBound(tmp_array_string) - 20) As Decimal
+                Dim data_read_in_x(UBound(tmp_array_string) - start_Line - 1) As Decimal
+                Dim data_read_in_y(UBound(tmp_array_string) - start_Line - 1) As Decimal
+                Dim data_read_in_z(UBound(tmp_array_string) - start_Line - 1) As Decimal
+                Dim data_read_in_A(UBound(tmp_array_string) - start_Line - 1) As Decimal
+                Dim data_read_in_B(UBound(tmp_array_string) - start_Line - 1) As Decimal
                 Dim data_read_in_String(25) As String
 
                 '.CST XY Data von temp array ins data_read_in_.array pakchen
                 ProgressBar1_dBuV.Maximum = UBound(tmp_array_string)
                 ProgressBar1_dBuV.Value = 0
-                For i = 19 To UBound(tmp_array_string) - 1
+                For i = start_Line To UBound(tmp_array_string) - 1
                     ' DoEvents keeps the progress bar painting, but it also lets other UI events
                     ' run mid-import. That is why Linke_Maus_Taste_blockiert is set at the start.
                     My.Application.DoEvents()
@@ -293,14 +299,20 @@ Partial Public Class Container_dBuV
                 Next i
                 If start_Line = 0 Then
                     MessageBox.Show("no start data line found !", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Linke_Maus_Taste_blockiert = False
+                    Label1_dBuV.Visible = False
+                    ProgressBar1_dBuV.Visible = False
                     Exit Sub
                 End If
 
                 'kontrollieren ob es ein realteilsignal ist
-                For i = 0 To 50
+                For i = 0 To Math.Min(50, UBound(tmp_array_string))
                     If InStr(tmp_array_string(i), "Plot type") <> 0 Then
                         X_wert = tmp_array_string(i).Split(faktor_Zahlen_in_Datei, StringSplitOptions.RemoveEmptyEntries)
                         If X_wert(2) = "Real" Then
+                            Linke_Maus_Taste_blockiert = False
+                            Label1_dBuV.Visible = False
+                            ProgressBar1_dBuV.Visible = False
                             Exit Sub
                         End If
                     End If
@@ -323,7 +335,7 @@ Partial Public Class Container_dBuV
                 For i = 1 To start_Line
                     If InStr(tmp_array_string(i), "Curvelabel") <> 0 Then
                         X_wert = tmp_array_string(i).Split(faktor_Zahlen_in_Datei, StringSplitOptions.RemoveEmptyEntries)
-                        If UBound(X_wert) > 5 Then
+                        If UBound(X_wert) > 6 Then
                             connector_string = "CST import " & X_wert(2) & X_wert(3) & X_wert(4) & X_wert(5) & " " & X_wert(6) & " " & X_wert(7)
                         Else
                             connector_string = "CST import " & X_wert(2)
@@ -333,17 +345,17 @@ Partial Public Class Container_dBuV
 
 
                 'start im speizialen array zwischen speichern
-                Dim data_read_in_x(UBound(tmp_array_string) - 20) As Decimal
-                Dim data_read_in_y(UBound(tmp_array_string) - 20) As Decimal
-                Dim data_read_in_z(UBound(tmp_array_string) - 20) As Decimal
-                Dim data_read_in_A(UBound(tmp_array_string) - 20) As Decimal
-                Dim data_read_in_B(UBound(tmp_array_string) - 20) As Decimal
+                Dim data_read_in_x(UBound(tmp_array_string) - start_Line - 1) As Decimal
+                Dim data_read_in_y(UBound(tmp_array_string) - start_Line - 1) As Decimal
+                Dim data_read_in_z(UBound(tmp_array_string) - start_Line - 1) As Decimal
+                Dim data_read_in_A(UBound(tmp_array_string) - start_Line - 1) As Decimal
+                Dim data_read_in_B(UBound(tmp_array_string) - start_Line - 1) As Decimal
                 Dim data_read_in_String(25) As String
 
                 '.CST XY Data von temp array ins data_read_in_.array pakchen
                 ProgressBar1_dBuV.Maximum = UBound(tmp_array_string)
                 ProgressBar1_dBuV.Value = 0
-                For i = 19 To UBound(tmp_array_string) - 1
+                For i = start_Line To UBound(tmp_array_string) - 1
                     My.Application.DoEvents()
                     'komma durch punkte ersetzen
                     tmp_array_string(i) = Replace(tmp_array_string(i), ",", ".")
