@@ -299,12 +299,23 @@ Partial Public Class Container_dBuV
                     Dim x_Picture_box_Min, y_Picture_box_Min As Double
                     Dim x_Picture_box_Max, y_Picture_box_Max As Double
                     ' The press point gives the minimum x and the maximum y, because y values grow
-                    ' upward while pixel rows grow downward. The zoom therefore assumes a drag
-                    ' from top-left to bottom-right.
+                    ' upward while pixel rows grow downward. For a drag in another
+                    ' direction both corners are put in order below.
                     Call Berechne_Markerdaten_aus_pixel_in_Werte(PictureBox_dBuV_Zeitdaten, dBuV_Zeitsignale_ersterPoint_Zomm.X, dBuV_Zeitsignale_ersterPoint_Zomm.Y, Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, False, False, x_Achse_Start_Wert_dBuV_Zeit, x_Achse_Ende_Wert_dBuV_Zeit, y_Achse_Start_Wert_Mag_dBuV_Zeit, y_Achse_Ende_Wert_Mag_dBuV_Zeit, x_Picture_box_Min, y_Picture_box_Max)
                     ' The release point, taken from the last MouseMove position, gives the maximum
                     ' x and the minimum y.
                     Call Berechne_Markerdaten_aus_pixel_in_Werte(PictureBox_dBuV_Zeitdaten, pt_Fadenkreuz_dBuV_Zeitdaten.X, pt_Fadenkreuz_dBuV_Zeitdaten.Y, Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, False, False, x_Achse_Start_Wert_dBuV_Zeit, x_Achse_Ende_Wert_dBuV_Zeit, y_Achse_Start_Wert_Mag_dBuV_Zeit, y_Achse_Ende_Wert_Mag_dBuV_Zeit, x_Picture_box_Max, y_Picture_box_Min)
+
+                    If x_Picture_box_Min > x_Picture_box_Max Then
+                        Dim x_tmp As Double = x_Picture_box_Min
+                        x_Picture_box_Min = x_Picture_box_Max
+                        x_Picture_box_Max = x_tmp
+                    End If
+                    If y_Picture_box_Min > y_Picture_box_Max Then
+                        Dim y_tmp As Double = y_Picture_box_Min
+                        y_Picture_box_Min = y_Picture_box_Max
+                        y_Picture_box_Max = y_tmp
+                    End If
 
                     ' Each bound is written to its text box only if it lies inside the current
                     ' axis range. A zoom can narrow the view but never widen it past the present
