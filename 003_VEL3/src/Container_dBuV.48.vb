@@ -137,9 +137,13 @@ Partial Public Class Container_dBuV
             'lese kompressions aus auswahlmenue ein
             '****************************************************************
             Dim Zoom_Darstellung_komprimieren As Boolean = dBuV_Melde_Fenster.Zeit_Komprimiert_CheckBox1.Checked
-            ' CInt runs even when compression is switched off, so non-numeric text in this box
-            ' throws an InvalidCastException anyway.
-            Dim Zoom_Darstellung_komprimieren_mit As Integer = CInt(dBuV_Melde_Fenster.Zeit_Komprimiert_TextBox1.Text)
+            ' Text that is not numeric leaves compression off for this drawing.
+            Dim Zoom_Darstellung_komprimieren_mit As Integer = 0
+            If IsNumeric(dBuV_Melde_Fenster.Zeit_Komprimiert_TextBox1.Text) Then
+                Zoom_Darstellung_komprimieren_mit = CInt(dBuV_Melde_Fenster.Zeit_Komprimiert_TextBox1.Text)
+            Else
+                Zoom_Darstellung_komprimieren = False
+            End If
 
             '******************************************************
             'alle Zeitsignale durchlaufen, selektieret zeichnen

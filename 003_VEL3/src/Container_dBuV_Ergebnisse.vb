@@ -154,9 +154,11 @@ Partial Public Class Container_dBuV
                 'Nun kommen die anderen Ergebnisse an die Reihe auf der Folie dBuV Ergebnisse
                 '###############################################################################
                 Dim Punkte_Komprimieren_boolean As Boolean = dBuV_Melde_Fenster.Ergebnisse_Komprimiert_CheckBox.Checked
-                ' This text must parse as an Integer even when the compression checkbox is off, or
-                ' the conversion throws before anything else is drawn.
-                Dim Punkte_Komprimieren_Zahl As Integer = CType(dBuV_Melde_Fenster.Ergebnisse_Komprimiert_TextBox1.Text, Integer)
+                ' The text is converted to Integer only with compression switched on.
+                Dim Punkte_Komprimieren_Zahl As Integer
+                If Punkte_Komprimieren_boolean Then
+                    Punkte_Komprimieren_Zahl = CType(dBuV_Melde_Fenster.Ergebnisse_Komprimiert_TextBox1.Text, Integer)
+                End If
 
                 Dim i, j As Integer
                 If Quellen_TreeNode(0) IsNot Nothing Then
