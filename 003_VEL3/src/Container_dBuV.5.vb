@@ -129,6 +129,7 @@ Partial Public Class Container_dBuV
                             e.Graphics.DrawString(wandle_Zahl_in_m_u_n_p_neu(y_datas_fuer_Messagei), Font_, Brushes.Black, pt_Fadenkreuz_dBuV_Zeitdaten.X + 45, pt_Fadenkreuz_dBuV_Zeitdaten.Y - 25)
 
                         End If
+                        Font_.Dispose()
                         Exit Sub
                     End If
 
@@ -154,6 +155,7 @@ Partial Public Class Container_dBuV
 
                     End If
                 End If
+                Font_.Dispose()
 
             End If
 
