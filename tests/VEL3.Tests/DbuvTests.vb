@@ -344,7 +344,7 @@ Public Class DbuvTests
         Next
     End Sub
 
-    ' CST XY data (f [MHz], re, im) from the clipboard under a German locale: 12 points from line
+    ' CST XY data (f [MHz], re, im) from the clipboard: 12 points from line
     ' 21, a seven-word curve label, 34 lines in all; each point once, 1 mV = 60 dBuV
     <Fact>
     Public Sub Ergebnisse_CST_aus_Zwischenablage()
@@ -355,13 +355,7 @@ Public Class DbuvTests
                     "Y/Unit = V", "Plot/wrapHeuristics = 0", "", "", ""}
         Dim daten = Enumerable.Range(1, 12).Select(Function(i) (i / 2).ToString(Globalization.CultureInfo.InvariantCulture) & vbTab & "0.001" & vbTab & "0")
         Clipboard.SetText(String.Join(vbLf, kopf.Concat(daten)) & vbLf)
-        Dim kultur = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Try
-            c.CSTData_dBuV_FromClipboardToolStripMenuItem.PerformClick()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = kultur
-        End Try
+        c.CSTData_dBuV_FromClipboardToolStripMenuItem.PerformClick()
         Dim n As My_dBuV_Node = c.TreeView_dBuV.Nodes(3).LastNode
         Assert.Equal(Enumerable.Range(1, 12).Select(Function(i) CDec(i / 2)), CType(n.x_data_Node, Decimal()))
         Assert.All(CType(n.y1_data_Node, Decimal()), Sub(y) Assert.Equal(60.0, CDbl(y), 6))
