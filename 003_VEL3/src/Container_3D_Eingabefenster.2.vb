@@ -30,7 +30,7 @@ Partial Public Class Container_3D_Eingabefenster
                 ' the dialog stays open and no message is shown.
                 GoTo hinter_validierung
             End If
-            If Not Felder_gültig(wire_segmente_TextBox.Text, wire_x_start_TextBox.Text, wire_y_start_TextBox.Text, wire_z_start_TextBox.Text, wire_x_ende_TextBox.Text, wire_y_ende_TextBox.Text, wire_z_ende_TextBox.Text) Then
+            If Not Alle_Felder_numerisch(wire_segmente_TextBox, wire_x_start_TextBox, wire_y_start_TextBox, wire_z_start_TextBox, wire_x_ende_TextBox, wire_y_ende_TextBox, wire_z_ende_TextBox) Then
                 GoTo hinter_validierung
             End If
 
@@ -68,7 +68,7 @@ Partial Public Class Container_3D_Eingabefenster
 
             Datei = Spannungsquelle_3D_Datei_Pfad.Text
 
-            If Not Felder_gültig(wire_segmente_TextBox.Text, Spannungsquelle_x_start_TextBox.Text, Spannungsquelle_y_start_TextBox.Text, Spannungsquelle_z_start_TextBox.Text, Spannungsquelle_x_ende_TextBox.Text, Spannungsquelle_y_ende_TextBox.Text, Spannungsquelle_z_ende_TextBox.Text) Then
+            If Not Alle_Felder_numerisch(wire_segmente_TextBox, Spannungsquelle_x_start_TextBox, Spannungsquelle_y_start_TextBox, Spannungsquelle_z_start_TextBox, Spannungsquelle_x_ende_TextBox, Spannungsquelle_y_ende_TextBox, Spannungsquelle_z_ende_TextBox) Then
                 MessageBox.Show("Kein gültiger wert für die Koordinaten oder Segmente", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
@@ -137,7 +137,7 @@ Partial Public Class Container_3D_Eingabefenster
 
             Datei = Stromquelle_3D_Datei_Pfad.Text
 
-            If Not Felder_gültig(wire_segmente_TextBox.Text, Stromquelle_x_start_TextBox.Text, Stromquelle_y_start_TextBox.Text, Stromquelle_z_start_TextBox.Text, Stromquelle_x_ende_TextBox.Text, Stromquelle_y_ende_TextBox.Text, Stromquelle_z_ende_TextBox.Text) Then
+            If Not Alle_Felder_numerisch(wire_segmente_TextBox, Stromquelle_x_start_TextBox, Stromquelle_y_start_TextBox, Stromquelle_z_start_TextBox, Stromquelle_x_ende_TextBox, Stromquelle_y_ende_TextBox, Stromquelle_z_ende_TextBox) Then
                 MessageBox.Show("Kein gültiger wert für die Koordinaten oder Segmente", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
@@ -230,7 +230,7 @@ Partial Public Class Container_3D_Eingabefenster
                 C_Widerstand = Text_zum_testen
             End If
 
-            If Not Felder_gültig(wire_segmente_TextBox.Text, RLC_Ser_x_start_TextBox.Text, RLC_Ser_y_start_TextBox.Text, RLC_Ser_z_start_TextBox.Text, RLC_Ser_x_ende_TextBox.Text, RLC_Ser_y_ende_TextBox.Text, RLC_Ser_z_ende_TextBox.Text) Then
+            If Not Alle_Felder_numerisch(wire_segmente_TextBox, RLC_Ser_x_start_TextBox, RLC_Ser_y_start_TextBox, RLC_Ser_z_start_TextBox, RLC_Ser_x_ende_TextBox, RLC_Ser_y_ende_TextBox, RLC_Ser_z_ende_TextBox) Then
                 MessageBox.Show("Kein gültiger wert für die Koordinaten oder Segmente", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
@@ -279,7 +279,7 @@ Partial Public Class Container_3D_Eingabefenster
                 C_Widerstand = Text_zum_testen
             End If
 
-            If Not Felder_gültig(wire_segmente_TextBox.Text, RLC_Par_x_start_TextBox.Text, RLC_Par_y_start_TextBox.Text, RLC_Par_z_start_TextBox.Text, RLC_Par_x_ende_TextBox.Text, RLC_Par_y_ende_TextBox.Text, RLC_Par_z_ende_TextBox.Text) Then
+            If Not Alle_Felder_numerisch(wire_segmente_TextBox, RLC_Par_x_start_TextBox, RLC_Par_y_start_TextBox, RLC_Par_z_start_TextBox, RLC_Par_x_ende_TextBox, RLC_Par_y_ende_TextBox, RLC_Par_z_ende_TextBox) Then
                 MessageBox.Show("Kein gültiger wert für die Koordinaten oder Segmente", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
@@ -321,13 +321,6 @@ hinter_validierung:
         ' The image list must hold at least four images, or Item(3) throws.
         PictureBox_Wire_Eingabe.Image = Container_3D_Eingabe_ImageList.Images.Item(3)
     End Sub
-
-    Private Function Felder_gültig(ParamArray Texte() As String) As Boolean
-        For Each Text_Feld As String In Texte
-            If Not IsNumeric(Text_Feld) Then Return False
-        Next
-        Return True
-    End Function
 
 
 End Class

@@ -120,6 +120,7 @@ Partial Public Class Container_Modelle
 
         ' The first three fit types write the same files. Only "Look up current control" writes
         ' the current-source subcircuit. Any other type writes no file.
+        Dim Modell_gespeichert As Boolean = True
         Select Case aktueller_Node_Kondensator.Modelle_Fitting_Typ
             Case "PEDA Fit"
                 Label_Modelle_Status.Text = "crate capacitor and test bench .... start"
@@ -181,22 +182,17 @@ Partial Public Class Container_Modelle
                 Label_Modelle_Status.Text = "crate capacitor and test bench .... end"
                 Threading.Thread.Sleep(100)
             Case Else
-                Label_Modelle_Status.Visible = False
-                ProgressBar_Modelle_Status.Visible = False
-                Nachricht_short_text_Modelle = "error.... for save data capacitor :" & Kondensator_Lib_Puffer_Name
-                Nachricht_full_text_Modelle = Nachricht_short_text_Modelle
-                Nachricht_symbol_Modelle = 5
-                Meine_Nachricht_Modelle(Nachrichten_ListView_Modelle, Nachricht_symbol_Modelle, Nachricht_short_text_Modelle, Nachricht_full_text_Modelle)
-                Kondensator_Test_Bench_Setup.Dispose()
-                Kondensator_LTSPICE_Symbol.Dispose()
-                Kondensator_LTSPICE_lib.Dispose()
-                Kondensator_Plot_Setup.Dispose()
-                Exit Sub
+                Modell_gespeichert = False
         End Select
 
-        Nachricht_short_text_Modelle = "capacitor model is saved in: " & Kondensator_Erkennung_Name
+        If Modell_gespeichert Then
+            Nachricht_short_text_Modelle = "capacitor model is saved in: " & Kondensator_Erkennung_Name
+            Nachricht_symbol_Modelle = 2
+        Else
+            Nachricht_short_text_Modelle = "error.... for save data capacitor :" & Kondensator_Lib_Puffer_Name
+            Nachricht_symbol_Modelle = 5
+        End If
         Nachricht_full_text_Modelle = Nachricht_short_text_Modelle
-        Nachricht_symbol_Modelle = 2
         Meine_Nachricht_Modelle(Nachrichten_ListView_Modelle, Nachricht_symbol_Modelle, Nachricht_short_text_Modelle, Nachricht_full_text_Modelle)
         Kondensator_Test_Bench_Setup.Dispose()
         Kondensator_LTSPICE_Symbol.Dispose()
