@@ -114,6 +114,7 @@ Partial Public Class Container_dBuV
             System.Threading.Thread.Sleep(100)
             If Nur_Korrektur_der_Peak_Werte = True Then
                 'nur die peakwerte der Kurve 1 werden korrigiert
+                x_Transducer_file = CType(x_Transducer_file.Clone(), Decimal())
                 x_Transducer_file(LBound(x_Transducer_file)) = x_SignalFrequenz_Array(LBound(x_SignalFrequenz_Array))
             End If
 
@@ -311,6 +312,7 @@ Partial Public Class Container_dBuV
             align_y = dBuV_Melde_Fenster.Ergebniss_clipboard_dummy_PictureBox.Top * scale_y
 
             g.DrawImage(legende_image, align_x, align_y, PictureBox_dBuV_Ergebnisse_Legende.Width, PictureBox_dBuV_Ergebnisse_Legende.Height)
+            g.Dispose()
 
             Clipboard.Clear()
             Clipboard.SetImage(ergebnisse_image)
@@ -345,15 +347,22 @@ Partial Public Class Container_dBuV
             ' A new Bitmap starts transparent. Filling it white gives the clipboard image a white
             ' background wherever the chart does not cover it.
             my_dummy_Grafisc.FillRectangle(fill_brush, 0, 0, dummy_picture.Width, dummy_picture.Height)
-            Graphics.FromImage(my_dummy_image).DrawImage(my_dummy_image, 0, 0)
+            Using temp_Grafisc As Graphics = Graphics.FromImage(my_dummy_image)
+                temp_Grafisc.DrawImage(my_dummy_image, 0, 0)
+            End Using
             dummy_picture.Image = Nothing
             dummy_picture.Image = my_dummy_image
             dummy_picture.SizeMode = PictureBoxSizeMode.CenterImage
 
             ' Order matters: white background first, then the chart, then the legend on top.
             g.DrawImage(dummy_picture.Image, 0, 0)
-            g.DrawImage(PictureBox_dbuV_Ergebnisse_clipboard.Image, 10, 10)
+            g.DrawImage(PictureBox_dbuV_Ergebnisse_clipboard.Image, 0, 0)
             g.DrawImage(PictureBox_dBuV_Ergebnisse_Legende.Image, offset_legende, PictureBox_dbuV_Ergebnisse_clipboard.Height)
+            g.Dispose()
+            my_dummy_Grafisc.Dispose()
+            dummy_picture.Image = Nothing
+            dummy_picture.Dispose()
+            my_dummy_image.Dispose()
 
             Clipboard.Clear()
             Clipboard.SetImage(TargetImage)
