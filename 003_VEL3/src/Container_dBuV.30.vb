@@ -9,10 +9,10 @@ Partial Public Class Container_dBuV
 
     Private Sub CopyToClipboardToolStripMenuItem_dBuV_Zeitsignal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyToClipboardToolStripMenuItem_dBuV_Zeitsignal.Click
 
-        ' The text box text is converted implicitly, so non-numeric text throws before anything is
-        ' drawn.
-        PictureBox_dBuV_clipboard_Zeitdaten.Height = dBuV_Melde_Fenster.clipboard_size_y_TextBox_Zeit.Text
-        PictureBox_dBuV_clipboard_Zeitdaten.Width = dBuV_Melde_Fenster.clipboard_size_x_TextBox_Zeit.Text
+        ' The text box text is parsed. Text that is not a number keeps the current size.
+        Dim Clip_Wert As Double
+        If Double.TryParse(dBuV_Melde_Fenster.clipboard_size_y_TextBox_Zeit.Text, Clip_Wert) Then PictureBox_dBuV_clipboard_Zeitdaten.Height = CInt(Clip_Wert)
+        If Double.TryParse(dBuV_Melde_Fenster.clipboard_size_x_TextBox_Zeit.Text, Clip_Wert) Then PictureBox_dBuV_clipboard_Zeitdaten.Width = CInt(Clip_Wert)
         PictureBox_dBuV_clipboard_Zeitdaten.BackColor = Color.Aqua
         PictureBox_dBuV_clipboard_Zeitdaten.Visible = False
 
@@ -53,7 +53,10 @@ Partial Public Class Container_dBuV
             grafik = Graphics.FromImage(CType(clipboard_Bild, Image))
 
             ' Without a legend image nothing is put on the clipboard in this branch.
-            If IsNothing(Legende) Then Exit Sub
+            If IsNothing(Legende) Then
+                grafik.Dispose()
+                GoTo Kopie_Ende
+            End If
 
             Dim Ursprung_y As Integer
             Dim Ursprung_x As Integer
@@ -78,6 +81,7 @@ Partial Public Class Container_dBuV
 
             Clipboard.Clear()
             Clipboard.SetImage(CType(clipboard_Bild, Image))
+            grafik.Dispose()
 
         Else
 
@@ -96,7 +100,10 @@ Partial Public Class Container_dBuV
 
             grafik = Graphics.FromImage(CType(clipboard_Bild, Image))
 
-            If IsNothing(Legende) Then Exit Sub
+            If IsNothing(Legende) Then
+                grafik.Dispose()
+                GoTo Kopie_Ende
+            End If
 
             Dim Ursprung_x As Integer
 
@@ -120,7 +127,7 @@ Partial Public Class Container_dBuV
             Dim g As Graphics = Graphics.FromImage(Vorlage)
             Dim Grafik_Farbe As Brush = Brushes.White
             g.FillRectangle(Grafik_Farbe, 0, 0, Grafik_Box.Width, Grafik_Box.Height)
-            Graphics.FromImage(Vorlage).DrawImage(Vorlage, 0, 0)
+            g.Dispose()
             Grafik_Box.Image = Nothing
             Grafik_Box.Image = Vorlage
             Grafik_Box.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
@@ -128,14 +135,16 @@ Partial Public Class Container_dBuV
             ' The white template is painted first because a new Bitmap starts fully transparent.
             ' Areas the graph does not cover would otherwise stay transparent on the clipboard.
             grafik.DrawImage(Grafik_Box.Image, 0, 0)
-            ' The graph is drawn 10 px in from the top-left corner, over the white background.
-            grafik.DrawImage(PictureBox_dBuV_clipboard_Zeitdaten.Image, 10, 10)
+            ' The graph is drawn at the top-left corner, over the white background.
+            grafik.DrawImage(PictureBox_dBuV_clipboard_Zeitdaten.Image, 0, 0)
             ' The legend's top edge sits at the graph's height, directly under the graph area.
             grafik.DrawImage(PictureBox_dBuV_Zeitdaten_Legende.Image, Ursprung_x, PictureBox_dBuV_clipboard_Zeitdaten.Height)
 
             Clipboard.Clear()
             Clipboard.SetImage(CType(clipboard_Bild, Image))
+            grafik.Dispose()
         End If
+Kopie_Ende:
         PictureBox_dBuV_clipboard_Zeitdaten.Visible = False
 
 
@@ -192,12 +201,11 @@ Partial Public Class Container_dBuV
             ' nothing.
             If UBound(FFT_Prozess_Id) >= 1 Then
 
-                ' The Try wraps the whole loop, so the first process that cannot be found or
-                ' killed ends it. Later ids are not tried, and the message names the id that
+                ' The Try wraps each kill, so a process that cannot be found or killed is
+                ' reported and the loop goes on with the next id. The message names the id that
                 ' failed.
+                For i = 0 To UBound(FFT_Prozess_Id) - 1
                 Try
-
-                    For i = 0 To UBound(FFT_Prozess_Id) - 1
 
                         Nachricht_short_text_dBuv = "send kill to process : " & FFT_Prozess_Id(i)
                         Nachricht_full_text_dBuv = "send kill to process : " & FFT_Prozess_Id(i)
@@ -205,8 +213,6 @@ Partial Public Class Container_dBuV
                         Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
                         Dim Proces As Process = Process.GetProcessById(FFT_Prozess_Id(i))
                         Proces.Kill()
-
-                    Next
 
                 Catch ex As Exception
 
@@ -216,6 +222,7 @@ Partial Public Class Container_dBuV
                     Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
 
                 End Try
+                Next
 
             End If
         End If
