@@ -172,7 +172,7 @@ Partial Public Class Container_dBuV
                     ' Range splitting runs after the lin/log grid and is handed the same array;
                     ' clearing Meldung means only its message is checked below. Mode is Max unless
                     ' min-hold is selected.
-                    If CDbl(Lin_reduziere_in_Bereiche_TextBox.Text) >= 2 Then
+                    If IsNumeric(Lin_reduziere_in_Bereiche_TextBox.Text) AndAlso CDbl(Lin_reduziere_in_Bereiche_TextBox.Text) >= 2 Then
                         Meldung = ""
                         lin_bereiche = CInt(Lin_reduziere_in_Bereiche_TextBox.Text)
                         Dim lin_bereiche_mode As String = "Max"
