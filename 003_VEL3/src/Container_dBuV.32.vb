@@ -163,7 +163,7 @@ Partial Public Class Container_dBuV
         ' FileShare.Read lets other programs read the file while it is being written.
         Dim fstr As FileStream = New FileStream(spath, FileMode.Create, FileAccess.ReadWrite, FileShare.Read)
         Dim swrite As StreamWriter = New StreamWriter(fstr)
-
+        Try
 
         Dim i As Integer
         Dim x_string As String = ""
@@ -219,7 +219,7 @@ Partial Public Class Container_dBuV
 
         'jetzt  alle gleichen pegel entfernen
         For i = 0 To UBound(Sammlung_pegel) - 1
-            Anzahl_glinechem_Pegel = 0
+            Anzahl_glinechem_Pegel = -1
             If Not (Sammlung_time.Length > i + 1) Then
                 Exit For
             End If
@@ -232,26 +232,30 @@ Partial Public Class Container_dBuV
                 End If
                 ' Remembers where the run started; for levels 5,10,10,10,20 at t0..t4 this writes
                 ' t0 5, t1 10, t3 10, t4 20, keeping both ends of the flat part.
-                If (Anzahl_glinechem_Pegel = 0) Then
+                If (Anzahl_glinechem_Pegel = -1) Then
                     Anzahl_glinechem_Pegel = i
                 End If
                 i += 1
             End While
-            If (Anzahl_glinechem_Pegel <> 0) Then
+            If (Anzahl_glinechem_Pegel <> -1) Then
                 swrite.WriteLine(Sammlung_time(Anzahl_glinechem_Pegel) & " " & Sammlung_pegel(Anzahl_glinechem_Pegel))
             End If
             swrite.WriteLine(Sammlung_time(i) & " " & Sammlung_pegel(i))
         Next
 
 
-        swrite.WriteLine(Sammlung_time(UBound(Sammlung_time)) & " " & Sammlung_pegel(UBound(Sammlung_time)))
+        If Not String.IsNullOrEmpty(Sammlung_time(UBound(Sammlung_time))) Then
+            swrite.WriteLine(Sammlung_time(UBound(Sammlung_time)) & " " & Sammlung_pegel(UBound(Sammlung_time)))
+        End If
 
+        Finally
         swrite.Close()
         fstr.Close()
         swrite.Dispose()
         fstr.Dispose()
         Label1_dBuV.Visible = False
         ProgressBar1_dBuV.Visible = False
+        End Try
 
     End Sub
 
