@@ -103,8 +103,8 @@ Partial Public Class Container_dBuV
                     x_data_den_ich_nutze = Sel_Knoten(counter).x_data_Node
                     neuer_Knoten_name = neuer_Knoten_name & "_division_" & CStr(faktor)
 
-                    max_y_Wert = +1.0E+21
-                    min_y_Wert = +1.0E-21
+                    max_y_Wert = -1.0E+21
+                    min_y_Wert = +1.0E+21
 
                     ' Start x is set to 0 and end x to the last x value, whatever the first x
                     ' value is.
@@ -139,8 +139,8 @@ Partial Public Class Container_dBuV
 
                         neuer_y_Array(counter2) = Sel_Knoten(counter).y1_data_Node(counter2) / faktor
 
-                        If neuer_y_Array(counter2) >= min_y_Wert Then min_y_Wert = (neuer_y_Array(counter2))
-                        If neuer_y_Array(counter2) < max_y_Wert Then max_y_Wert = (neuer_y_Array(counter2))
+                        If neuer_y_Array(counter2) < min_y_Wert Then min_y_Wert = (neuer_y_Array(counter2))
+                        If neuer_y_Array(counter2) > max_y_Wert Then max_y_Wert = (neuer_y_Array(counter2))
 
                     Next
 
@@ -149,8 +149,8 @@ Partial Public Class Container_dBuV
                     x_data_den_ich_nutze = Sel_Knoten(counter).x_data_Node
                     neuer_Knoten_name = neuer_Knoten_name & "_multiplication_" & CStr(faktor)
 
-                    max_y_Wert = +1.0E+21
-                    min_y_Wert = +1.0E-21
+                    max_y_Wert = -1.0E+21
+                    min_y_Wert = +1.0E+21
 
                     neuer_start_x_Wert = 0
                     neuer_end_x_Wert = Sel_Knoten(counter).x_data_Node(UBound(Sel_Knoten(counter).x_data_Node))
@@ -175,8 +175,8 @@ Partial Public Class Container_dBuV
                         ProgressBar1_dBuV.Refresh()
 
                         neuer_y_Array(counter2) = Sel_Knoten(counter).y1_data_Node(counter2) * faktor
-                        If neuer_y_Array(counter2) >= min_y_Wert Then min_y_Wert = (neuer_y_Array(counter2))
-                        If neuer_y_Array(counter2) < max_y_Wert Then max_y_Wert = (neuer_y_Array(counter2))
+                        If neuer_y_Array(counter2) < min_y_Wert Then min_y_Wert = (neuer_y_Array(counter2))
+                        If neuer_y_Array(counter2) > max_y_Wert Then max_y_Wert = (neuer_y_Array(counter2))
 
                     Next
 
@@ -185,8 +185,8 @@ Partial Public Class Container_dBuV
                     x_data_den_ich_nutze = Sel_Knoten(counter).x_data_Node
                     neuer_Knoten_name = neuer_Knoten_name & "_subtraction_" & CStr(faktor)
 
-                    max_y_Wert = +1.0E+21
-                    min_y_Wert = +1.0E-21
+                    max_y_Wert = -1.0E+21
+                    min_y_Wert = +1.0E+21
 
                     neuer_start_x_Wert = 0
                     neuer_end_x_Wert = Sel_Knoten(counter).x_data_Node(UBound(Sel_Knoten(counter).x_data_Node))
@@ -211,8 +211,8 @@ Partial Public Class Container_dBuV
                         ProgressBar1_dBuV.Refresh()
 
                         neuer_y_Array(counter2) = Sel_Knoten(counter).y1_data_Node(counter2) - faktor
-                        If neuer_y_Array(counter2) >= min_y_Wert Then min_y_Wert = (neuer_y_Array(counter2))
-                        If neuer_y_Array(counter2) < max_y_Wert Then max_y_Wert = (neuer_y_Array(counter2))
+                        If neuer_y_Array(counter2) < min_y_Wert Then min_y_Wert = (neuer_y_Array(counter2))
+                        If neuer_y_Array(counter2) > max_y_Wert Then max_y_Wert = (neuer_y_Array(counter2))
                     Next
 
                 Case "+"
@@ -220,8 +220,8 @@ Partial Public Class Container_dBuV
                     x_data_den_ich_nutze = Sel_Knoten(counter).x_data_Node
                     neuer_Knoten_name = neuer_Knoten_name & "_addition_" & CStr(faktor)
 
-                    max_y_Wert = +1.0E+21
-                    min_y_Wert = +1.0E-21
+                    max_y_Wert = -1.0E+21
+                    min_y_Wert = +1.0E+21
 
                     neuer_start_x_Wert = 0
                     neuer_end_x_Wert = Sel_Knoten(counter).x_data_Node(UBound(Sel_Knoten(counter).x_data_Node))
@@ -246,22 +246,22 @@ Partial Public Class Container_dBuV
                         ProgressBar1_dBuV.Refresh()
 
                         neuer_y_Array(counter2) = Sel_Knoten(counter).y1_data_Node(counter2) + faktor
-                        If neuer_y_Array(counter2) >= min_y_Wert Then min_y_Wert = (neuer_y_Array(counter2))
-                        If neuer_y_Array(counter2) < max_y_Wert Then max_y_Wert = (neuer_y_Array(counter2))
+                        If neuer_y_Array(counter2) < min_y_Wert Then min_y_Wert = (neuer_y_Array(counter2))
+                        If neuer_y_Array(counter2) > max_y_Wert Then max_y_Wert = (neuer_y_Array(counter2))
 
                     Next
 
             End Select
 
-            If (min_y_Wert = +1.0E-15 And max_y_Wert = 0) Then
-                min_y_Wert = +0.001
-                max_y_Wert = -0.001
+            If (min_y_Wert = 0 And max_y_Wert = 0) Then
+                min_y_Wert = -0.001
+                max_y_Wert = +0.001
             End If
 
             ' Every dot in the name becomes an underscore, including one from the factor:
             ' "sig_division_2.5" becomes "sig_division_2_5".
             neuer_Knoten_name = Replace(neuer_Knoten_name, ".", "_")
-            erzeuge_einen_Knoten_Zeitsignal(neuer_Knoten_name, x_data_den_ich_nutze, neuer_y_Array, max_y_Wert, min_y_Wert, "", neuer_start_x_Wert, neuer_end_x_Wert)
+            erzeuge_einen_Knoten_Zeitsignal(neuer_Knoten_name, x_data_den_ich_nutze, neuer_y_Array, min_y_Wert, max_y_Wert, "", neuer_start_x_Wert, neuer_end_x_Wert)
 
             ' Hidden after each signal; the next signal's case shows them again.
             Label1_dBuV.Visible = False
@@ -626,6 +626,7 @@ Partial Public Class Container_dBuV
         ' Blocks the UI thread for up to 10000 ms (10 s) until the started process is idle for
         ' input.
         myp.WaitForInputIdle(10000)
+        myp.Dispose()
 
     End Sub
     ''' <summary>
