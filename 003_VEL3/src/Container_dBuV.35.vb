@@ -138,7 +138,7 @@ Partial Public Class Container_dBuV
                             ' pairs below, even indices are segment starts and odd indices are
                             ' segment ends.
                             Dim restindex As Integer = i_limit Mod 2 'to get only odd numbers
-                            If x_v >= x_v1 And x_v <= x_v2 Then
+                            If x_v > x_v1 And x_v < x_v2 Then
                                 ' found the segment in the spektrum
                                 ' now add the middle to the data series
                                 Dim Temp_new_x As Double = (x_v2 - x_v1) / 1000
