@@ -83,7 +83,12 @@ weiter_1:
                 Dim repeat_y_data() As Decimal = Nothing
 
                 ' The same count is appended to the new node's name, e.g. "Sig_repeat_3".
-                Dim repeat_zeit As Integer = CInt(repeat_Zeitsignal_TextBox.Text)
+                Dim repeat_zeit As Integer
+                Try
+                    repeat_zeit = CInt(repeat_Zeitsignal_TextBox.Text)
+                Catch ex As Exception
+                    Exit Sub
+                End Try
 
                 repeat_Zeit_Signal_(repeat_zeit, repeat_knoten, repeat_x_data, repeat_y_data)
 
@@ -172,14 +177,17 @@ weiter_1:
         OpenFileDialog1.RestoreDirectory = True
         OpenFileDialog1.Multiselect = False
 
-        ' If the dialog is cancelled, FileName still holds the placeholder text. ReadAllLines then
-        ' throws, and the Catch leaves without changing the frequency array.
-        OpenFileDialog1.ShowDialog()
+        ' If the dialog is cancelled, the sub leaves without changing the frequency array.
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         Dim Read_file_content() As String
 
         Try
             Read_file_content = System.IO.File.ReadAllLines(OpenFileDialog1.FileName)
         Catch ex As Exception
+            Nachricht_short_text_dBuv = "frequency file could not be read : " & OpenFileDialog1.FileName
+            Nachricht_full_text_dBuv = Nachricht_short_text_dBuv & " : " & ex.Message
+            Nachricht_symbol_dBuv = 4
+            Call Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
             Exit Sub
         End Try
 
@@ -188,7 +196,7 @@ weiter_1:
         ' tokens.
         Dim Trennzeichen() As String = {",", " ", vbTab}
         Dim hz_fak_String() As String = New String(0) {}
-        Dim hz_fak As Integer = 1
+        Dim hz_fak As Decimal = 1
         Dim first_debug_info As Boolean = False
 
         'Einheit in der Datei suchen und der Faktor wird entsprechend gesetzt
@@ -207,9 +215,9 @@ weiter_1:
 
                     ' These checks run in this order because "KHZ", "MHZ" and "GHZ" all contain
                     ' "HZ". A later match overrides an earlier one. For example, "# GHz" first
-                    ' sets 0, then 1000. The last unit token across all "# " lines wins.
-                    If InStr(pupuo.ToUpper, "HZ") <> 0 Then hz_fak = 0
-                    If InStr(pupuo.ToUpper, "KHZ") <> 0 Then hz_fak = 0
+                    ' sets 0.000001, then 1000. The last unit token across all "# " lines wins.
+                    If InStr(pupuo.ToUpper, "HZ") <> 0 Then hz_fak = 0.000001D
+                    If InStr(pupuo.ToUpper, "KHZ") <> 0 Then hz_fak = 0.001D
                     If InStr(pupuo.ToUpper, "MHZ") <> 0 Then hz_fak = 1
                     If InStr(pupuo.ToUpper, "GHZ") <> 0 Then hz_fak = 1000
                 Next
