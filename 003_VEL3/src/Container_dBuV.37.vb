@@ -141,7 +141,7 @@ Partial Public Class Container_dBuV
         ' the second pair of halves below.
         For j_ArrayNode_Knots = 0 To UBound(x1_limit_value_knots) Step 1
             'if the actuall combination already parralel do not calculate and write only knots array
-            If berechne_Steigung(x1_limit_value_knots(j_ArrayNode_Knots), x2_limit_value_knots(j_ArrayNode_Knots), y1_limit_value_knots(j_ArrayNode_Knots), y2_limit_value_knots(j_ArrayNode_Knots)) = 0 Then
+            If UBound(x1_limit_value_knots) = 0 OrElse berechne_Steigung(x1_limit_value_knots(j_ArrayNode_Knots), x2_limit_value_knots(j_ArrayNode_Knots), y1_limit_value_knots(j_ArrayNode_Knots), y2_limit_value_knots(j_ArrayNode_Knots)) = 0 Then
                 x1_limit_value_knots_new(UBound(x1_limit_value_knots_new)) = x1_limit_value_knots(j_ArrayNode_Knots)
                 ReDim Preserve x1_limit_value_knots_new(UBound(x1_limit_value_knots_new) + 1)
                 x_limit_value_knot_new(UBound(x_limit_value_knot_new)) = x1_limit_value_knots(j_ArrayNode_Knots)
