@@ -327,6 +327,7 @@ Partial Public Class Container_dBuV
         ' FileMode.Create overwrites an existing file.
         Dim fs As FileStream = New FileStream(spath, FileMode.Create, FileAccess.ReadWrite, FileShare.Read)
         Dim sw As StreamWriter = New StreamWriter(fs)
+        Try
         Dim i As Integer = 0
         Dim Filename As String = nur_FileName_ohne_Extension(spath)
         Filename = Modul_Datei_Operation.CleanFilename(Filename, "")
@@ -361,16 +362,18 @@ Partial Public Class Container_dBuV
 
         Next
         sw.WriteLine("#end")
-        sw.Close()
-        fs.Close()
-        sw.Dispose()
-        fs.Dispose()
         ' Only this exact marker renames the node, to the cleaned file name plus ".lim".
         If Namen_des_Knoten_aendern = "manuel_Speichern_aendere_KnotenName" Then
             Knoten.Text = Filename & ".lim"
         End If
+        Finally
+        sw.Close()
+        fs.Close()
+        sw.Dispose()
+        fs.Dispose()
         Label1_dBuV.Visible = False
         ProgressBar1_dBuV.Visible = False
+        End Try
     End Sub
     '############### kleinster dBuV wert aller Linien bilden
     Private Sub berechne_min_Grenzwert_Linie_ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles berechne_min_Grenzwert_Linie_ToolStripMenuItem.Click
