@@ -288,10 +288,10 @@ Partial Public Class Container_dBuV
             ' F_Punkt_zwischen + 1 is always valid. Both grids must be ascending. A target point
             ' with no actual point at or above it in that range keeps frequency 0 and values 0.
             For F_Punkt_zwischen = F_Punkt_vorher To UBound(F_Punkte_ist) - 1
-                If F_Punkte_ist(F_Punkt_zwischen) >= F_Punkte_Soll(F_Punkt) Then
+                If F_Punkte_ist(F_Punkt_zwischen + 1) >= F_Punkte_Soll(F_Punkt) Then
                     F_Punkte_ist_temp(F_Punkt) = F_Punkte_Soll(F_Punkt)
-                    ' The point pair passed is the first actual point at or above the target
-                    ' frequency and the point after it. All four Y channels use the same pair.
+                    ' The point pair passed is the actual point before the first one at or above
+                    ' the target frequency and that point. All four Y channels use the same pair.
                     Y1_Punkte_ist_temp(F_Punkt) = berechne_Amplitude(F_Punkte_ist(F_Punkt_zwischen), F_Punkte_ist(F_Punkt_zwischen + 1), Y1_Punkte_ist(F_Punkt_zwischen), Y1_Punkte_ist(F_Punkt_zwischen + 1), F_Punkte_Soll(F_Punkt))
                     Y2_Punkte_ist_temp(F_Punkt) = berechne_Amplitude(F_Punkte_ist(F_Punkt_zwischen), F_Punkte_ist(F_Punkt_zwischen + 1), Y2_Punkte_ist(F_Punkt_zwischen), Y2_Punkte_ist(F_Punkt_zwischen + 1), F_Punkte_Soll(F_Punkt))
                     Y3_Punkte_ist_temp(F_Punkt) = berechne_Amplitude(F_Punkte_ist(F_Punkt_zwischen), F_Punkte_ist(F_Punkt_zwischen + 1), Y3_Punkte_ist(F_Punkt_zwischen), Y3_Punkte_ist(F_Punkt_zwischen + 1), F_Punkte_Soll(F_Punkt))
@@ -302,9 +302,8 @@ Partial Public Class Container_dBuV
             Next
         Next
 
-        ' This is why the caller restores the last Y values. With target {1,2,3} and actual
-        ' {1,1.5,2,2.5,3}, target 3 finds no match, because index 4 is outside the searched range.
-        ' Only its frequency is set here.
+        ' This is why the caller restores the last Y values. The last target point finds no match
+        ' when it lies above the last actual point. Only its frequency is set here.
         F_Punkte_ist_temp(UBound(F_Punkte_ist_temp)) = F_Punkte_Soll(UBound(F_Punkte_Soll))
         F_Punkte_ist = F_Punkte_ist_temp.Clone
         Y1_Punkte_ist = Y1_Punkte_ist_temp.Clone
