@@ -29,7 +29,9 @@ Partial Public Class Container_dBuV
         Dim space_abstand As Integer
         ' Row height is the rounded text height of Arial 8 plus 5. A measured 13.8 gives 14 + 5 =
         ' 19.
-        space_abstand = CInt(System.Math.Round(CDbl(Graphics.FromImage(New Bitmap(width:=P_box.Width, height:=P_box.Height)).MeasureString("test", font:=font_textur).Height)) + 5)
+        Using mess_Bitmap As New Bitmap(width:=P_box.Width, height:=P_box.Height), mess_Graphics As Graphics = Graphics.FromImage(mess_Bitmap)
+            space_abstand = CInt(System.Math.Round(CDbl(mess_Graphics.MeasureString("test", font:=font_textur).Height)) + 5)
+        End Using
         Dim space_halbe = CInt((space_abstand / 2) - 2)
         Dim Stellen_y As Integer
 
@@ -161,11 +163,16 @@ Partial Public Class Container_dBuV
         oPen.Width = 1
         ' The border is inset so its right and bottom edges stay inside the bitmap.
         bild.DrawRectangle(oPen, 0, 0, P_box.Width - 3, P_box.Height - 3)
+        Dim altes_Bild As Image = P_box.BackgroundImage
         P_box.BackgroundImage = Nothing
         P_box.BackgroundImage = Picture_box_Content
+        If altes_Bild IsNot Nothing Then altes_Bild.Dispose()
         P_box.SizeMode = PictureBoxSizeMode.Zoom
         Picture_box_Content = Nothing
+        bild.Dispose()
         bild = Nothing
+        oPen.Dispose()
+        font_textur.Dispose()
     End Sub
 
 
@@ -201,7 +208,8 @@ Partial Public Class Container_dBuV
             For Each Selekt_Node In TreeView_dBuV.Nodes(0).Nodes
                 If Selekt_Node.BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then Exit For
             Next
-            ' Selekt_Node stays Nothing only when the first tree node has no children.
+            If Not Selekt_Node Is Nothing AndAlso Selekt_Node.BackColor <> Knoten_Selektiert_Back_Farbe_dBuV Then Selekt_Node = Nothing
+            ' Selekt_Node is Nothing when no child node has the selection colour.
             If Not Selekt_Node Is Nothing Then
                 ' A checked radio button recomputes the points from the frequency. Otherwise the
                 ' frequency is recomputed from the points. Both text boxes take this same path.
@@ -221,6 +229,7 @@ Partial Public Class Container_dBuV
             For Each Selekt_Node In TreeView_dBuV.Nodes(0).Nodes
                 If Selekt_Node.BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then Exit For
             Next
+            If Not Selekt_Node Is Nothing AndAlso Selekt_Node.BackColor <> Knoten_Selektiert_Back_Farbe_dBuV Then Selekt_Node = Nothing
             If Not Selekt_Node Is Nothing Then
                 If re_sample_RadioButton1.Checked Then
                     Call berechne_punkte_aus_frequenz_neu_X_Y(Selekt_Node.x_data_Node, Selekt_Node.y1_data_Node)
