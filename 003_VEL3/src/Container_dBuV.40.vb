@@ -260,6 +260,7 @@ Partial Public Class Container_dBuV
         Dim Phase_grad As Decimal
         Dim corr_dB As Decimal
         corr_dB = -6
+        Try
         For j = 0 To UBound(Set_Signal_input)
 
             ' Forward uses the library's default symmetric scaling by 1 / sqrt(N), so multiplying
@@ -287,22 +288,23 @@ Partial Public Class Container_dBuV
             Phase_grad = Set_Signal_input(j).Phase / (2 * Math.PI) * 360
             outputData_math_net_numerics.WriteLine((sampel_Zeit * j * 1000) / 1000000.0 & vbTab & Mag_lin & vbTab & Phase_grad)
         Next
+        Finally
         outputData_math_net_numerics.Close()
         outputFile_math_net_numerics.Close()
         outputData_math_net_numerics.Dispose()
         outputFile_math_net_numerics.Dispose()
+        End Try
         '*******************************************************************************************************************************************************
 
         ' für die Mag = dBuV + Phase
         Dim Frequenz() As Decimal
         Dim Mag_dbuV() As Decimal
         Dim Phase_deg() As Decimal
-        ' UBound(Set_Signal_input) / 2 is a Double that ReDim rounds to even. For 1024 points,
-        ' 1023 / 2 = 511.5 becomes 512, so the arrays get 513 entries, while the loop below stops
-        ' at kk = 511.
-        ReDim Frequenz(UBound(Set_Signal_input) / 2)
-        ReDim Mag_dbuV(UBound(Set_Signal_input) / 2)
-        ReDim Phase_deg(UBound(Set_Signal_input) / 2)
+        ' UBound(Set_Signal_input) \ 2 drops the remainder. For 1024 points, 1023 \ 2 = 511, so
+        ' the arrays get 512 entries, matching the loop below, which stops at kk = 511.
+        ReDim Frequenz(UBound(Set_Signal_input) \ 2)
+        ReDim Mag_dbuV(UBound(Set_Signal_input) \ 2)
+        ReDim Phase_deg(UBound(Set_Signal_input) \ 2)
 
         ' Only bins from 0 up to half the count go into the result. For a real input the upper
         ' half mirrors them.
@@ -358,7 +360,7 @@ Partial Public Class Container_dBuV
         MathNet.Numerics.IntegralTransforms.Fourier.Inverse(Set_Signal_input)
 
         ' zeitskala für die Zeitverlauf nach inverserFFT
-        Dim knoten_abstand_zeit As Double = Frequenz(UBound(Frequenz) - 1) * 1000000.0
+        Dim knoten_abstand_zeit As Double = Frequenz(UBound(Frequenz)) * 1000000.0
         knoten_abstand_zeit *= 2
         Dim zeit_abstand As Decimal = 1 / knoten_abstand_zeit
         Dim aaaa_c As String
@@ -369,7 +371,7 @@ Partial Public Class Container_dBuV
         outputData_math_net_numerics_itime = New IO.StreamWriter(outputFile_math_net_numerics_itime)
         outputData_math_net_numerics_itime.WriteLine("time" + vbTab + "Time_nach_iFFT")
 
-        For k = 0 To UBound(Set_Signal_input) - 1
+        For k = 0 To UBound(Set_Signal_input)
             outputData_math_net_numerics_itime.WriteLine(zeit_abstand * k & vbTab & Set_Signal_input(k).Real)
         Next
 
@@ -414,7 +416,7 @@ Partial Public Class Container_dBuV
         ' points.
         array(4) = UBound(Array_Freq_Reflev_Reflev_level) + 25
         array(5) = "vel 3.0 beta develop ///"
-        array(7) = "|||||0|0|res|res|res|"
+        array(6) = "|||||0|0|res|res|res|"
         array(7) = "|||||0|0|res|res|res|"
         array(8) = "|||||0|0|res|res|res|"
         array(9) = "|||||0|0|res|res|res|"
@@ -534,7 +536,7 @@ Partial Public Class Container_dBuV
         MathNet.Numerics.IntegralTransforms.Fourier.Inverse(Set_Signal_input)
 
         ' zeitskala für die Zeitverlauf nach inverserFFT
-        Dim knoten_abstand_zeit As Double = 1023000
+        Dim knoten_abstand_zeit As Double = 1 / FenstersamplingsFrequenz
         Dim zeit_abstand As Decimal = 1 / knoten_abstand_zeit
         Dim aaaa_c As String
         aaaa_c = "D:/IFFT_Test_Time.txt"
