@@ -262,18 +262,21 @@ Partial Public Class Container_dBuV
         Dim filename2 As String = "D:/FFT_Daten_zum_Vergleich_in_RE_IM.txt"
         file2 = New FileStream(filename2, FileMode.Create, FileAccess.ReadWrite, FileShare.Read)
         sr2 = New StreamWriter(file2)
+        Try
         sr2.WriteLine("Daten in dBu und Phase nach MathNet.Numerics.IntegralTransforms.Fourier.Forward ")
         sr2.WriteLine(("Nr.:") & ControlChars.Tab & "dBuV" & ControlChars.Tab & "Phase")
-        For i = 0 To UBound(yVals_Overload)
-            ' This loop runs to UBound(yVals_Overload) but also indexes yVals, so yVals needs at
-            ' least as many entries or this throws.
+        For i = 0 To Math.Min(UBound(yVals_Overload), UBound(yVals))
+            ' This loop indexes both yVals_Overload and yVals, so it stops at the shorter of the
+            ' two.
             sr2.WriteLine(i & ControlChars.Tab & "Orginal RE: " & yVals(i).Real & ControlChars.Tab & "Orginal Zurück RE : " & yVals_Overload(i).Real)
             sr2.WriteLine(i & ControlChars.Tab & "Orginal IM: " & yVals(i).Imaginary & ControlChars.Tab & "Orginal Zurück IM: " & yVals_Overload(i).Imaginary)
         Next
+        Finally
         sr2.Close()
         file2.Close()
         sr2.Dispose()
         file2.Dispose()
+        End Try
         'Den Zeitarray 
         Dim EE As Integer
         EE = (UBound(Single_Shot_Table.x_data_Node) / 2) + 1
@@ -292,7 +295,7 @@ Partial Public Class Container_dBuV
         MathNet.Numerics.IntegralTransforms.Fourier.Inverse(yVals_Overload_for_ifft)
         Dim ie As Integer = UBound(yVals_Overload_for_ifft)
         Dim n_x_min_default As Decimal = 1000000000000000000000D
-        Dim n_x_max_default As Decimal = 0.000000000000000000001D
+        Dim n_x_max_default As Decimal = -1000000000000000000000D
         Dim n_y_min_default As Decimal = 1000000000000000000000D
         Dim n_y_max_default As Decimal = 0.000000000000000000001D
         Dim x_Verlauf() As Decimal
@@ -345,7 +348,7 @@ Partial Public Class Container_dBuV
         'der Vollständigkeit halber die FFT Daten zurück rechnen 
         Dim FFT_Punkte_int As Integer = UBound(Mag_in_dbuV)
         FFT_Punkte_int = FFT_Punkte_int - 1
-        ReDim FFT_Data(FFT_Punkte_int)
+        ReDim FFT_Data(FFT_Punkte_int + 1)
         Dim Mag_lin_Daten As Decimal
         Dim y_re_Daten, y_imag_Daten As Decimal
         Dim y1_phi_in_grad_max_Daten_impl As Decimal
