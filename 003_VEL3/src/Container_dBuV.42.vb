@@ -85,12 +85,11 @@ Partial Public Class Container_dBuV
         ReDim Preserve Spannung_Betrag_lin_array_iFFT(UBound(Spannung_Betrag_lin_array_iFFT) + 1)
         ReDim Preserve Spannung_Phase_array_iFFT(UBound(Spannung_Phase_array_iFFT) + 1)
         ' The upper entries are overwritten with the reversed lower half, and their phase is
-        ' negated, so mirrored bins carry opposite phases. Example with 8 input points: UBound 7
-        ' halves to 4. The array grows to 9 entries, entries 6 and 7 take points 4 and 3, entry 5
-        ' keeps its own value, and entry 8 is set below.
-        For i_Label = Faktor_Ende_zu_50_prozent + 2 To UBound(Spannung_Betrag_lin_array_iFFT) - 1
-            Spannung_Betrag_lin_array_iFFT(i_Label) = Betrag_lin_array(i_Label - (Faktor_Ende_zu_50_prozent + 2))
-            Spannung_Phase_array_iFFT(i_Label) = Phase_array(i_Label - (Faktor_Ende_zu_50_prozent + 2)) * -1
+        ' negated, so mirrored bins carry opposite phases. Example with 8 input points: the array
+        ' grows to 9 entries, entries 5 to 7 take points 4 to 2, and entry 8 is set below.
+        For i_Label = (UBound(Spannung_Betrag_lin_array_iFFT) + 1) \ 2 + 1 To UBound(Spannung_Betrag_lin_array_iFFT) - 1
+            Spannung_Betrag_lin_array_iFFT(i_Label) = Spannung_Betrag_lin_array_iFFT(UBound(Spannung_Betrag_lin_array_iFFT) + 1 - i_Label)
+            Spannung_Phase_array_iFFT(i_Label) = Spannung_Phase_array_iFFT(UBound(Spannung_Phase_array_iFFT) + 1 - i_Label) * -1
         Next
         ' The last entry repeats bin 1 with negated phase, as the partner of the first non-DC bin.
         Spannung_Betrag_lin_array_iFFT(UBound(Spannung_Betrag_lin_array_iFFT)) = Spannung_Betrag_lin_array_iFFT(1)
