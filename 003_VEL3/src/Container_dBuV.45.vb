@@ -42,7 +42,7 @@ Partial Public Class Container_dBuV
                         ' SINE.
                         If SignalFrequenz_Array.x_data_Node(i) * 1000000.0 = 0 Then
 
-                            sw.WriteLine("V" & i + 1 & " 1 " & 10 + i & " " & 10 ^ (CDbl(SignalFrequenz_Array.y1_data_Node(i)) / 20))
+                            sw.WriteLine("V" & i + 1 & " 1 " & 10 + i & " " & 0.000001 * 10 ^ (CDbl(SignalFrequenz_Array.y1_data_Node(i)) / 20))
 
                         ElseIf SignalFrequenz_Array.x_data_Node(i) = 0.000000000001 Then '0.000001 ^ 2 sind f?r correkte Zweitopkopplung
 
@@ -106,7 +106,7 @@ Partial Public Class Container_dBuV
 
                     If SignalFrequenz_Array.x_data_Node(i) * 1000000.0 = 0 Then
 
-                        sw.WriteLine("V" & i + 1 & " 1 " & 10 + i & " " & 10 ^ (CDbl(SignalFrequenz_Array.y1_data_Node(i)) / 20))
+                        sw.WriteLine("V" & i + 1 & " 1 " & 10 + i & " " & 0.000001 * 10 ^ (CDbl(SignalFrequenz_Array.y1_data_Node(i)) / 20))
 
                     ElseIf SignalFrequenz_Array.x_data_Node(i) = 0.000000000001 Then '0.000001 ^ 2 sind f?r correkte Zweitopkopplung
 
@@ -166,7 +166,7 @@ Partial Public Class Container_dBuV
 
                     If SignalFrequenz_Array.x_data_Node(i) * 1000000.0 = 0 Then
 
-                        sw.WriteLine("V" & i + 1 & " 1 " & 10 + i & " " & 10 ^ (CDbl(SignalFrequenz_Array.y1_data_Node(i)) / 20))
+                        sw.WriteLine("V" & i + 1 & " 1 " & 10 + i & " " & 0.000001 * 10 ^ (CDbl(SignalFrequenz_Array.y1_data_Node(i)) / 20))
 
                     Else
 
