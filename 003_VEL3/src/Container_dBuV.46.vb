@@ -47,15 +47,15 @@ Partial Public Class Container_dBuV
                     ' Only the first point can become a DC source. A zero frequency at any later
                     ' index still gets a SINE entry.
                     If SignalFrequenz_Array.x_data_Node(i) * 1000000.0 = 0 Then
-                        ' The DC line holds the plain value 10^(dB/20) and has no SINE term.
-                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & CStr(10 + i) & " " & CStr(Pow(10, CDbl(SignalFrequenz_Array.y2_data_Node(i)) / 20)))
+                        ' The DC line holds the value 10^(dB/20) scaled from µV to V and has no SINE term.
+                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & If(i = UBound(SignalFrequenz_Array.x_data_Node), "2", CStr(10 + i)) & " " & CStr(10 ^ -6 * Pow(10, CDbl(SignalFrequenz_Array.y2_data_Node(i)) / 20)))
                     Else
                         ' The dBµV value becomes a peak amplitude in volts. 10^(dB/20) gives µV,
                         ' 10^-6 turns that into V, and Sqrt(2) turns the RMS value into a peak.
                         ' Example: 60 dBµV gives 1000 µV, which is 1 mV RMS and about 1.414 mV
                         ' peak. x_data_Node is multiplied by 10^6, so 30 is written as 30000000
                         ' Hz. The phase field is always 90.
-                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & CStr(10 + i) & " SINE(0 " & CStr(Sqrt(2) * 10 ^ -6 * Pow(10, CDbl(SignalFrequenz_Array.y2_data_Node(i)) / 20)) & " " & CStr(SignalFrequenz_Array.x_data_Node(i) * 1000000.0) & " 0 0 " & CStr(CDbl("0") + 90) & ")")
+                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & If(i = UBound(SignalFrequenz_Array.x_data_Node), "2", CStr(10 + i)) & " SINE(0 " & CStr(Sqrt(2) * 10 ^ -6 * Pow(10, CDbl(SignalFrequenz_Array.y2_data_Node(i)) / 20)) & " " & CStr(SignalFrequenz_Array.x_data_Node(i) * 1000000.0) & " 0 0 " & CStr(CDbl("0") + 90) & ")")
 
                     End If
                 ' The last source closes the chain on pin 2, starting from the node opened by the
@@ -118,7 +118,7 @@ Partial Public Class Container_dBuV
                     If SignalFrequenz_Array.x_data_Node(i) * 1000000.0 = 0 Then
                         ' As in the average export, a zero first frequency gives a plain DC value
                         ' taken from y3_data_Node.
-                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & CStr(10 + i) & " " & CStr(Pow(10, CDbl(SignalFrequenz_Array.y3_data_Node(i)) / 20)))
+                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & CStr(10 + i) & " " & CStr(10 ^ -6 * Pow(10, CDbl(SignalFrequenz_Array.y3_data_Node(i)) / 20)))
                     Else
                         ' This uses the same chain, scaling and DC rule as the average export. The
                         ' amplitude comes from y3_data_Node, the RMS values named in the header.
@@ -298,6 +298,25 @@ Partial Public Class Container_dBuV
                 'auslesen und entpacken
                 RE_load_sim_results_Neu(OpenFileDialog1.FileNames(i), Signal_name_von_Resultat, rs_x, rs_y, rs_y2, rs_y3, rs_y4, rs_label, message_error1, False)   'Resultate lesen in arrays
 
+                If message_error1 <> "" Then
+                    If InStr(message_error1, "Error") <> 0 Then
+                        Nachricht_symbol_dBuv = 5
+                    Else
+                        Nachricht_symbol_dBuv = 4
+                    End If
+
+                    Nachricht_short_text_dBuv = message_error1
+                    Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
+                    Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
+
+                    Label1_dBuV.Visible = False
+                    Label2_dBuV.Visible = False
+                    ProgressBar1_dBuV.Visible = False
+                    ProgressBar2_dBuV.Visible = False
+                    Exit Sub
+
+                End If
+
 
                 'nur Daten dazupacken wenn es sich auch um Datenfiles handelt
                 If check_Daten_für_dBuV_F_Bereich(rs_x, rs_y, rs_y2) = False Then
@@ -372,7 +391,7 @@ Partial Public Class Container_dBuV
                     If SignalFrequenz_Array.x_data_Node(i) * 1000000.0 = 0 Then
                         ' As in the average export, a zero first frequency gives a plain DC value
                         ' taken from y4_data_Node.
-                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & CStr(10 + i) & " " & CStr(Pow(10, CDbl(SignalFrequenz_Array.y4_data_Node(i)) / 20)))
+                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & CStr(10 + i) & " " & CStr(10 ^ -6 * Pow(10, CDbl(SignalFrequenz_Array.y4_data_Node(i)) / 20)))
                     Else
                         ' This uses the same chain, scaling and DC rule as the average export. The
                         ' amplitude comes from y4_data_Node, the quasi-peak values named in the
