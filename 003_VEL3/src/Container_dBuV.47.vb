@@ -274,9 +274,9 @@ Partial Public Class Container_dBuV
         Dim store_name As String = "my_max_hold"
 
         Dim my_text As String = ""
-        ' The names are taken from the second selected result onward. Each name is prefixed with "
+        ' The names are taken from every selected result. Each name is prefixed with "
         ' , ".
-        For s = 1 To UBound(selektierte_Ergebnisse_node) - 1
+        For s = 0 To UBound(selektierte_Ergebnisse_node) - 1
             my_text = my_text & " , " & selektierte_Ergebnisse_node(s).Text
         Next
 
