@@ -179,6 +179,7 @@ Partial Public Class Container_dBuV
                     Next
                 Next
             End If
+            Zeit_Signal_Zeichen_Pen_dBuV.Dispose()
 
             ProgressBar1_dBuV.Style = ProgressBarStyle.Blocks
 
@@ -256,6 +257,7 @@ Partial Public Class Container_dBuV
                 Dim position_legende_y As Integer = CInt(dBuV_Melde_Fenster.Ergebniss_clipboard_dummy_PictureBox.Top * value_clipboard_y_skaliert)
 
                 show_graph_object.DrawImage(legenden_box, position_legende_x, position_legende_y, PictureBox_dBuV_Ergebnisse_Legende.Width, PictureBox_dBuV_Ergebnisse_Legende.Height)
+                show_graph_object.Dispose()
                 ' Clearing first means only the new image is left on the clipboard.
                 Clipboard.Clear()
                 Clipboard.SetImage(show_box)
@@ -291,7 +293,8 @@ Partial Public Class Container_dBuV
                 g_Image_x_y = Graphics.FromImage(image_x)
                 myBrush = Brushes.White
                 g_Image_x_y.FillRectangle(myBrush, 0, 0, dum_pic.Width, dum_pic.Height)
-                Graphics.FromImage(image_x).DrawImage(image_x, 0, 0)
+                g_Image_x_y.DrawImage(image_x, 0, 0)
+                g_Image_x_y.Dispose()
                 dum_pic.Image = Nothing
                 dum_pic.Image = image_x
                 dum_pic.SizeMode = PictureBoxSizeMode.CenterImage
@@ -301,9 +304,13 @@ Partial Public Class Container_dBuV
                 ' The legend is drawn last and starts at the chart box's height, so it lies on top
                 ' wherever the two overlap.
                 g.DrawImage(Me.PictureBox_dBuV_Ergebnisse_Legende.Image, pos_x_legende, Me.PictureBox_dbuV_Ergebnisse_clipboard.Height)
+                g.Dispose()
 
                 Clipboard.Clear()
                 Clipboard.SetImage(b)
+                dum_pic.Image = Nothing
+                dum_pic.Dispose()
+                image_x.Dispose()
             End If
 
             Me.PictureBox_dbuV_Ergebnisse_clipboard.Visible = False
