@@ -175,7 +175,8 @@ skip_:
 
         Dim Font_Deutsch As New Font("Arial", 8)
         ' This bitmap only serves MeasureString; drawing uses a new one after the box is resized.
-        Dim Graf As Graphics = System.Drawing.Graphics.FromImage(New Bitmap(p_box.Width, p_box.Height))
+        Dim Mess_Bild As New Bitmap(p_box.Width, p_box.Height)
+        Dim Graf As Graphics = System.Drawing.Graphics.FromImage(Mess_Bild)
         Dim Texthöhe As Integer
         Texthöhe = (Math.Round(Graf.MeasureString("test", Font_Deutsch).Height) + 5)
         Dim Texthoch2 As Integer = Texthöhe / 2 - 2
@@ -271,7 +272,7 @@ skip_:
 
 
         'Nun die Breite der Panelbox festlegen........
-        p_box.Width = 30 + 330 * (selektierte_Grafen + 1)
+        p_box.Width = 30 + 350 * (selektierte_Grafen + 1)
         'Denn zu den Werten (Zeilen: Markername, x-, y-Werte), kommen noch die Spalten hinzu
 
         'aufgrund neugröße muss Graf weider hergestellt werden......
@@ -430,13 +431,20 @@ skip_:
         Grafik.DrawRectangle(Stift_für_Mark_Schwarz, 0, 0, _
         p_box.Width - 3, p_box.Height - 3)
 
+        Dim altes_Bild As Image = p_box.BackgroundImage
         p_box.BackgroundImage = Nothing
+        If altes_Bild IsNot Nothing Then altes_Bild.Dispose()
 
         p_box.BackgroundImage = Bild
         ' Zoom keeps the table's aspect ratio when the box size differs from the image.
         p_box.SizeMode = PictureBoxSizeMode.Zoom
         Bild = Nothing
+        Grafik.Dispose()
         Grafik = Nothing
+        Graf.Dispose()
+        Mess_Bild.Dispose()
+        Font_Deutsch.Dispose()
+        Stift_für_Mark_Schwarz.Dispose()
 
     End Sub
 
@@ -492,6 +500,9 @@ skip_:
             data_x = 10 ^ (x / (Bild.Width / (Math.Log10(x_Ende_Value) - Math.Log10(x_Start_Value))) + Math.Log10(x_Start_Value))
             data_y = 10 ^ ((Bild.Height - (y) - 1) / (Bild.Height / (Math.Log10(y_Ende_Value) - Math.Log10(y_Start_Value))) + Math.Log10(y_Start_Value))
         End If
+
+        Grafik.Dispose()
+        Bild.Dispose()
 
     End Sub
 
