@@ -18,6 +18,13 @@ Partial Public Class Container_dBuV
                     ' In the descriptor, item 3 names the data file in the same folder and item 1
                     ' the node name.
                     set_data = oeffne_zeit_signal(spath & "\" & CStr(i) & ".tin")
+                    If IsNothing(set_data) Then
+                        Nachricht_short_text_dBuv = "can't open file : " & spath & "\" & CStr(i) & ".tin"
+                        Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
+                        Nachricht_symbol_dBuv = 5
+                        Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
+                        Exit Sub
+                    End If
                     dA_RE_Tabelle = oeffne_zeit_signal(spath & "\" & set_data(3))
                     If IsNothing(dA_RE_Tabelle) Then
                         Nachricht_short_text_dBuv = "can't open file : " & spath & "\" & set_data(3)
@@ -126,6 +133,13 @@ Partial Public Class Container_dBuV
                     dA_RE_Tabelle = oeffne_zeit_signal(spath & "\" & set_data(3))
                     Label1_dBuV.Visible = False
                     ProgressBar1_dBuV.Visible = False
+                    If IsNothing(dA_RE_Tabelle) Then
+                        Nachricht_short_text_dBuv = "can't open file : " & spath & "\" & set_data(3)
+                        Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
+                        Nachricht_symbol_dBuv = 5
+                        Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
+                        Exit Sub
+                    End If
 
                     Dim n_knoten_choose_limit As New My_dBuV_Node
                     n_knoten_choose_limit.Datei_roh_Daten = dA_RE_Tabelle
@@ -178,9 +192,8 @@ Partial Public Class Container_dBuV
                 Anzahl_Dateien = Haupt_Knoten_Nummer - 1
                 For i = 0 To Anzahl_Dateien
                     set_data = oeffne_zeit_signal(spath & "\" & CStr(i) & ".ein")
-                    ' If a result descriptor is missing, End stops the whole application at once,
-                    ' not just this method. No later result files are read and no cleanup of this
-                    ' window runs.
+                    ' If a result descriptor is missing, loading stops here and this method returns.
+                    ' No later result files are read.
                     If IsNothing(set_data) Then
                         ' The message shows only the last folder name of the project path, not the
                         ' missing file's name.
@@ -188,7 +201,7 @@ Partial Public Class Container_dBuV
                         Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
                         Nachricht_symbol_dBuv = 5
                         Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
-                        End
+                        Exit Sub
                     Else
                         Nachricht_short_text_dBuv = "open file : " & spath & "\" & set_data(3)
                         Nachricht_full_text_dBuv = "open file : " & spath & "\" & set_data(3)
