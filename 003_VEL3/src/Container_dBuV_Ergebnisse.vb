@@ -36,9 +36,9 @@ Partial Public Class Container_dBuV
         ' non-empty tree needs at least four roots.
         If TreeView_dBuV.Nodes.Count <> 0 Then
 
-            ' The test here is on root 3, not root 2. When root 3 has the chosen colour, every
+            ' The test here is on root 2. When root 2 has the chosen colour, every
             ' child of root 2 is taken whatever its own colour.
-            If TreeView_dBuV.Nodes.Item(3).BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then
+            If TreeView_dBuV.Nodes.Item(2).BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then
                 For Each Container_TreeNode In TreeView_dBuV.Nodes.Item(2).Nodes
                     limit_obere_TreeNode(UBound(limit_obere_TreeNode)) = Container_TreeNode
                     ReDim Preserve limit_obere_TreeNode(UBound(limit_obere_TreeNode) + 1)
@@ -185,7 +185,7 @@ Partial Public Class Container_dBuV
                                     Legende_farbe(UBound(Legende_farbe)) = ColorTranslator.FromWin32(Quellen_TreeNode(j).Farbe_data_Node_y1)
                                     ReDim Preserve Legende_farbe(UBound(Legende_farbe) + 1)
 
-                                    zeichne_Chart_mit_Daten_X_Y(p_box, Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, log_x_Achse, log_y_Achse, x_Achse_Start_Wert_dBuV_Ergebnisse, x_Achse_Ende_Wert_dBuV_Ergebnisse, y_Achse_Start_Wert_Mag_dBuV_Ergebnisse, y_Achse_Ende_Wert_Mag_dBuV_Ergebnisse, 1, Quellen_TreeNode(j).x_data_Node, Quellen_TreeNode(j).y1_data_Node, Stift, ShowDataPoints_Boolean, Punkte_Komprimieren_boolean, Punkte_Komprimieren_Zahl, False, False)
+
                                     zeichne_Chart_mit_Daten_X_Y_SVG(p_box, Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, log_x_Achse, log_y_Achse, x_Achse_Start_Wert_dBuV_Ergebnisse, x_Achse_Ende_Wert_dBuV_Ergebnisse, y_Achse_Start_Wert_Mag_dBuV_Ergebnisse, y_Achse_Ende_Wert_Mag_dBuV_Ergebnisse, 1, Quellen_TreeNode(j).x_data_Node, Quellen_TreeNode(j).y1_data_Node, Stift, ShowDataPoints_Boolean, Punkte_Komprimieren_boolean, Punkte_Komprimieren_Zahl, False, svgsheet, False)
                                 End If
                             End If
@@ -290,6 +290,7 @@ Partial Public Class Container_dBuV
                 ' An existing file at this path is overwritten. If the write throws, the lines
                 ' after it do not run, and the label and bar stay visible.
                 System.IO.File.WriteAllBytes(DateiName_mit_Pfad, svgsheet.SVGDocument.ToArray())
+                Stift.Dispose()
 
                 Me.Label1_dBuV.Text = "save data, please wait......."
                 Me.Label1_dBuV.Visible = False
