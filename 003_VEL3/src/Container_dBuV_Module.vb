@@ -99,7 +99,7 @@ Module Container_dBuV_Module
                 My.Application.DoEvents()
                 If SignalTimeArray_x(x_interval_start) >= CDec(CStr(startZeit)) Then
                     ' gehe um einen Punkt zurück
-                    x_interval_start = x_interval_start - 1
+                    If x_interval_start > 0 Then x_interval_start = x_interval_start - 1
                     Exit For
                 End If
             Next
@@ -155,8 +155,8 @@ Module Container_dBuV_Module
         dy1_Dec = SignalTimeArray_y_data(1)
 
         ' The first window point is moved to startZeit.
-        SignalTimeArray_x_data(0) = startZeit
         SignalTimeArray_y_data(0) = ((dy1_Dec - dy0_Dec) / (dx1_Dec - dx0_Dec)) * (startZeit - SignalTimeArray_x_data(0)) + dy0_Dec
+        SignalTimeArray_x_data(0) = startZeit
         ' neue letzte X-Werte
         dx0_Dec = CDec(SignalTimeArray_x_data(UBound(SignalTimeArray_x_data) - 1) - SignalTimeArray_x_data(UBound(SignalTimeArray_x_data) - 1))
         ' dx0 is always 0 here, so the slope below divides by the spacing of the last two original
