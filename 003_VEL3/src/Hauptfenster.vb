@@ -57,7 +57,7 @@ Public Class Hauptfenster
         Hauptfenster_Unten_Panel.Left = Panel1.Left
         Hauptfenster_Unten_Panel.Top = Panel1.Top + Panel1.Height
         Hauptfenster_Unten_Panel.Width = Panel1.Width
-        Hauptfenster_Unten_Panel.Height = Me.ClientSize.Height + Panel1.Height
+        Hauptfenster_Unten_Panel.Height = Me.ClientSize.Height - Hauptfenster_Unten_Panel.Top
     End Sub
 
     Private Sub Hauptfenster_Load(sender As Object, e As EventArgs) Handles MyBase.Load
