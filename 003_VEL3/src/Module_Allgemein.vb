@@ -51,7 +51,7 @@ Module Module_Allgemein
             FindePräfix = "unendl."
             Exit Function
         End If
-        If CStr(Wert) = "n. def." Then
+        If CStr(Wert) = "n. def." Or Double.IsNaN(Wert) Or Double.IsInfinity(Wert) Then
             FindePräfix = "unendl."
             Exit Function
         End If
@@ -230,11 +230,11 @@ b:
             Return wieder_zahl
         End If
         If InStr(zahl, "a") <> 0 Then
-            wieder_zahl = Replace(zahl, "1e-18", "e-18")
+            wieder_zahl = Replace(zahl, "a", "e-18")
             Return wieder_zahl
         End If
-        If InStr(zahl, "1e-21") <> 0 Then
-            wieder_zahl = Replace(zahl, "1e-21", "e-21")
+        If InStr(zahl, "z") <> 0 Then
+            wieder_zahl = Replace(zahl, "z", "e-21")
             Return wieder_zahl
         End If
         wieder_zahl = zahl
