@@ -72,7 +72,7 @@ Module Module_Berechne_FFT
 
                 For k As Double = Array_Start To Array_Ende
                     c = ((2 * Math.PI) * (k - Array_Start)) / Array_Size
-                    c = 0.42 + 0.5 * Math.Cos((2 * Math.PI) * (k - Array_Start) / Array_Size) + 0.08 * Math.Cos((4 * Math.PI) * (k - Array_Start) / Array_Size)
+                    c = 1 - (0.42 - 0.5 * Math.Cos((2 * Math.PI) * (k - Array_Start) / Array_Size) + 0.08 * Math.Cos((4 * Math.PI) * (k - Array_Start) / Array_Size))
                     c = 1 - c
                     Fenster_Real_in((k - Array_Start)) = c * SignalTimeNewSample_Array(k, 1)
                     Fenster_Imag_in((k - Array_Start)) = 0
@@ -139,7 +139,7 @@ Module Module_Berechne_FFT
         Dim sum As Double = 1
         Dim term As Double = 1
         Dim i As Integer = 1
-        For i = 1 To 25
+        For i = 1 To 100
             term = term * (y / i)
             Dim summand As Double = term * term
             sum = sum + summand
@@ -306,8 +306,8 @@ Module Module_Berechne_FFT
 
         ' The first and last copied rows are pinned to startZeit and endZeit, so the window spans
         ' exactly the requested interval.
-        SignalTime_Array_Original_umgebung(0, 0) = startZeit
         SignalTime_Array_Original_umgebung(0, 1) = (((d2 - d1) / (t2 - t1)) * (startZeit - SignalTime_Array_Original_umgebung(0, 0))) + d1
+        SignalTime_Array_Original_umgebung(0, 0) = startZeit
 
         '================================================
 
@@ -656,7 +656,7 @@ Module Module_Berechne_FFT
                 For k As Double = Array_Start To Array_Ende
                     Container_dBuV.ProgressBar1_dBuV.Value = k
                     c = ((2 * Math.PI) * (k - Array_Start)) / Array_Size
-                    c = 0.42 + 0.5 * Math.Cos((2 * Math.PI) * (k - Array_Start) / Array_Size) + 0.08 * Math.Cos((4 * Math.PI) * (k - Array_Start) / Array_Size)
+                    c = 1 - (0.42 - 0.5 * Math.Cos((2 * Math.PI) * (k - Array_Start) / Array_Size) + 0.08 * Math.Cos((4 * Math.PI) * (k - Array_Start) / Array_Size))
                     c = 1 - c
                     Fenster_Real_in((k - Array_Start)) = c * y_SignalTimeNewSample_Array(k)
                     Fenster_Imag_in((k - Array_Start)) = 0
@@ -907,7 +907,7 @@ Module Module_Berechne_FFT
             Signal_Daten_Fenster_sampeln_neu(aktueller_Knoten.x_data_Node, aktueller_Knoten.y1_data_Node, CType(d1, Decimal), CType(d2, Decimal), CType(anz, Decimal), True, -1, SignalTimeNewSample_Array_Sampling, SignalAmplitudeNewSample_Array_Sampling, fehler_ausgabe)
             ' "data array correction.." is accepted as a non-fatal note from the resampler; any
             ' other text aborts this call.
-            If fehler_ausgabe <> "" AndAlso fehler_ausgabe <> "data array correction.." Then MessageBox.Show("Error in re sampling", "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop) : Exit Sub
+            If fehler_ausgabe <> "" AndAlso fehler_ausgabe <> "data array correction.." Then MessageBox.Show("Error in re sampling", "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop) : Error_in_FFT = True : Exit Sub
             Dim SizeOld As Double
             ' A zero time after index 2 is taken as an unfilled sample: it is extrapolated by the
             ' previous step, and its amplitude is held from the previous sample.
@@ -1226,6 +1226,7 @@ Module Module_Berechne_FFT
         Exit Sub
 30000:
         MessageBox.Show(ErrorToString(), "error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+        Error_in_FFT = True
         Container_dBuV.Label2_dBuV.Visible = False
         Container_dBuV.ProgressBar2_dBuV.Visible = False
         Exit Sub
@@ -1424,7 +1425,7 @@ Module Module_Berechne_FFT
                 Dim fehler_ausgabe As String = ""
                 If FFT_läuft = False Then Error_in_FFT = True : simulation_exit = True : Exit Sub
                 Signal_Daten_Fenster_sampeln_neu(aktueller_Knoten.x_data_Node, aktueller_Knoten.y1_data_Node, t_F_s, t_F_e, NNFFT, True, -1, SignalTimeNewSample_Array_Sampling, SignalAmplitudeNewSample_Array_Sampling, fehler_ausgabe)
-                If fehler_ausgabe <> "" AndAlso fehler_ausgabe <> "data array correction.." Then MessageBox.Show("Error in re sampling", "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+                If fehler_ausgabe <> "" AndAlso fehler_ausgabe <> "data array correction.." Then MessageBox.Show("Error in re sampling", "Error", MessageBoxButtons.OK, MessageBoxIcon.Stop) : Error_in_FFT = True : Exit Sub
                 If simulation_exit = True Then GoTo 20000
                 'Fenster mit Korrekturfaktor multiplizieren
 
