@@ -38,9 +38,9 @@ Module Module_Grafik_erzeugen
 
         Cursor.Current = Cursors.WaitCursor       'Cursor ändern
 
-        ' Log scaling takes Log10 of the start value, so a start at or below 0 is raised to 0.1.
-        If xLog And x_Start_Value <= 0 Then x_Start_Value = 0.1
-        If yLog And y_Start_Value <= 0 Then y_Start_Value = 0.1
+        ' Log scaling takes Log10 of the start value, so a start at or below 0 is raised to 0.000001, as in the frame.
+        If xLog And x_Start_Value <= 0 Then x_Start_Value = 0.000001
+        If yLog And y_Start_Value <= 0 Then y_Start_Value = 0.000001
 
         'Zeichenbereich GRoesse 
         Dim Height_Zeichenbereich As Integer = p_box.Height - Pixel_offset_zeichenbereich_oben - Pixel_offset_zeichenbereich_unten
@@ -160,11 +160,13 @@ Module Module_Grafik_erzeugen
                         'Wenn nur ein Punkt existiert denzeichne einen Punkt
                         If UBound(X_DatenArray) = 0 Then
                             zaeler_schleife = 0
-                            ' This changes the caller's pen, which keeps width 5 after the call.
+                            ' The caller's pen is widened to 5 for this marker and then set back.
+                            Dim Breite_alt As Single = Graph_Eigenschaften.Width
                             Graph_Eigenschaften.Width = 5
                             x1 = myBitmap.Width / (x_Ende_Value - x_Start_Value) * (X_DatenArray(zaeler_schleife) - x_Start_Value)
                             y1 = myBitmap.Height / (y_Ende_Value - y_Start_Value) * (Y_DatenArray(zaeler_schleife) - y_Start_Value)
                             g.DrawArc(Graph_Eigenschaften, x1 - 4, myBitmap.Height - y1 - 4, 8, 8, 0, 360)
+                            Graph_Eigenschaften.Width = Breite_alt
                         ElseIf Daten_Punkte_Darstellen = True Then
                             ' The loop marks only the start point of each segment, so the last
                             ' point gets its own 8 px marker here.
@@ -206,10 +208,12 @@ Module Module_Grafik_erzeugen
                         'Wenn nur ein Punkt existiert denzeichne einen Punkt
                         If UBound(X_DatenArray) = 0 Then
                             zaeler_schleife = 0
+                            Dim Breite_alt As Single = Graph_Eigenschaften.Width
                             Graph_Eigenschaften.Width = 5
                             x1 = Math.Round((myBitmap.Width / (Math.Log10(x_Ende_Value) - Math.Log10(x_Start_Value))) * (Math.Log10(CDbl(X_DatenArray(zaeler_schleife))) - Math.Log10(x_Start_Value)))
                             y1 = myBitmap.Height / (y_Ende_Value - y_Start_Value) * (Y_DatenArray(zaeler_schleife) - y_Start_Value)
                             g.DrawArc(Graph_Eigenschaften, x1 - 4, myBitmap.Height - y1 - 4, 8, 8, 0, 360)
+                            Graph_Eigenschaften.Width = Breite_alt
                         ElseIf Daten_Punkte_Darstellen = True Then
                             zaeler_schleife = UBound(X_DatenArray)
                             If IsNumeric(X_DatenArray(zaeler_schleife)) Then
@@ -228,6 +232,7 @@ Module Module_Grafik_erzeugen
                         Schleifen_Counter_Increment1 = 0
                     End If
                     For zaeler_schleife = 0 To UBound(X_DatenArray) - Schleifen_Counter_Increment1 Step Schleifen_Counter_Increment
+                        If zaeler_schleife + Start_Zaehler_Array > UBound(X_DatenArray) Then Exit For
                         ' This stops at the first following y value at or below zero. Log10 would
                         ' give -Infinity or NaN there, and converting that to Integer throws.
                         If Y_DatenArray(zaeler_schleife + 1) <= 0 Then Exit For   'Wenn ein Y Wert was gefunden wird, der<=0 ist, dann exit for, weil bei log(negativ) error   ADD V2093
@@ -248,10 +253,12 @@ Module Module_Grafik_erzeugen
                     'Wenn nur ein Punkt existiert denzeichne einen Punkt
                     If UBound(X_DatenArray) = 0 Then
                         zaeler_schleife = 0
+                        Dim Breite_alt As Single = Graph_Eigenschaften.Width
                         Graph_Eigenschaften.Width = 5
                         x1 = myBitmap.Width / (x_Ende_Value - x_Start_Value) * (X_DatenArray(zaeler_schleife) - x_Start_Value)
                         y1 = Math.Round((myBitmap.Height / (Math.Log10(y_Ende_Value) - Math.Log10(y_Start_Value))) * (Math.Log10(CDbl(Y_DatenArray(zaeler_schleife))) - Math.Log10(y_Start_Value)))
                         g.DrawArc(Graph_Eigenschaften, x1 - 4, myBitmap.Height - y1 - 4, 8, 8, 0, 360)
+                        Graph_Eigenschaften.Width = Breite_alt
                     ElseIf Daten_Punkte_Darstellen = True Then
                         zaeler_schleife = UBound(X_DatenArray)
                         If IsNumeric(X_DatenArray(zaeler_schleife)) Then
@@ -281,10 +288,12 @@ Module Module_Grafik_erzeugen
                         'Wenn nur ein Punkt existiert denzeichne einen Punkt
                         If UBound(X_DatenArray) = 0 Then
                             zaeler_schleife = 0
+                            Dim Breite_alt As Single = Graph_Eigenschaften.Width
                             Graph_Eigenschaften.Width = 5
                             x1 = Math.Round((myBitmap.Width / (Math.Log10(x_Ende_Value) - Math.Log10(x_Start_Value))) * (Math.Log10(CDbl(X_DatenArray(zaeler_schleife))) - Math.Log10(x_Start_Value)))
                             y1 = Math.Round((myBitmap.Height / (Math.Log10(y_Ende_Value) - Math.Log10(y_Start_Value))) * (Math.Log10(CDbl(Y_DatenArray(zaeler_schleife))) - Math.Log10(y_Start_Value)))
                             g.DrawArc(Graph_Eigenschaften, x1 - 4, myBitmap.Height - y1 - 4, 8, 8, 0, 360)
+                            Graph_Eigenschaften.Width = Breite_alt
                         ElseIf Daten_Punkte_Darstellen = True Then
                             zaeler_schleife = UBound(X_DatenArray)
                             If IsNumeric(X_DatenArray(zaeler_schleife)) Then
@@ -318,8 +327,10 @@ Module Module_Grafik_erzeugen
 
             tempbmp12 = Nothing
             Cursor.Current = Cursors.Default     'Cursor ändern
+            g1.Dispose()
             myBitmap.Dispose()
             g.Dispose()
+            Pen1.Dispose()
 
         End If
     End Sub
@@ -390,6 +401,10 @@ Module Module_Grafik_erzeugen
         p_box.SizeMode = PictureBoxSizeMode.CenterImage
 
         tempbmp12 = Nothing
+        g1.Dispose()
+        g.Dispose()
+        myBitmap.Dispose()
+        Pen1.Dispose()
         myBitmap = Nothing
         g = Nothing
     End Sub
@@ -716,7 +731,7 @@ Module Module_Grafik_erzeugen
 
                 Dim string_1 = counter.ToString("E")
                 Dim x_achsen_schrift_groesse_width As Integer = g.MeasureString(string_1, Schrift).Width      'Ermitteln der Buchstabenbreite in Pixeln
-                y1 = Pixel_offset_zeichenbereich_oben + (max_y_Pixel / (Math.Log10(y_Ende_Value) - Math.Log10(y_Start_Value))) * (Math.Log10(counter) - Math.Log10(base))
+                y1 = Pixel_offset_zeichenbereich_unten + (max_y_Pixel / (Math.Log10(y_Ende_Value) - Math.Log10(y_Start_Value))) * (Math.Log10(counter) - Math.Log10(base))
                 x1 = Pixel_offset_zeichenbereich_links
                 x2 = p_box.Width - Pixel_offset_zeichenbereich_rechts
 
@@ -1083,6 +1098,10 @@ Module Module_Grafik_erzeugen
         p_box.SizeMode = PictureBoxSizeMode.CenterImage
 
         tempbmp12 = Nothing
+        g1.Dispose()
+        g.Dispose()
+        myBitmap.Dispose()
+        Pen1.Dispose()
         myBitmap = Nothing
         g = Nothing
 
@@ -1178,7 +1197,12 @@ Module Module_Grafik_erzeugen
         p_box.Image = Nothing
         p_box.Image = myBitmap2
         myBitmap2 = Nothing
+        g2.Dispose()
         g2 = Nothing
+        g.Dispose()
+        myBitmap.Dispose()
+        Pen_for_color_Line.Dispose()
+        meine_Schrift.Dispose()
 
     End Sub
 
