@@ -10,6 +10,9 @@ Module Module_S_Parameter_RLC_Modell
 
         Dim node_th(0) As TreeNode
         For Each node_tmp As TreeNode In Container_S_Parameter.TreeView_S_parameter.Nodes
+            If node_tmp.IsSelected = True Then
+                node_th(0) = node_tmp
+            End If
 
         Next
         Container_S_Parameter.TreeView_S_parameter.Focus()
@@ -404,12 +407,12 @@ Module Module_S_Parameter_RLC_Modell
                 anzahl_der_notwendigen_spulen_reaktanzen = 5
                 For i = 0 To UBound(Daten_Satz_Z_Parameter, 2) - anzahl_der_notwendigen_spulen_reaktanzen Step 1
                     My.Application.DoEvents()
-                    Dim Realteil_gemittelt As Double = 0
-                    Dim Imaginaerteil_gemittelt As Double = 0
+                    Dim Realteil_gemittelt As Double = 1
+                    Dim Imaginaerteil_gemittelt As Double = 1
                     For j = 0 To anzahl_der_notwendigen_spulen_reaktanzen - 1 Step 1
                         Substrings_tmp_komplex_evaluating = Split(Daten_Satz_Z_Parameter(1, i + j), "i")
-                        Realteil_gemittelt += Substrings_tmp_komplex_evaluating(0)
-                        Imaginaerteil_gemittelt += Substrings_tmp_komplex_evaluating(1)
+                        Realteil_gemittelt *= Substrings_tmp_komplex_evaluating(0)
+                        Imaginaerteil_gemittelt *= Substrings_tmp_komplex_evaluating(1)
                     Next
                     Realteil_gemittelt = Realteil_gemittelt ^ (1 / anzahl_der_notwendigen_spulen_reaktanzen)
                     If Imaginaerteil_gemittelt >= 0 Then
@@ -985,7 +988,7 @@ Module Module_S_Parameter_RLC_Modell
             End If
         Next
         ' After an early exit, i − 1 is the last row drawn, and the rails run down to it.
-        i = i + 1
+        If i <= anzahl_der_phasenspruenge Then i = i + 1
         ' With a single row no rails are drawn, because row 0 lies on the input line itself.
         If anzahl_der_phasenspruenge > 0 Then
             Txt_tmp.AppendText("WIRE " & 0 & " " & 16 + Offset_y & " " & 0 & " " & 288 * (i - 1) + 16 + Offset_y & vbNewLine)
