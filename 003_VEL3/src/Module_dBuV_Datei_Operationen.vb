@@ -86,11 +86,10 @@ Module Module_dBuV_Datei_Operationen
 
         Container_dBuV.ProgressBar1_dBuV.Visible = True
 
-        ' The start values are 1e21 for the minimum and 1e-21 for the maximum. ymax therefore
-        ' never reports anything below 1e-21, even when every sample is negative. The same holds
-        ' for xmax.
+        ' The start values are 1e21 for the minimum and -1e21 for ymax. xmax starts at 1e-21 and
+        ' therefore never reports anything below 1e-21.
         ymin = 10 ^ 21
-        ymax = 10 ^ -21
+        ymax = -(10 ^ 21)
 
         xmin = 10 ^ 21
         xmax = 10 ^ -21
@@ -316,10 +315,9 @@ Module Module_dBuV_Datei_Operationen
 
                     If (InStr(test_string, "Record Length") <> 0) Then
                         tmp_splited = Split(test_string, ",")
-                        ' The record length is divided by ten and then turned into a last index. A
-                        ' "Record Length,10000" line gives 999. The later "Record Length" check
-                        ' uses the undivided value.
-                        lese_bis_index = CInt(tmp_splited(1) / 10)
+                        ' The record length is turned into a last index. A "Record Length,10000"
+                        ' line gives 9999. The later "Record Length" check does not subtract one.
+                        lese_bis_index = CInt(tmp_splited(1))
                         lese_bis_index = lese_bis_index - 1
                     End If
 
@@ -502,9 +500,9 @@ Module Module_dBuV_Datei_Operationen
                 End If
             Next
 
-            ' The search loop above must find a line with two numeric fields. Otherwise i is one
-            ' past the last index here, and this read throws.
-            test_string = myArray(i)
+            ' This reads the first data line found above. When none was found, test_zahl1 is
+            ' still 0 and line 0 is read.
+            test_string = myArray(test_zahl1)
             tmp_splited = test_string.Split(seperators, StringSplitOptions.RemoveEmptyEntries)
 
             ' This is the field count of the first data line minus two. "0;1.2;3.4" gives 1 here
@@ -629,7 +627,7 @@ Module Module_dBuV_Datei_Operationen
             ' Times are built by repeated addition, so rounding error grows with the sample index,
             ' compared with i * delta_x.
             AudioArray(i, 0) = AudioArray(i - 1, 0) + delta_x
-            AudioArray(i, 1) = myArray(i)
+            AudioArray(i, 1) = myArray(i + 1)
 
         Next
 
@@ -661,6 +659,7 @@ Module Module_dBuV_Datei_Operationen
             fs = New FileStream(ini_path, FileMode.Open, FileAccess.Read)
 
             Dim sr_dBuV_settings As New StreamReader(fs)
+            Try
 
             Dim settings_string As String
 
@@ -782,6 +781,7 @@ Module Module_dBuV_Datei_Operationen
 
             Loop
 
+            Finally
             ' Stop source from locking
             sr_dBuV_settings.Close()
             ' Stop memory leaks
@@ -790,6 +790,7 @@ Module Module_dBuV_Datei_Operationen
             fs.Close()
             ' Stop memory leaks
             fs.Dispose()
+            End Try
 
         End If
 
@@ -1119,8 +1120,12 @@ Module Module_dBuV_Datei_Operationen
             ' Stop memory leaks
             fs.Dispose()
 
-            ' Here the count still includes the spare slot. With a one-element array on entry,
-            ' files of up to ten lines are replaced by the defaults.
+            ReDim Preserve Linien_Farben_dBuV_Limit_Parameter_Color(UBound(Linien_Farben_dBuV_Limit_Parameter_Color) - 1)
+            ReDim Preserve Linien_Farben_dBuV_Limit_Parameter_StrichDicke(UBound(Linien_Farben_dBuV_Limit_Parameter_StrichDicke) - 1)
+            ReDim Preserve Linien_Farben_dBuV_Limit_Parameter_StrichArt(UBound(Linien_Farben_dBuV_Limit_Parameter_StrichArt) - 1)
+
+            ' With a one-element array on entry, files of up to eleven lines are replaced by the
+            ' defaults.
             If (UBound(Linien_Farben_dBuV_Limit_Parameter_Color) <= 10) Then
 
                 ReDim Linien_Farben_dBuV_Limit_Parameter_Color(0)
