@@ -112,6 +112,8 @@ Module Resample_Frequenzverteilung
 
                     lin_rec_out_array_max(k2) = xx_max
 
+                    frequenzbereich_max = -10 ^ 7
+
                     punkte_multi_array_double = 2
 
                 End If
@@ -220,6 +222,8 @@ Module Resample_Frequenzverteilung
                     xx_min = Convert.ToDouble(x_SignalFrequenz_Out_Array(punkte_multi_array_double))
 
                     lin_rec_out_array_max(k2) = xx_min
+
+                    frequenzbereich_min = 10 ^ 7
 
                     punkte_multi_array_double = 2
 
