@@ -61,7 +61,7 @@ Public Class SVGRenderer
     ''' Every DashStyle a Pen can carry must be a key here. Any other style, such as
     ''' DashStyle.Custom, makes the lookup in DrawLine throw KeyNotFoundException.
     ''' </summary>
-    Private dashStyles As New Dictionary(Of DashStyle, String) From {{DashStyle.Solid, "0"}, {DashStyle.Dash, "5 5"}, {DashStyle.Dot, "1 1"}, {DashStyle.DashDot, "5 2 1"}, {DashStyle.DashDotDot, "5 2 1"}}
+    Private dashStyles As New Dictionary(Of DashStyle, String) From {{DashStyle.Solid, "0"}, {DashStyle.Dash, "5 5"}, {DashStyle.Dot, "1 1"}, {DashStyle.DashDot, "5 2 1"}, {DashStyle.DashDotDot, "5 2 1 2 1 2"}}
 
     Public Sub New(ByVal width As Double, ByVal height As Double)
         SVGDocument = New MemoryStream()
@@ -164,7 +164,11 @@ Public Class SVGRenderer
         m_writer.WriteAttributeString("x", X_Start.ToString)
         m_writer.WriteAttributeString("y", Y_Start.ToString)
         m_writer.WriteAttributeString("font-size", drawFont.Size & "px")
-        m_writer.WriteAttributeString("font-style", drawFont.Name)
+        m_writer.WriteAttributeString("font-family", drawFont.Name)
+        Dim solidBrush As SolidBrush = TryCast(drawBrush, SolidBrush)
+        If solidBrush IsNot Nothing Then
+            m_writer.WriteAttributeString("fill", "rgb(" & solidBrush.Color.R & "," & solidBrush.Color.G & "," & solidBrush.Color.B & ")")
+        End If
         ' WriteString escapes characters such as & and <, so any text can be passed.
         m_writer.WriteString(drawString)
         m_writer.WriteEndElement()
