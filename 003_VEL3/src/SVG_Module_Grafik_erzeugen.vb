@@ -199,11 +199,10 @@ Module SVG_Module_Grafik_erzeugen
                     Text_Groeße = Grafik_fuer_Chart.MeasureString(x, Schrift)
                     Text_Pixel_Hoehe = Text_Groeße.Height + 1
 
-                    ' The next tick lies above this one, at a smaller pixel y, so with a positive
-                    ' plot height this test holds whenever the flag is set. Labels in this loop
-                    ' therefore alternate: the first tick stays unlabelled, the next is labelled,
-                    ' and so on. Every tick still gets its grid line.
-                    If y_Pixel_Start + Text_Pixel_breite >= y_Pixel_ende And zeichnen_y_zahl = True Then
+                    ' The next tick lies above this one, at a smaller pixel y. If it is closer
+                    ' than one text height, this label is left out, but never two in a row.
+                    ' Every tick still gets its grid line.
+                    If y_Pixel_Start - Text_Pixel_breite < y_Pixel_ende And zeichnen_y_zahl = True Then
 
                         zeichnen_y_zahl = False
 
@@ -328,7 +327,7 @@ Module SVG_Module_Grafik_erzeugen
 
                 ' This is the distance upward from the bottom on the log scale. The draw calls
                 ' below use p_box.Height minus this value.
-                y_Pixel_Start = Pixel_offset_zeichenbereich_oben + auflösung / (Math.Log10(y_Ende_Value) - Math.Log10(y_Start_Value)) * (Math.Log10(y_Wert) - Math.Log10(y_alt))
+                y_Pixel_Start = Pixel_offset_zeichenbereich_unten + auflösung / (Math.Log10(y_Ende_Value) - Math.Log10(y_Start_Value)) * (Math.Log10(y_Wert) - Math.Log10(y_alt))
 
                 ' zeichne die Beschriftung
                 x_Pixel_ende = Pixel_offset_zeichenbereich_links
@@ -596,6 +595,7 @@ Module SVG_Module_Grafik_erzeugen
 
         Hilfsbitmap = Nothing
 
+        Grafik_fuer_Chart.Dispose()
         Grafik_fuer_Chart = Nothing
     End Sub
 
@@ -709,6 +709,9 @@ Module SVG_Module_Grafik_erzeugen
 
                         Try
                             For i = 0 To UBound(X_DatenArray, 1) - x Step Schrittweite
+                                If i + Punkte > UBound(X_DatenArray, 1) Then
+                                    Exit For
+                                End If
                                 ' Ends at the first X at or beyond x_Ende_Value, which relies on X
                                 ' being ascending.
                                 If X_DatenArray(i) >= x_Ende_Value Then
@@ -777,7 +780,7 @@ Module SVG_Module_Grafik_erzeugen
                             For i = 0 To UBound(X_DatenArray, 1) - x Step Schrittweite
                                 ' Pairs where this or the next X is zero are skipped, since
                                 ' Log10(0) is negative infinity.
-                                If X_DatenArray(i) <> 0 And X_DatenArray(i + 1) <> 0 Then
+                                If X_DatenArray(i) <> 0 And X_DatenArray(i + Punkte) <> 0 Then
                                     name = xo_pos / (Math.Log10(x_Ende_Value) - Math.Log10(x_Start_Value)) * (Math.Log10(X_DatenArray(i)) - Math.Log10(x_Start_Value))
                                     x_Pixel_1 = (yo_pos / (y_Ende_Value - y_Start_Value) * (Y_DatenArray(i) - y_Start_Value))
                                     Zeiger = xo_pos / (Math.Log10(x_Ende_Value) - Math.Log10(x_Start_Value)) * (Math.Log10(X_DatenArray(i + Punkte)) - Math.Log10(x_Start_Value))
@@ -833,6 +836,9 @@ Module SVG_Module_Grafik_erzeugen
                         End If
                         Dim i As Integer
                         For i = 0 To UBound(X_DatenArray, 1) - x Step Schrittweite
+                            If i + Punkte > UBound(X_DatenArray, 1) Then
+                                Exit For
+                            End If
                             ' The loop ends at the first following Y at or below zero, since its
                             ' logarithm is undefined.
                             If Y_DatenArray(i + 1) <= 0 Then
@@ -862,7 +868,7 @@ Module SVG_Module_Grafik_erzeugen
                             name = xo_pos / (x_Ende_Value - x_Start_Value) * (X_DatenArray(i) - x_Start_Value)
                             x_Pixel_1 = yo_pos / (Math.Log10(y_Ende_Value) - Math.Log10(y_Start_Value)) * (Math.Log10(Y_DatenArray(i)) - Math.Log10(y_Start_Value))
                             Grafik_fuer_Chart.DrawArc(Graph_Eigenschaften, name - 4, Hilfsbitmap.Height - x_Pixel_1 - 4, 8, 8, 0, 360)
-                            renderer.DrawEllipse(Graph_Eigenschaften, name - 4, Hilfsbitmap.Height - x_Pixel_1 - 4 + Pixel_offset_zeichenbereich_oben, 8, 8, 0, 360, False)
+                            renderer.DrawEllipse(Graph_Eigenschaften, name - 4 + Pixel_offset_zeichenbereich_links, Hilfsbitmap.Height - x_Pixel_1 - 4 + Pixel_offset_zeichenbereich_oben, 8, 8, 0, 360, False)
                         Else
                             If Daten_Punkte_Darstellen = True Then
                                 i = UBound(X_DatenArray, 1)
@@ -937,6 +943,7 @@ Module SVG_Module_Grafik_erzeugen
                 Hilfsbitmap.MakeTransparent(Color.White)
                 Dim Hilf_grafik As Graphics = Graphics.FromImage(Hilfsbitimage)
                 Hilf_grafik.DrawImage(Hilfsbitmap, Pixel_offset_zeichenbereich_links, Pixel_offset_zeichenbereich_oben)
+                Hilf_grafik.Dispose()
 
                 p_box.Image = Nothing
                 p_box.Image = Hilfsbitimage
