@@ -20,8 +20,8 @@ Public Class S_parameter_Melde_Fenster
             Container_dBuV.SendToBack()
             Me.TopMost = True
             Me.TopLevel = True
-            ' Reloading here replaces any edits made since the last hide with the values in the
-            ' file.
+            ' The current edits are saved first, so reloading here keeps them.
+            Speicher_Settings_aus_Melde_Fenster_S_Parameter()
             Lade_ini_File_S_Parameter_settings()
         End If
     End Sub
