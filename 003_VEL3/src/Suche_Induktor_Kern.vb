@@ -39,6 +39,7 @@ Public Class Suche_Induktor_Kern
 
         ' The tolerance is entered in percent. Example: 40 mm at 10 % gives min = 36 and max = 44,
         ' both inclusive.
+        If Toleranz = "" Then Toleranz = "10"
         Dim Tol1 As Double = (CDbl(Toleranz) / 100)
         Dim Tol2 As Double = CDbl(Toleranz) / -100
 
@@ -255,7 +256,7 @@ Public Class Suche_Induktor_Kern
 
             ''********************************************************************************************************
             ''check ob #  vorhanden ist
-            If Not IsNothing(temp_file_inhalt_String) Then
+            If Not IsNothing(temp_file_inhalt_String) AndAlso temp_file_inhalt_String.Length > 0 Then
                 ' Only the first line is checked. An unreadable file is listed in error_String and
                 ' dropped.
                 If InStr(temp_file_inhalt_String(0), "#") <> 0 Then FILE_FRAME = FILE_FRAME + 1
@@ -292,7 +293,7 @@ Public Class Suche_Induktor_Kern
 
             ''********************************************************************************************************
             ''check ob #  vorhanden ist
-            If Not IsNothing(temp_file_inhalt_String) Then
+            If Not IsNothing(temp_file_inhalt_String) AndAlso temp_file_inhalt_String.Length > 0 Then
                 If InStr(temp_file_inhalt_String(0), "#") <> 0 Then
                     temp_Alle_Daten_Pfad(FILE_FRAME) = Alle_Daten_Pfad(myCount)
                     temp_Alle_Daten_FileName(FILE_FRAME) = Alle_Daten_FileName(myCount)
@@ -402,6 +403,7 @@ Public Class Suche_Induktor_Kern
             End If
         End If
 
+        Tol_Dimension_TextBox.Text = Replace(Tol_Dimension_TextBox.Text, "%", "")
         If Tol_Dimension_TextBox.Text <> "" Then
             If Not IsNumeric(Tol_Dimension_TextBox.Text) Then
                 Error_string = "error for tolerance dimension, not numeric !"
@@ -544,8 +546,8 @@ Public Class Suche_Induktor_Kern
 
         Dim R_min As Double = CDbl(R_in_ohm_min)
         Dim L_min As Double = CDbl(L_in_H_min)
-        Dim R_max As Double = CDbl(R_in_ohm_max)
-        Dim L_max As Double = CDbl(L_in_H_max)
+        Dim R_max As Double = If(R_in_ohm_max = "", Double.MaxValue, CDbl(R_in_ohm_max))
+        Dim L_max As Double = If(L_in_H_max = "", Double.MaxValue, CDbl(L_in_H_max))
 
         Dim freq As Double = CDbl(Frequenz_in_MHz)
 
@@ -579,6 +581,7 @@ Public Class Suche_Induktor_Kern
             Catch e As Exception
                 Aktuelle_Mue_Datei = Nothing
             End Try
+            If IsNothing(Aktuelle_Mue_Datei) Then Continue For
 
             Status_Label.Text = "read mue data : " & i
             Zerlege_Datei_in_Mue_Daten(Aktuelle_Mue_Datei, f_punkte, Mue_strich_punkte, Mue_strich_strich_punkte)
@@ -715,11 +718,19 @@ Public Class Suche_Induktor_Kern
             ListBox1.Items.Add(i & "     " & Alle_Daten_Pfad(i))
         Next
 
+        ListBox2.Items.Clear()
         For i = 0 To UBound(Alle_Daten_Pfad)
             ListBox2.Items.Add(i & "     " & Alle_Daten_FileName(i))
         Next
 
         Induktor_Filter_gueltigen_Daten(Alle_Daten_Pfad, Alle_Daten_FileName, error_String)
+        If Not error_String = "" Then
+            Nachricht_short_text_Modelle = error_String
+            Nachricht_full_text_Modelle = error_String
+            Nachricht_symbol_Modelle = 5
+
+            Container_Modelle.Meine_Nachricht_Modelle(Container_Modelle.Nachrichten_ListView_Modelle, Nachricht_symbol_Modelle, Nachricht_short_text_Modelle, Nachricht_full_text_Modelle)
+        End If
 
         ListBox3.Items.Clear()
         For i = 0 To UBound(Alle_Daten_Pfad)
@@ -740,15 +751,15 @@ Public Class Suche_Induktor_Kern
         ' wenn bei L und R werte zwischen min max keiner eingegeben wird, sondern nur Dimensionen, denn suche nach dim.
 
         If R_TextBox_min.Text = "" Or L_TextBox_min.Text = "" Or freq_TextBox.Text = "" Then
-            If DA_TextBox.Text = "" And DI_TextBox.Text = "" Then
+            If DA_TextBox.Text = "" And DI_TextBox.Text = "" And H_TextBox.Text <> "" Then
                 Suche_Kern_mit_Dimension("H", H_TextBox.Text, Tol_Dimension_TextBox.Text, Alle_Daten_Pfad, Alle_Daten_FileName)
             End If
 
-            If DI_TextBox.Text = "" And H_TextBox.Text = "" Then
+            If DI_TextBox.Text = "" And H_TextBox.Text = "" And DA_TextBox.Text <> "" Then
                 Suche_Kern_mit_Dimension("DA", DA_TextBox.Text, Tol_Dimension_TextBox.Text, Alle_Daten_Pfad, Alle_Daten_FileName)
             End If
 
-            If DA_TextBox.Text = "" And H_TextBox.Text = "" Then
+            If DA_TextBox.Text = "" And H_TextBox.Text = "" And DI_TextBox.Text <> "" Then
                 Suche_Kern_mit_Dimension("DI", DI_TextBox.Text, Tol_Dimension_TextBox.Text, Alle_Daten_Pfad, Alle_Daten_FileName)
             End If
         End If
@@ -792,7 +803,7 @@ Public Class Suche_Induktor_Kern
 
         ' With no hit, UBound is 0 and this yields an empty array. With one hit it trims to that
         ' single path.
-        If UBound(I_Pfade) <= 1 Then ReDim Preserve I_Pfade(UBound(I_Pfade) - 1)
+        ReDim Preserve I_Pfade(UBound(I_Pfade) - 1)
 
         If I_Pfade.Length = 0 Then
             MessageBox.Show("please, select core material in results.. !")
