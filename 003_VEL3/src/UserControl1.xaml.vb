@@ -402,7 +402,7 @@ Partial Public Class UserControl1
 
     End Function
     Function zeichne_eine_StromQuelle_Vorschau(x_start As Double, y_start As Double, z_start As Double, x_ende As Double, y_ende As Double, z_ende As Double) As Integer
-        Dim radius_pfeilspitze As Double = 0.035
+        Dim radius_pfeilspitze As Double = 0.025
         Dim radius_pfeilspitze_aenderung As Double
         radius_pfeilspitze_aenderung = radius_pfeilspitze * (Me.my_view_3D_Objekte.Camera.LookDirection.Length / 10)
         If radius_pfeilspitze_aenderung >= radius_pfeilspitze Then radius_pfeilspitze_aenderung = radius_pfeilspitze
@@ -473,7 +473,7 @@ Partial Public Class UserControl1
 
     End Function
     Function zeichne_eine_SpannungsQuelle_Vorschau(x_start As Double, y_start As Double, z_start As Double, x_ende As Double, y_ende As Double, z_ende As Double) As Integer
-        Dim radius_pfeilspitze As Double = 0.025
+        Dim radius_pfeilspitze As Double = 0.035
         Dim radius_pfeilspitze_aenderung As Double
         radius_pfeilspitze_aenderung = radius_pfeilspitze * (Me.my_view_3D_Objekte.Camera.LookDirection.Length / 10)
         If radius_pfeilspitze_aenderung >= radius_pfeilspitze Then radius_pfeilspitze_aenderung = radius_pfeilspitze
