@@ -659,28 +659,28 @@ Public Class dBuV_Melde_Fenster
                     ' this order, tab separated. After splitting, the columns are 0 Name, 1
                     ' Frequenz, 2 PK+_CLRWR, 3 PK+_MAXH, 4 AVG_CLRWR, 5 AVG_MAXH.
                     If InStr(TEST_Array(0), "Name" & vbTab & "Frequenz" & vbTab & "PK+_CLRWR" & vbTab & "PK+_MAXH" & vbTab & "AVG_CLRWR" & vbTab & "AVG_MAXH") = 0 Then
-                        Nachricht_short_text_dBuv = "error, read : " & nur_FileName_ohne_Extension(OpenFileDialog1.FileNames(i) & " format not valid !")
+                        Nachricht_short_text_dBuv = "error, read : " & nur_FileName_ohne_Extension(OpenFileDialog1.FileNames(i)) & " format not valid !"
                         Nachricht_full_text_dBuv = Nachricht_short_text_dBuv ' dient als platzhalter wenn nichts anderes gesetzt wurde
                         Nachricht_symbol_dBuv = 5
                         Container_dBuV.Meine_Nachricht_dBuV(Container_dBuV.Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv) ' funktioniert bei _load erst ab 2 aufruf. 
                         Import_EMC32_ist_ein_fehler_vorhanden = True
                         ' Leaving here keeps the files accepted so far in import_Datei_Array. The
                         ' text box already lists the rejected file.
-                        Exit Sub
+                        Exit For
                     End If
                 Catch ex As Exception
-                    Nachricht_short_text_dBuv = "error, read : " & nur_FileName_ohne_Extension(OpenFileDialog1.FileNames(i) & " can't open file !")
+                    Nachricht_short_text_dBuv = "error, read : " & nur_FileName_ohne_Extension(OpenFileDialog1.FileNames(i)) & " can't open file !"
                     Nachricht_full_text_dBuv = Nachricht_short_text_dBuv ' dient als platzhalter wenn nichts anderes gesetzt wurde
                     Nachricht_symbol_dBuv = 5
                     Container_dBuV.Meine_Nachricht_dBuV(Container_dBuV.Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv) ' funktioniert bei _load erst ab 2 aufruf. 
                     Import_EMC32_ist_ein_fehler_vorhanden = True
                     Dateien_zum_Lesen_TextBox1.Clear()
                     Dateien_zum_Lesen_TextBox1.Text = "no files in list...."
-                    Exit Sub
+                    Exit For
                 End Try
 
                 ' The flag is always False at this point, because every error path above leaves
-                ' with Exit Sub. Each accepted file fills the last slot and then adds a new empty
+                ' with Exit For. Each accepted file fills the last slot and then adds a new empty
                 ' one.
                 If Import_EMC32_ist_ein_fehler_vorhanden = False Then
                     'speichere daten in file array
