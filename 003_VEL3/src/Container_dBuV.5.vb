@@ -63,7 +63,7 @@ Partial Public Class Container_dBuV
                     Using Pen_Priamry As New Pen(Brushes.Black, 3)
                         Pen_Priamry.Width = 2
                         Pen_Priamry.DashStyle = System.Drawing.Drawing2D.DashStyle.DashDot
-                        e.Graphics.DrawRectangle(Pen_Priamry, dBuV_Zeitsignale_ersterPoint_Zomm.X, dBuV_Zeitsignale_ersterPoint_Zomm.Y, pt_Fadenkreuz_dBuV_Zeitdaten.X - dBuV_Zeitsignale_ersterPoint_Zomm.X, pt_Fadenkreuz_dBuV_Zeitdaten.Y - dBuV_Zeitsignale_ersterPoint_Zomm.Y)
+                        e.Graphics.DrawRectangle(Pen_Priamry, Math.Min(dBuV_Zeitsignale_ersterPoint_Zomm.X, pt_Fadenkreuz_dBuV_Zeitdaten.X), Math.Min(dBuV_Zeitsignale_ersterPoint_Zomm.Y, pt_Fadenkreuz_dBuV_Zeitdaten.Y), Math.Abs(pt_Fadenkreuz_dBuV_Zeitdaten.X - dBuV_Zeitsignale_ersterPoint_Zomm.X), Math.Abs(pt_Fadenkreuz_dBuV_Zeitdaten.Y - dBuV_Zeitsignale_ersterPoint_Zomm.Y))
                     End Using
                 End If
 
@@ -281,9 +281,14 @@ Partial Public Class Container_dBuV
 
 
         ' A flat or inverted range would leave no axis height, so the minimum is pulled to a tenth
-        ' of the maximum. For example, 40 dBµV on both sides gives 4 to 40.
+        ' of a positive maximum, or 1 below a maximum that is zero or negative. For example,
+        ' 40 dBµV on both sides gives 4 to 40.
         If my_round(y_min_value, "auf", 1) >= my_round(y_max_value, "auf", 1) Then
-            y_min_value = y_max_value / 10
+            If y_max_value > 0 Then
+                y_min_value = y_max_value / 10
+            Else
+                y_min_value = y_max_value - 1
+            End If
 
         End If
 
