@@ -134,9 +134,14 @@ Partial Public Class Container_dBuV
                 End If
 
                 ' A flat or empty level range would give a zero-height axis. For example, a flat
-                ' 40 dBµV trace gets 4 as minimum and 40 as maximum.
+                ' 40 dBµV trace gets 4 as minimum and 40 as maximum; a maximum at or below zero
+                ' gets a minimum 1 below it.
                 If my_round(y_Min, "ab", 1.0) >= my_round(y_Max, "auf", 1.0) Then
-                    y_Min = y_Max / 10
+                    If y_Max > 0 Then
+                        y_Min = y_Max / 10
+                    Else
+                        y_Min = y_Max - 1
+                    End If
                 End If
 
                 ' Any value other than "xy", "x" or "y" leaves the boxes untouched but still
