@@ -147,12 +147,11 @@ Partial Public Class Container_dBuV
                     rtagle.Width = 2
                     rtagle.DashStyle = Drawing2D.DashStyle.DashDot
 
-                    ' Width and height are release minus press, so they are positive only when
-                    ' dragging right and down.
-                    e.Graphics.DrawRectangle(rtagle, dBuV_Ergebnisse_ersterPoint_Zomm.X,
-                                  dBuV_Ergebnisse_ersterPoint_Zomm.Y,
-                                 pt_Fadenkreuz_dBuV_Ergebnisse.X - dBuV_Ergebnisse_ersterPoint_Zomm.X,
-                                 pt_Fadenkreuz_dBuV_Ergebnisse.Y - dBuV_Ergebnisse_ersterPoint_Zomm.Y)
+                    ' The frame starts at the smaller corner, so a drag in any direction shows it.
+                    e.Graphics.DrawRectangle(rtagle, Math.Min(dBuV_Ergebnisse_ersterPoint_Zomm.X, pt_Fadenkreuz_dBuV_Ergebnisse.X),
+                                  Math.Min(dBuV_Ergebnisse_ersterPoint_Zomm.Y, pt_Fadenkreuz_dBuV_Ergebnisse.Y),
+                                 Math.Abs(pt_Fadenkreuz_dBuV_Ergebnisse.X - dBuV_Ergebnisse_ersterPoint_Zomm.X),
+                                 Math.Abs(pt_Fadenkreuz_dBuV_Ergebnisse.Y - dBuV_Ergebnisse_ersterPoint_Zomm.Y))
                 End Using
             End If
         Else
