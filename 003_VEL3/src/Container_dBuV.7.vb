@@ -303,6 +303,10 @@ Partial Public Class Container_dBuV
                     amy_Node.ForeColor = Color.FromArgb(str)
                     Name_des_aktuellen_Signals = amy_Node.Text
                 Next
+            Else
+                ' A node that could not be loaded leaves the counts unequal; its colour lines are
+                ' passed over so the lines after them are read at their places.
+                For i = 1 To 2 * CInt(mToken) : sr.ReadLine() : Next
             End If
 
             'Node Settings
@@ -315,6 +319,8 @@ Partial Public Class Container_dBuV
                     str = sr.ReadLine
                     amy_Node.ForeColor = Color.FromArgb(str)
                 Next
+            Else
+                For i = 1 To 2 * CInt(mToken) : sr.ReadLine() : Next
             End If
 
             'Node Rahmenbedingungen
@@ -327,6 +333,8 @@ Partial Public Class Container_dBuV
                     str = sr.ReadLine
                     amy_Node.ForeColor = Color.FromArgb(str)
                 Next
+            Else
+                For i = 1 To 2 * CInt(mToken) : sr.ReadLine() : Next
             End If
 
             'Node Ergebnis
@@ -339,6 +347,8 @@ Partial Public Class Container_dBuV
                     str = sr.ReadLine
                     amy_Node.ForeColor = Color.FromArgb(str)
                 Next
+            Else
+                For i = 1 To 2 * CInt(mToken) : sr.ReadLine() : Next
             End If
 
             ' Two lines are skipped before the count of selected time signals.
