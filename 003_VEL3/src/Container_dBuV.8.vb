@@ -130,6 +130,13 @@ Partial Public Class Container_dBuV
                 Anzahl_Dateien = Haupt_Knoten_Nummer - 1
                 For i = 0 To Anzahl_Dateien
                     set_data = oeffne_zeit_signal(spath & "\" & CStr(i) & ".lin")
+                    If IsNothing(set_data) Then
+                        Nachricht_short_text_dBuv = "can't open file : " & spath & "\" & CStr(i) & ".lin"
+                        Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
+                        Nachricht_symbol_dBuv = 5
+                        Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
+                        Exit Sub
+                    End If
                     dA_RE_Tabelle = oeffne_zeit_signal(spath & "\" & set_data(3))
                     Label1_dBuV.Visible = False
                     ProgressBar1_dBuV.Visible = False
