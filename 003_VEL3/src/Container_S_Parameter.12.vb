@@ -461,7 +461,7 @@ Partial Public Class Container_S_Parameter
                 Using Pen1 As Pen = New Pen(Brushes.Black, 3)
                     Pen1.Width = 2
                     Pen1.DashStyle = Drawing2D.DashStyle.DashDot
-                    e.Graphics.DrawRectangle(Pen1, S_Parameter_MAG_ersterPoint_Zomm.X, S_Parameter_MAG_ersterPoint_Zomm.Y, Me.pt_Fadenkreuz_S_Parameter_Mag.X - S_Parameter_MAG_ersterPoint_Zomm.X, Me.pt_Fadenkreuz_S_Parameter_Mag.Y - S_Parameter_MAG_ersterPoint_Zomm.Y)
+                    e.Graphics.DrawRectangle(Pen1, Math.Min(S_Parameter_MAG_ersterPoint_Zomm.X, Me.pt_Fadenkreuz_S_Parameter_Mag.X), Math.Min(S_Parameter_MAG_ersterPoint_Zomm.Y, Me.pt_Fadenkreuz_S_Parameter_Mag.Y), Math.Abs(Me.pt_Fadenkreuz_S_Parameter_Mag.X - S_Parameter_MAG_ersterPoint_Zomm.X), Math.Abs(Me.pt_Fadenkreuz_S_Parameter_Mag.Y - S_Parameter_MAG_ersterPoint_Zomm.Y))
                 End Using
             End If
             Exit Sub
