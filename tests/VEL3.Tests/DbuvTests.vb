@@ -563,4 +563,56 @@ Public Class DbuvTests
         Assert.Contains("<svg", File.ReadAllText(svg))
     End Sub
 
+    ' project whose time descriptor and result descriptor were removed: each is reported, the
+    ' rest of the project loads and the program keeps running
+    <Fact>
+    Public Sub Projekt_mit_fehlenden_Dateien()
+        Dim c = Fenster()
+        Lade(c, Datei("m.txt", "0 1" & vbLf & "1e-9 2" & vbLf))
+        Antworte(Fdd("mr.fdd", 50, 60))
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        Dim pj = Path.Combine(Ordner, "mproj.3dm"), od = Path.Combine(Ordner, "mproj_VEL3DData")
+        If Directory.Exists(od) Then Directory.Delete(od, True)
+        File.Delete(pj)
+        Antworte(pj)
+        c.speicher_File_ToolStripButton1.PerformClick()
+        File.Delete(Path.Combine(od, "Data", "Time", "0.tin"))
+        File.Delete(Path.Combine(od, "Data", "Frequency", "0.ein"))
+        Antworte(pj)
+        c.open_File_ToolStripButton1.PerformClick()
+        Assert.Contains(Meldungen(c), Function(m) m.StartsWith("can't open file") AndAlso m.EndsWith("0.tin"))
+        Assert.Contains("no file found : Frequency", Meldungen(c))
+        Assert.Equal(0, c.TreeView_dBuV.Nodes(3).Nodes.Count)
+    End Sub
+
+    ' autoscale of a flat signal at -3 V gives an axis from below -3 up to -3
+    <Fact>
+    Public Sub Zeitplot_Autoscale_flach_negativ()
+        Dim c = Fenster()
+        Lade(c, Datei("fl.txt", "0 -3" & vbLf & "1e-9 -3" & vbLf & "2e-9 -3" & vbLf))
+        Klick(c, Knoten(c, 0, "fl"))
+        c.autoscale_y_ToolStripMenuItem_dBuV_Zeitsignal.PerformClick()
+        Assert.InRange(CDbl(c.TextBox_dBuV_Zeit_Amplitue_min.Text), -10.0, -3.5)
+        Assert.Equal(-3.0, CDbl(c.TextBox_dBuV_Zeit_Amplitue_max.Text))
+    End Sub
+
+    ' EMC32 import of two files, the second without the EMC32 header: it is reported by name and
+    ' the first one is imported
+    <Fact>
+    Public Sub EMC32_Import_mit_ungueltiger_Datei()
+        Dim c = Fenster()
+        Dim kopf = String.Join(vbTab, {"Name", "Frequenz", "PK+_CLRWR", "PK+_MAXH", "AVG_CLRWR", "AVG_MAXH"})
+        Dim gut = Datei("e1.txt", kopf & vbLf & "-" & vbLf & "-" & vbLf & "-" & vbLf & String.Join(vbTab, {"a", "1", "50", "51", "40", "41"}) & vbLf)
+        Dim schlecht = Datei("e2.txt", "no header" & vbLf)
+        Im_Dialog(Of dBuV_Melde_Fenster)(Sub(f)
+                                              Antworte("""" & gut & """ """ & schlecht & """")
+                                              f.open_Daten_ToolStripButton2.PerformClick()
+                                              f.Start_import_EMC32_Files.PerformClick()
+                                              f.Close()
+                                          End Sub)
+        c.import_measurement_receiver_software_EMC32.PerformClick()
+        Assert.Contains("error, read : e2 format not valid !", Meldungen(c))
+        Assert.Equal({50D}, CType(Knoten(c, 3, "e1_ClearWrite_EMC32").y1_data_Node, Decimal()))
+    End Sub
+
 End Class
