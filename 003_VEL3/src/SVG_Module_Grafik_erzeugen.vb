@@ -620,13 +620,13 @@ Module SVG_Module_Grafik_erzeugen
 
         Cursor.Current = Cursors.WaitCursor
 
-        ' Here non-positive log starts become 0.1.
+        ' Non-positive log starts become 0.000001, as in zeichne_Chart_mit_Koordinaten_SVG.
         If xLog = True And x_Start_Value <= 0 Then
-            x_Start_Value = 0.1
+            x_Start_Value = 0.000001
         End If
 
         If yLog = True And y_Start_Value <= 0 Then
-            y_Start_Value = 0.1
+            y_Start_Value = 0.000001
         End If
 
         Dim x_Pixel_1 As Integer
