@@ -985,8 +985,8 @@ Module Module_Grafik_erzeugen
         ' DatenArray is indexed as (channel, point): row 0 holds x and row
         ' welche_Dimension_soll_dargestellt_werden holds y. schrittweite must be at least 1,
         ' because 0 would never end the loops.
-        If xLog And x_Start_Value <= 0 Then x_Start_Value = 0.1
-        If yLog And y_Start_Value <= 0 Then y_Start_Value = 0.1
+        If xLog And x_Start_Value <= 0 Then x_Start_Value = 0.000001
+        If yLog And y_Start_Value <= 0 Then y_Start_Value = 0.000001
 
         'Zeichenbereich GRoesse 
         Dim Height_Zeichenbereich As Integer = p_box.Height - Pixel_offset_zeichenbereich_oben - Pixel_offset_zeichenbereich_unten
