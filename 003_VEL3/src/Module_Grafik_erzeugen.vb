@@ -625,10 +625,9 @@ Module Module_Grafik_erzeugen
                     Schriftmass_in_Pixel = size.Height + 1   'Ermitteln der Buchstabenhöhe in Pixeln
                     If y2_lastwert = 0 Then y2_Start = y1 - Schriftmass_in_Pixel / 2
 
-                    ' Because y2_Ende lies one step above y1 and so is smaller, this height test
-                    ' always holds. The labels therefore alternate: the first grid line in the
-                    ' loop is left unlabelled, the next is labelled, and so on.
-                    If y1 + Schriftmass_in_pixel_groess >= y2_Ende And y_success Then
+                    ' y2_Ende lies one step above y1. If it is closer than one text height, this
+                    ' label is left out, but never two in a row.
+                    If y1 - Schriftmass_in_pixel_groess < y2_Ende And y_success Then
                         y_success = False
                     Else
                         g.DrawString(CStr(CSng(start_y_row)), Schrift, Brushes.Black, Pixel_offset_zeichenbereich_links - 2 - Math.Round(CDbl(g.MeasureString(CStr(CSng(start_y_row)), Schrift).Width + 1)), y1 - Schriftmass_in_Pixel / 2) 'Schrift ausgeben
