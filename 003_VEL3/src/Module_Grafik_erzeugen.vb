@@ -187,9 +187,8 @@ Module Module_Grafik_erzeugen
                         End If
                         For zaeler_schleife = 0 To UBound(X_DatenArray) - Schleifen_Counter_Increment1 Step Schleifen_Counter_Increment
                             ' Log10(0) is -Infinity, so segments with an x of 0 at either end are
-                            ' skipped. This test looks at the next element, not at the offset used
-                            ' for x2.
-                            If X_DatenArray(zaeler_schleife) <> 0 And X_DatenArray(zaeler_schleife + 1) <> 0 Then ' X-Log leider keine 0 Werte für X erlaubt hier wird einfach nur die 1 Linie genommen
+                            ' skipped.
+                            If X_DatenArray(zaeler_schleife) <> 0 And X_DatenArray(zaeler_schleife + Start_Zaehler_Array) <> 0 Then ' X-Log leider keine 0 Werte für X erlaubt hier wird einfach nur die 1 Linie genommen
 
                                 ' This is the log mapping. Width 600 and x 1..1000 span three
                                 ' decades of 200 px each, so x = 10 lands at 200 px.
