@@ -615,4 +615,43 @@ Public Class DbuvTests
         Assert.Equal({50D}, CType(Knoten(c, 3, "e1_ClearWrite_EMC32").y1_data_Node, Decimal()))
     End Sub
 
+    ' log frequency axis typed from 0: grid and curves both start at 1e-6 MHz, so the 1 MHz point lies
+    ' 6 of 9 decades into the plot area
+    <Fact>
+    Public Sub Ergebnisse_log_Achse_ab_null()
+        Dim c = Fenster()
+        Antworte(Fdd("lg.fdd", 50, 60, 40))
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        Dim r As My_dBuV_Node = Knoten(c, 3, "lg")
+        c.TextBox_dBuV_Ergebnisse_Frequenz_min.Text = "0"
+        c.TextBox_dBuV_Ergebnisse_Frequenz_max.Text = "1000"
+        c.RadioButton_dBuV_Ergebniss_log.Checked = True
+        Klick(c, r)
+        Dim bild As Bitmap = c.PictureBox_dBuV_Ergebnisse.Image
+        Dim farbe = ColorTranslator.FromWin32(r.Farbe_data_Node_y1).ToArgb
+        Dim breite = bild.Width - Zeichenbereich_offset_links - Zeichenbereich_offset_rechts
+        Dim spalten = Enumerable.Range(0, bild.Width).Where(Function(x) Enumerable.Range(0, bild.Height).Any(Function(y) bild.GetPixel(x, y).ToArgb = farbe))
+        Assert.InRange(spalten.Min, Zeichenbereich_offset_links + breite * 6 \ 9 - 3, Zeichenbereich_offset_links + breite * 6 \ 9 + 3)
+    End Sub
+
+    ' results as SVG file: on a 0..100 dBuV grid every 10 with room for its text each line is labelled;
+    ' the font is written as font-family
+    <Fact>
+    Public Sub Ergebnisse_SVG()
+        Dim c = Fenster()
+        Antworte(Fdd("sv.fdd", 50, 60, 40))
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        Klick(c, Knoten(c, 3, "sv"))
+        c.TextBox_dBuV_Ergebnisse_Amplitue_min.Text = "0"
+        c.TextBox_dBuV_Ergebnisse_Amplitue_max.Text = "100"
+        Dim svg = Path.Combine(Ordner, "e.svg")
+        File.Delete(svg)
+        Antworte(svg)
+        c.SaveToFileToolStripMenuItem_Ergebnis.PerformClick()
+        Dim inhalt = File.ReadAllText(svg)
+        Dim texte = Text.RegularExpressions.Regex.Matches(inhalt, ">([^<>]*)</text>").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value)
+        Assert.Subset(texte.ToHashSet, Enumerable.Range(0, 11).Select(Function(i) CStr(i * 10)).ToHashSet)
+        Assert.Contains("font-family=", inhalt)
+    End Sub
+
 End Class
