@@ -8,14 +8,14 @@ Module Module_Berechne_FFT
 
     ''' <summary>
     ''' Modified Bessel function I0 by its power series, the sum of ((x/2)^k / k!)². It stops after
-    ''' 25 terms or once a term falls below 1e-8 of the sum.
+    ''' 100 terms or once a term falls below 1e-8 of the sum.
     ''' </summary>
     Function io_calc(ByVal x As Double) As Double
         Dim y As Double = 0.5 * x
         Dim sum As Double = 1
         Dim term As Double = 1
         Dim i As Integer = 1
-        For i = 1 To 25
+        For i = 1 To 100
             term = term * (y / i)
             Dim summand As Double = term * term
             sum = sum + summand
