@@ -569,7 +569,7 @@ Module FFT
                 Do Until arrayI > Array_Ende
                     Main_Window_for_FFT.ProgressBar1_dBuV.Value = CType(arrayI, Integer)
                     a = (2 * Math.PI * (arrayI - Array_Start)) / (Array_Size)
-                    a = 0.42 + 0.5 * Math.Cos(2 * Math.PI * (arrayI - Array_Start) / (Array_Size)) + 0.08 * Math.Cos(2 * 2 * Math.PI * (arrayI - Array_Start) / (Array_Size))
+                    a = 0.58 + 0.5 * Math.Cos(2 * Math.PI * (arrayI - Array_Start) / (Array_Size)) - 0.08 * Math.Cos(2 * 2 * Math.PI * (arrayI - Array_Start) / (Array_Size))
                     a = 1 - a
                     ''fenstern
                     Fenster_Real_in(arrayI - Array_Start) = a * y_SignalTimeNewSample_Array(arrayI)
