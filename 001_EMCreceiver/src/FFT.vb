@@ -5,7 +5,7 @@
 Module FFT
 
     ''' <summary>
-    ''' Power series I0(x) = Σ ((x/2)^k / k!)². At most 25 terms are summed. Summing stops early
+    ''' Power series I0(x) = Σ ((x/2)^k / k!)². At most 100 terms are summed. Summing stops early
     ''' once the newest term is smaller than 1e-8 of the sum. x = 2 gives about 2.2796.
     ''' </summary>
     Function ModifiedBesselI0(ByVal x As Double) As Double
@@ -16,7 +16,7 @@ Module FFT
         d = 0.5 * x
         ds = 1
         ModifiedBesselI0 = 1
-        For i = 1 To 25
+        For i = 1 To 100
             ds = ds * (d / i)
             de = ds * ds
             ModifiedBesselI0 = ModifiedBesselI0 + de
