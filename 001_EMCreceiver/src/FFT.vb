@@ -312,8 +312,8 @@ Module FFT
 
             ' The first and last copied times are pinned to the window edges so the grid spans
             ' exactly startZeit to endZeit.
-            Auswertung_time_x(0) = startZeit
             Auswertung_Data_y(0) = (y_b - y_a) / (time_b - time_a) * (startZeit - Auswertung_time_x(0)) + y_a
+            Auswertung_time_x(0) = startZeit
 
             ''rechts
             time_a = CType(Auswertung_time_x(UBound(Auswertung_time_x) - 1), Decimal) - CType(Auswertung_time_x(UBound(Auswertung_time_x) - 1), Decimal)
