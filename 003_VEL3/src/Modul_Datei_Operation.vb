@@ -111,9 +111,9 @@ Module Modul_Datei_Operation
         If InStr(file_name, ".") = 0 Then Return ergebnis
         If InStr(file_name, anhang) = 0 Then
             letzterPunkt = InStrRev(file_name, ".")
-            ' letzterPunkt - 1 characters is everything before the last dot, so a.txt becomes
-            ' a.pj.
-            ergebnis = file_name.Substring(0, letzterPunkt - 1) & ".pj"
+            ' letzterPunkt - 1 characters is everything before the last dot, so a.txt with
+            ' anhang pj becomes a.pj.
+            ergebnis = file_name.Substring(0, letzterPunkt - 1) & "." & anhang.TrimStart("."c)
         Else
             ergebnis = file_name
         End If
