@@ -265,6 +265,10 @@ Public Class DbuvTests
         Dim i = Array.IndexOf(r.x_data_Node, CDec(f.Item1))
         Assert.Equal(f.Item2, CDbl(r.y2_data_Node(i)), 1)
         Assert.Equal(f.Item2, CDbl(r.y4_data_Node(i)), 1)
+        ' the Blackman window (the auto choice for most bandwidths) reads the same sine, without transducer, at 117 dBuV
+        c = Fenster()
+        Spektrum(c, Sinus("bl.txt", 1000000.0, 1, 0.00000001, 4000), "0.5|2|200|100|Blackman|0|0|res|res|res|", c.use_fast_algo_RadioButton)
+        Assert.InRange(Spitze(Knoten(c, 3, "bl")).Item2, 116.0, 118.5)
     End Sub
 
     ' slow algorithm on a short signal (4 us of the 1 MHz, 1 V sine): two windows of 2 us, whose
@@ -530,6 +534,24 @@ Public Class DbuvTests
         c.Reduziere_Daren_Ergebniss_Start_Button.PerformClick()
         Dim n = Knoten(c, 3, "dm_reduce_data_to_10pts")
         Assert.Equal({50D, 60D, 60D, 40D, 40D, 70D, 70D, 45D, 45D, 45D}, CType(n.y1_data_Node, Decimal()))
+    End Sub
+
+    ' max hold in 4 ranges over 12 points: the range after the 90 dBuV of 2 MHz keeps its own
+    ' maximum (70 dBuV at 4 MHz)
+    <Fact>
+    Public Sub Punkte_reduzieren_in_Bereichen()
+        Dim c = Fenster()
+        Antworte(Fdd("rb4.fdd", 50, 90, 40, 70, 45, 60, 30, 35, 55, 65, 25, 20))
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        Klick(c, Knoten(c, 3, "rb4"))
+        c.ReduziereDatenpunkteToolStripMenuItem.PerformClick()
+        c.reduziere_Span_in_Punkten_TextBox.Text = "0"
+        c.Lin_reduziere_in_Punkten_TextBox.Text = "2"
+        c.Lin_reduziere_in_Bereiche_TextBox.Text = "4"
+        c.Reduziere_Daren_Ergebniss_Start_Button.PerformClick()
+        Dim n As My_dBuV_Node = c.TreeView_dBuV.Nodes(3).LastNode
+        Assert.Equal({1D, 2D, 4D, 10D, 12D}, CType(n.x_data_Node, Decimal()))
+        Assert.Equal({50D, 90D, 70D, 65D, 20D}, CType(n.y1_data_Node, Decimal()))
     End Sub
 
     ' time plot: CST clipboard text, marker by double click, zoom by dragging with the left button, SVG file
