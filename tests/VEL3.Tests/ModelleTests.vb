@@ -291,6 +291,53 @@ Public Class ModelleTests
         Assert.Equal({20.0, 12.5, 15.0}, {kern.Modell_Kern_Radius_aussen, kern.Modell_Kern_Radius_innen, kern.Modell_Kern_Laenge})
     End Sub
 
+    ' the core search window, as ToolStripButton7 opens it, with the given boxes filled and the others empty
+    Private Shared Function Kernsuche(DA As String, R_min As String, L_min As String, Tol As String) As Suche_Induktor_Kern
+        Modelle()
+        Dim k = VEL3.My.MyProject.Forms.Suche_Induktor_Kern
+        If Not k.Visible Then k.Show()
+        For Each t In {k.DA_TextBox, k.DI_TextBox, k.H_TextBox, k.R_TextBox_min, k.R_TextBox_max, k.L_TextBox_min, k.L_TextBox_max}
+            t.Text = ""
+        Next
+        k.DA_TextBox.Text = DA : k.R_TextBox_min.Text = R_min : k.L_TextBox_min.Text = L_min : k.Tol_Dimension_TextBox.Text = Tol
+        k.Ring_Kerne_Results.Rows.Clear()
+        Return k
+    End Function
+
+    <Fact>
+    Public Sub Kernsuche_nach_Abmessung()
+        Dim leer = Path.Combine(Application.StartupPath, "data", "leer.dat")
+        Dim kern = Path.Combine(Application.StartupPath, "data", "Kern_DA40.dat")
+        File.WriteAllText(leer, "")
+        File.WriteAllText(kern, "# MHz DA=40 DI=20 H=10" & vbLf & "1 1000 10" & vbLf)
+        Try
+            ' an empty file in the data folder, tolerance left empty (10 %)
+            Dim k = Kernsuche("40", "", "", "")
+            Rufe(k, "Button1_Click")
+            Assert.Equal("Kern_DA40", k.Ring_Kerne_Results(1, 0).Value)
+            ' tolerance with a percent sign
+            k = Kernsuche("44", "", "", "10%")
+            Rufe(k, "Button1_Click")
+            Assert.Equal("Kern_DA40", k.Ring_Kerne_Results(1, 0).Value)
+            ' the second search lists the files once
+            Assert.Equal(k.ListBox1.Items.Count, k.ListBox2.Items.Count)
+            ' only R min filled, no dimension: no search
+            k = Kernsuche("", "50", "", "10")
+            Rufe(k, "Button1_Click")
+        Finally
+            File.Delete(leer)
+            File.Delete(kern)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Kernsuche_nach_R_und_L_ohne_Obergrenzen()
+        Dim k = Kernsuche("40", "0", "0", "10")
+        k.DI_TextBox.Text = "25" : k.H_TextBox.Text = "15" : k.freq_TextBox.Text = "1"
+        Rufe(k, "Button1_Click")
+        Assert.Equal({"Ferrit_Beispiel", "0.1"}, {CStr(k.Ring_Kerne_Results(1, 0).Value), CStr(k.Ring_Kerne_Results(7, 0).Value)})
+    End Sub
+
     <Fact>
     Public Sub Materialwahl_fuer_Induktor_gibt_die_Fenster_wieder_frei()
         Dim c = Modelle()
