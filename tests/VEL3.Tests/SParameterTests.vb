@@ -505,4 +505,18 @@ Public Class SParameterTests
         Assert.Equal(New Size(400, 300), c.PictureBox_S_Parameter_clipboard.Image.Size)
     End Sub
 
+    ' das Einstellungsfenster bleibt offen, der Benutzer klickt in ein anderes Fenster: die eingetippte Größe bleibt
+    <Fact>
+    Public Sub Einstellungen_bleiben_beim_Wechsel_in_ein_anderes_Fenster()
+        Dim c = Fenster()
+        Dim m = VEL3.My.MyProject.Forms.S_parameter_Melde_Fenster
+        c.ToolStripButton4.PerformClick()
+        m.Button3.PerformClick()    ' schließen schreibt ini\S_Parameter_all.ini
+        c.ToolStripButton4.PerformClick()
+        m.S_Parameter_clipboard_size_x_TextBox.Text = "420"
+        GetType(Form).GetMethod("OnDeactivate", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, {EventArgs.Empty})
+        Assert.Equal("420", m.S_Parameter_clipboard_size_x_TextBox.Text)
+        m.Button3.PerformClick()
+    End Sub
+
 End Class
