@@ -277,10 +277,10 @@ Partial Public Class Container_dBuV
     End Sub
 
     Private Sub CopyToClipboardToolStripMenuItem_dBuV_Ergebnisse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyToClipboardToolStripMenuItem_dBuV_Ergebnisse.Click
-        ' The sizes come from text boxes and are converted implicitly, so non-numeric text throws
-        ' before anything is drawn.
-        PictureBox_dbuV_Ergebnisse_clipboard.Height = dBuV_Melde_Fenster.clipboard_size_y_TextBox_Ergebnis.Text
-        PictureBox_dbuV_Ergebnisse_clipboard.Width = dBuV_Melde_Fenster.clipboard_size_x_TextBox_Ergebnis.Text
+        ' The sizes come from text boxes. Text that is not a number keeps the current size.
+        Dim Clip_Wert As Double
+        If Double.TryParse(dBuV_Melde_Fenster.clipboard_size_y_TextBox_Ergebnis.Text, Clip_Wert) Then PictureBox_dbuV_Ergebnisse_clipboard.Height = CInt(Clip_Wert)
+        If Double.TryParse(dBuV_Melde_Fenster.clipboard_size_x_TextBox_Ergebnis.Text, Clip_Wert) Then PictureBox_dbuV_Ergebnisse_clipboard.Width = CInt(Clip_Wert)
         PictureBox_dbuV_Ergebnisse_clipboard.BackColor = Color.Aqua
         ' The box stays hidden; only its image is used for the copy.
         PictureBox_dbuV_Ergebnisse_clipboard.Visible = False
