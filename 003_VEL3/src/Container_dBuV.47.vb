@@ -348,10 +348,11 @@ Partial Public Class Container_dBuV
         tmp_filename = SaveFileDialog2.FileName
 
 
-        ' The size comes from the text boxes in the message window. Text that is not numeric makes
-        ' CInt throw before anything is drawn.
-        PictureBox_dBuV_clipboard_Zeitdaten.Height = CInt(dBuV_Melde_Fenster.clipboard_size_y_TextBox_Zeit.Text)
-        PictureBox_dBuV_clipboard_Zeitdaten.Width = CInt(dBuV_Melde_Fenster.clipboard_size_x_TextBox_Zeit.Text)
+        ' The size comes from the text boxes in the message window. Text that is not a number
+        ' keeps the current size.
+        Dim Clip_Wert As Double
+        If Double.TryParse(dBuV_Melde_Fenster.clipboard_size_y_TextBox_Zeit.Text, Clip_Wert) Then PictureBox_dBuV_clipboard_Zeitdaten.Height = CInt(Clip_Wert)
+        If Double.TryParse(dBuV_Melde_Fenster.clipboard_size_x_TextBox_Zeit.Text, Clip_Wert) Then PictureBox_dBuV_clipboard_Zeitdaten.Width = CInt(Clip_Wert)
 
 
         PictureBox_dBuV_clipboard_Zeitdaten.BackColor = Color.Aqua
