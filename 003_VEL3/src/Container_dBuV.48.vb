@@ -79,10 +79,11 @@ Partial Public Class Container_dBuV
             y_Achse_Start_Wert_Mag_dBuV_Zeit = CDbl(TextBox_dBuV_Zeit_Amplitue_min.Text)
             y_Achse_Ende_Wert_Mag_dBuV_Zeit = CDbl(TextBox_dBuV_Zeit_Amplitue_max.Text)
 
-            ' CInt throws on non-numeric size text. The SVG canvas below takes its size from this
-            ' picture box.
-            PictureBox_dBuV_clipboard_Zeitdaten.Height = CInt(dBuV_Melde_Fenster.clipboard_size_y_TextBox_Zeit.Text)
-            PictureBox_dBuV_clipboard_Zeitdaten.Width = CInt(dBuV_Melde_Fenster.clipboard_size_x_TextBox_Zeit.Text)
+            ' Size text that is not a number keeps the current size. The SVG canvas below takes its
+            ' size from this picture box.
+            Dim Clip_Wert As Double
+            If Double.TryParse(dBuV_Melde_Fenster.clipboard_size_y_TextBox_Zeit.Text, Clip_Wert) Then PictureBox_dBuV_clipboard_Zeitdaten.Height = CInt(Clip_Wert)
+            If Double.TryParse(dBuV_Melde_Fenster.clipboard_size_x_TextBox_Zeit.Text, Clip_Wert) Then PictureBox_dBuV_clipboard_Zeitdaten.Width = CInt(Clip_Wert)
 
             '*************************************************
             'svgerzeugen svgrenderer
@@ -217,9 +218,10 @@ Partial Public Class Container_dBuV
         If SaveFileDialog2.ShowDialog() = DialogResult.OK AndAlso SaveFileDialog2.FileName <> "" Then
             Dim DateiName As String = SaveFileDialog2.FileName
 
-            ' CInt throws if the result size texts are not numeric.
-            PictureBox_dbuV_Ergebnisse_clipboard.Height = CInt(dBuV_Melde_Fenster.clipboard_size_y_TextBox_Ergebnis.Text)
-            PictureBox_dbuV_Ergebnisse_clipboard.Width = CInt(dBuV_Melde_Fenster.clipboard_size_x_TextBox_Ergebnis.Text)
+            ' Size text that is not a number keeps the current size.
+            Dim Clip_Wert As Double
+            If Double.TryParse(dBuV_Melde_Fenster.clipboard_size_y_TextBox_Ergebnis.Text, Clip_Wert) Then PictureBox_dbuV_Ergebnisse_clipboard.Height = CInt(Clip_Wert)
+            If Double.TryParse(dBuV_Melde_Fenster.clipboard_size_x_TextBox_Ergebnis.Text, Clip_Wert) Then PictureBox_dbuV_Ergebnisse_clipboard.Width = CInt(Clip_Wert)
 
             PictureBox_dbuV_Ergebnisse_clipboard.BackColor = System.Drawing.Color.Aqua
             PictureBox_dbuV_Ergebnisse_clipboard.Visible = False
