@@ -302,9 +302,9 @@ Partial Public Class Container_dBuV
                 dum_pic.SizeMode = PictureBoxSizeMode.CenterImage
 
                 g.DrawImage(dum_pic.Image, 0, 0)
-                g.DrawImage(Me.PictureBox_dbuV_Ergebnisse_clipboard.Image, 10, 10)
-                ' The legend is drawn last and starts at the chart box's height, so it lies on top
-                ' wherever the two overlap.
+                g.DrawImage(Me.PictureBox_dbuV_Ergebnisse_clipboard.Image, 0, 0)
+                ' The legend is drawn last and starts at the chart box's height, directly below the
+                ' chart.
                 g.DrawImage(Me.PictureBox_dBuV_Ergebnisse_Legende.Image, pos_x_legende, Me.PictureBox_dbuV_Ergebnisse_clipboard.Height)
                 g.Dispose()
 
