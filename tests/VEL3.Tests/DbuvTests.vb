@@ -216,6 +216,16 @@ Public Class DbuvTests
                                                    End Sub)
         c.MathOneTimeSignalToolStripMenuItem.PerformClick()
         Assert.Equal({2.5D, 5D, 7.5D}, CType(Knoten(c, 0, "a_multiplication_2_5").y1_data_Node, Decimal()))
+        ' the new signal's amplitude range is that of its values, all negative here
+        Klick(c, a)
+        Im_Dialog(Of dbuV_Mathe_Zeitsignale_Form)(Sub(f)
+                                                       f.ComboBox2.SelectedItem = "-"
+                                                       f.TextBox1.Text = "10"
+                                                       f.calculate_ein_Signal_Button.PerformClick()
+                                                   End Sub)
+        c.MathOneTimeSignalToolStripMenuItem.PerformClick()
+        Dim s = Knoten(c, 0, "a_subtraction_10")
+        Assert.Equal({-9.0, -7.0}, {CDbl(s.y1_min_data_Node), CDbl(s.y1_max_data_Node)})
         Klick(c, a)
         Klick(c, b, True)
         Im_Dialog(Of dbuV_Mathe_Zeitsignale_Form)(Sub(f)
@@ -443,6 +453,34 @@ Public Class DbuvTests
         Antworte(Datei("tl.cfd", "#f[MHz]" & vbTab & "corr[dB]" & vbLf & "0.1" & vbTab & "10" & vbLf & vbLf & "100" & vbTab & "12" & vbLf))
         Ereignis(c.open_Transducer_file_PictureBox, "OnClick", EventArgs.Empty)
         Assert.Equal({10D, 12D}, CType(CType(c.TreeView_dBuV.Nodes(1).Nodes(1).Nodes(0), My_dBuV_Node).y1_data_Node, Decimal()))
+    End Sub
+
+    ' correcting a phase result (f from 0.15 MHz) by a transducer file leaves the transducer's data as loaded
+    <Fact>
+    Public Sub Transducer_auf_Phasen_Ergebnis()
+        Dim c = Fenster()
+        Antworte(Datei("tp.cfd", "#f[MHz]" & vbTab & "corr[dB]" & vbLf & "0.1" & vbTab & "10" & vbLf & "100" & vbTab & "12" & vbLf),
+                 Datei("tp.csv", "#    Hz  Pk[V]  Phase[deg]" & vbLf & "150000,0.001,0" & vbLf & "30000000,0.0001,0" & vbLf))
+        Ereignis(c.open_Transducer_file_PictureBox, "OnClick", EventArgs.Empty)
+        c.import_Freq_MAG_Phase_DataToolStripMenuItem.PerformClick()
+        Klick(c, Knoten(c, 3, "tp"))
+        c.Transducer_file_RadioButton.Checked = True
+        c.BerechneMitTransducerToolStripMenuItem.PerformClick()
+        c.Transducer_Panel_Start_Button.PerformClick()
+        Assert.Equal({0.1D, 100D}, CType(CType(c.TreeView_dBuV.Nodes(1).Nodes(1).Nodes(0), My_dBuV_Node).x_data_Node, Decimal()))
+    End Sub
+
+    ' compact time file: a run of equal levels keeps its first and last sample, also at the start, and nothing follows
+    <Fact>
+    Public Sub Zeitsignal_kompakt_speichern()
+        Dim c = Fenster()
+        Lade(c, Datei("k.txt", "0 1" & vbLf & "1e-9 1" & vbLf & "2e-9 1" & vbLf & "3e-9 2" & vbLf))
+        Klick(c, Knoten(c, 0, "k"))
+        Dim p = Path.Combine(Ordner, "k_klein.txt")
+        File.Delete(p)
+        Antworte(p)
+        c.Speicher_Zeit_Daten_small_Format.PerformClick()
+        Assert.Equal({"0E+0 1E+0", "2E-9 1E+0", "3E-9 2E+0"}, File.ReadAllLines(p))
     End Sub
 
     ' single shot of a sine on an FFT bin (2.34 MHz, 1 V = 117 dBuV rms), then the inverse FFT of
