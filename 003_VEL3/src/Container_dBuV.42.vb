@@ -149,11 +149,10 @@ Partial Public Class Container_dBuV
 
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         array_laenge_der_Spannung_Betrag_lin_array_iFFT = UBound(Spannung_Betrag_lin_array_iFFT2)
-        ' These are sentinels for the running range of the real part. If every sample is below
-        ' 1e-21, the maximum keeps that start value. A NaN or infinite result would throw when
-        ' stored as Decimal.
+        ' These are sentinels for the running range of the real part. A NaN or infinite result
+        ' would throw when stored as Decimal.
         Dim v_Samplepunkte_2_iFFT_minimum As Decimal = 1000000000000000000000D
-        Dim v_Samplepunkte_2_iFFT_maximum As Decimal = 0.000000000000000000001D
+        Dim v_Samplepunkte_2_iFFT_maximum As Decimal = -1000000000000000000000D
         Dim Spannung_Betrag_lin_array_iFFT2_minimum As Decimal = 1000000000000000000000D
         Dim Spannung_Betrag_lin_array_iFFT2_maximum As Decimal = 0.000000000000000000001D
         Dim v_Samplepunkte_2_iFFT() As Decimal
