@@ -199,11 +199,11 @@ Partial Public Class Container_dBuV
         ReDim Preserve Amplitude_in_dBuV_verzerrt(UBound(Amplitude_in_dBuV_verzerrt) + 1)
         ReDim Preserve Phase_in_Grad_verzerrt(UBound(Phase_in_Grad_verzerrt) + 1)
         ' jetzt die Daten hinten anstückeln
-        For i = Nyquist + 2 To UBound(Amplitude_in_dBuV_verzerrt) - 1
-            Amplitude_in_dBuV_verzerrt(i) = Daten_zu_Spiegeldaten_Amplitude(i - (Nyquist + 2))
+        For i = (UBound(Amplitude_in_dBuV_verzerrt) + 1) \ 2 + 1 To UBound(Amplitude_in_dBuV_verzerrt) - 1
+            Amplitude_in_dBuV_verzerrt(i) = Amplitude_in_dBuV_verzerrt(UBound(Amplitude_in_dBuV_verzerrt) + 1 - i)
             ' Mirrored bins take the negated phase so that the spectrum is conjugate-symmetric and
             ' the inverse transform comes out real.
-            Phase_in_Grad_verzerrt(i) = Daten_zu_Spiegeldaten_Phase_in_Grad(i - (Nyquist + 2)) * (-1)
+            Phase_in_Grad_verzerrt(i) = Phase_in_Grad_verzerrt(UBound(Phase_in_Grad_verzerrt) + 1 - i) * (-1)
         Next
         Amplitude_in_dBuV_verzerrt(UBound(Amplitude_in_dBuV_verzerrt)) = Amplitude_in_dBuV_verzerrt(1)
         Phase_in_Grad_verzerrt(UBound(Phase_in_Grad_verzerrt)) = Phase_in_Grad_verzerrt(1) * (-1)
