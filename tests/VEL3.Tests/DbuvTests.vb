@@ -566,6 +566,15 @@ Public Class DbuvTests
         c.Berechne_Damping_Button.PerformClick()
         Dim d = Knoten(c, 3, "dm_damp_dl.lim")
         Assert.Equal({-5D, 15D, -15D}, {2D, 3D, 4D}.Select(Function(x) CDec(d.y1_data_Node(Array.IndexOf(d.x_data_Node, x)))))
+        ' the limit edges on the measured 1 and 5 MHz add no points: each frequency once, ascending
+        Assert.Equal({1D, 2D, 3D, 4D, 5D}, CType(d.x_data_Node, Decimal()))
+        ' a limit of one sloped segment (50 to 60 dBuV, log f): 56.83 - 40 at 3 MHz
+        Antworte(Datei("ds.lim", "Limit Line for VEL3" & vbLf & "x" & vbLf & "c" & vbLf & "1" & vbTab & "50" & vbLf & "5" & vbTab & "60" & vbLf & "-" & vbLf & "#end" & vbLf))
+        c.öffner_Grenzwert_Daten_ToolStripMenuItem.PerformClick()
+        Klick(c, r)
+        c.CalculateDToolStripMenuItem.PerformClick()
+        c.Berechne_Damping_Button.PerformClick()
+        Assert.Equal(16.83, CDbl(Knoten(c, 3, "dm_damp_ds.lim").y1_data_Node(2)), 2)
         Klick(c, r)
         c.ReduziereDatenpunkteToolStripMenuItem.PerformClick()
         c.reduziere_Span_in_Punkten_TextBox.Text = "0"
@@ -590,6 +599,59 @@ Public Class DbuvTests
         Dim n As My_dBuV_Node = c.TreeView_dBuV.Nodes(3).LastNode
         Assert.Equal({1D, 2D, 4D, 10D, 12D}, CType(n.x_data_Node, Decimal()))
         Assert.Equal({50D, 90D, 70D, 65D, 20D}, CType(n.y1_data_Node, Decimal()))
+    End Sub
+
+    ' reduce a result to the frequencies of a user file given in kHz
+    <Fact>
+    Public Sub Punkte_reduzieren_auf_Frequenzen_aus_Datei()
+        Dim c = Fenster()
+        Antworte(Fdd("uf.fdd", 50, 60, 40, 70, 45), Datei("uf.txt", "# kHz" & vbLf & "1500" & vbLf & "2000" & vbLf & "2500" & vbLf & "3000" & vbLf & "4500" & vbLf))
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        Klick(c, Knoten(c, 3, "uf"))
+        c.ReduziereDatenpunkteToolStripMenuItem.PerformClick()
+        c.user_file_with_frequency_points_RadioButton.PerformClick()
+        c.reduziere_Span_in_Punkten_TextBox.Text = "0"
+        c.Reduziere_Daren_Ergebniss_Start_Button.PerformClick()
+        Assert.Equal({1.5D, 2D, 2.5D, 3D, 4.5D}, CType(CType(c.TreeView_dBuV.Nodes(3).LastNode, My_dBuV_Node).x_data_Node, Decimal()))
+    End Sub
+
+    ' A-B of results of different length: A (1..4 MHz) is interpolated onto B's 2.5 MHz between
+    ' its 60 dBuV at 2 MHz and 40 dBuV at 3 MHz (log f)
+    <Fact>
+    Public Sub Ergebnisse_verschiedener_Laenge_abziehen()
+        Dim c = Fenster()
+        Dim b = Fdd("lb.fdd", 0, 0, 0)
+        File.WriteAllText(b, File.ReadAllText(b).Replace(vbCrLf & "2" & vbTab, vbCrLf & "2.5" & vbTab))
+        Antworte(Fdd("la.fdd", 40, 60, 40, 60), b)
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        Klick(c, Knoten(c, 3, "la"))
+        Klick(c, Knoten(c, 3, "lb"), True)
+        Im_Dialog(Of dbuV_Mathe_Frequenzsignale_Form)(Sub(f)
+                                                           f.ComboBox1.SelectedItem = "A-B"
+                                                           f.calculate_Button.PerformClick()
+                                                       End Sub)
+        c.MathToolStripMenuItem.PerformClick()
+        Assert.Equal(48.99, CDbl(Knoten(c, 3, "la_minus_lb").y1_data_Node(1)), 2)
+    End Sub
+
+    ' inverse FFT of stored 8-point single shots: bin 2 is mirrored as bin 1 is, so a line in
+    ' bin 2 gives the same peak in time as the same line in bin 1
+    <Fact>
+    Public Sub Inverse_FFT_einer_Single_Shot_Datei()
+        Dim c = Fenster()
+        Dim s = {Fdd("s1.fdd", -200, 120, -200, -200, -200, -200, -200, -200), Fdd("s2.fdd", -200, -200, 120, -200, -200, -200, -200, -200)}
+        For Each p In s
+            File.WriteAllText(p, File.ReadAllText(p).Replace("scan settings", "single shot settings"))
+        Next
+        Antworte(s)
+        For Each n In {"s1", "s2"}
+            c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+            Klick(c, Knoten(c, 3, n))
+            c.Invers_FFT_ToolStripMenuItem.PerformClick()
+        Next
+        Dim t = c.TreeView_dBuV.Nodes(0).Nodes.Cast(Of My_dBuV_Node).Select(Function(k) CDbl(CType(k.y1_data_Node, Decimal()).Max())).ToArray()
+        Assert.Equal(t(0), t(1), 6)
     End Sub
 
     ' time plot: CST clipboard text, marker by double click, zoom by dragging with the left button, SVG file
