@@ -157,6 +157,9 @@ Public Class DbuvTests
         Klick(c, s)
         Klick(c, d, True)
         c.erstelle_Zeit_Daten_ToolStripMenuItem.PerformClick()
+        ' an empty repeat count makes no node and no error
+        c.repeat_Zeitsignal_TextBox.Text = ""
+        c.Repeat_Zeit_Signal_Button1.PerformClick()
         c.repeat_Zeitsignal_TextBox.Text = "2"
         c.Repeat_Zeit_Signal_Button1.PerformClick()
         Klick(c, s)
