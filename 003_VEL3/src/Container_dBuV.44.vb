@@ -92,11 +92,14 @@ Partial Public Class Container_dBuV
                         multiplikations_faktor = 0.000001
                     End If
                 Next i
-                ' This check runs last, so it overrides the two above. It matches any X/Unit line
-                ' containing "Hz".
+                ' This check runs last, so it overrides the two above. An X/Unit line containing
+                ' "MHz" keeps the values, any other X/Unit line containing "Hz" scales by 1e-6.
                 For i = 1 To start_Line
                     If InStr(tmp_array_string(i), "X/Unit") <> 0 Then
-                        If InStr(tmp_array_string(i), "Hz") <> 0 Then
+                        If InStr(tmp_array_string(i), "MHz") <> 0 Then
+                            multiplikations_faktor = 1
+                            Exit For
+                        ElseIf InStr(tmp_array_string(i), "Hz") <> 0 Then
                             multiplikations_faktor = 0.000001
                             Exit For
                         End If
