@@ -106,13 +106,13 @@ Partial Public Class Container_dBuV
 
                     If SignalFrequenz_Array.x_data_Node(i) * 1000000.0 = 0 Then
 
-                        sw.WriteLine("V" & i + 1 & " 1 " & 10 + i & " " & 0.000001 * 10 ^ (CDbl(SignalFrequenz_Array.y1_data_Node(i)) / 20))
+                        sw.WriteLine("V" & i + 1 & " 1 " & If(i = UBound(SignalFrequenz_Array.x_data_Node), 2, 10 + i) & " " & 0.000001 * 10 ^ (CDbl(SignalFrequenz_Array.y1_data_Node(i)) / 20))
 
                     ElseIf SignalFrequenz_Array.x_data_Node(i) = 0.000000000001 Then '0.000001 ^ 2 sind f?r correkte Zweitopkopplung
 
                         ' The 1e-12 marker becomes a zero-amplitude source at 1e-6 Hz, so it adds
                         ' no voltage. The exact equality only matches that precise double.
-                        sw.WriteLine("V" & i + 1 & " 1 " & 10 + i & " SINE(0 0 " & SignalFrequenz_Array.x_data_Node(i) * 1000000.0 & " 0 0 0" & ")")
+                        sw.WriteLine("V" & i + 1 & " 1 " & If(i = UBound(SignalFrequenz_Array.x_data_Node), 2, 10 + i) & " SINE(0 0 " & SignalFrequenz_Array.x_data_Node(i) * 1000000.0 & " 0 0 0" & ")")
 
                     Else
 
@@ -120,7 +120,7 @@ Partial Public Class Container_dBuV
                         ' 10^(dB/20) is in µV, times 1e-6 gives volts, and times Sqrt(2) turns RMS
                         ' into amplitude: 60 dBµV is 1 mV, about 1.414 mV peak. Adding 90 degrees
                         ' makes the SINE a cosine.
-                        sw.WriteLine("V" & i + 1 & " 1 " & 10 + i & " SINE(0 " & (Sqrt(2) * 0.000001 * 10 ^ (CDbl(SignalFrequenz_Array.y1_data_Node(i)) / 20)) & " " & SignalFrequenz_Array.x_data_Node(i) * 1000000.0 & " 0 0 " & SignalFrequenz_Array.y2_data_Node(i) + 90 & ")") ' Sqrt(2) f?r AVG Traceee kein Sqrt(2)
+                        sw.WriteLine("V" & i + 1 & " 1 " & If(i = UBound(SignalFrequenz_Array.x_data_Node), 2, 10 + i) & " SINE(0 " & (Sqrt(2) * 0.000001 * 10 ^ (CDbl(SignalFrequenz_Array.y1_data_Node(i)) / 20)) & " " & SignalFrequenz_Array.x_data_Node(i) * 1000000.0 & " 0 0 " & SignalFrequenz_Array.y2_data_Node(i) + 90 & ")") ' Sqrt(2) f?r AVG Traceee kein Sqrt(2)
 
                     End If
                 ' Select Case takes the first match, so Case 0 is tested before this case.
@@ -166,14 +166,14 @@ Partial Public Class Container_dBuV
 
                     If SignalFrequenz_Array.x_data_Node(i) * 1000000.0 = 0 Then
 
-                        sw.WriteLine("V" & i + 1 & " 1 " & 10 + i & " " & 0.000001 * 10 ^ (CDbl(SignalFrequenz_Array.y1_data_Node(i)) / 20))
+                        sw.WriteLine("V" & i + 1 & " 1 " & If(i = UBound(SignalFrequenz_Array.x_data_Node), 2, 10 + i) & " " & 0.000001 * 10 ^ (CDbl(SignalFrequenz_Array.y1_data_Node(i)) / 20))
 
                     Else
 
                         ' "0" + 90 evaluates numerically to 90, so every source is a cosine with
                         ' zero phase. This variant has no 1e-12 check, so such a point gets its
                         ' full amplitude.
-                        sw.WriteLine("V" & i + 1 & " 1 " & 10 + i & " SINE(0 " & (Sqrt(2) * 0.000001 * 10 ^ (CDbl(SignalFrequenz_Array.y1_data_Node(i)) / 20)) & " " & SignalFrequenz_Array.x_data_Node(i) * 1000000.0 & " 0 0 " & "0" + 90 & ")") ' Sqrt(2) f?r AVG Traceee kein Sqrt(2)
+                        sw.WriteLine("V" & i + 1 & " 1 " & If(i = UBound(SignalFrequenz_Array.x_data_Node), 2, 10 + i) & " SINE(0 " & (Sqrt(2) * 0.000001 * 10 ^ (CDbl(SignalFrequenz_Array.y1_data_Node(i)) / 20)) & " " & SignalFrequenz_Array.x_data_Node(i) * 1000000.0 & " 0 0 " & "0" + 90 & ")") ' Sqrt(2) f?r AVG Traceee kein Sqrt(2)
 
                     End If
                 Case UBound(SignalFrequenz_Array.x_data_Node, 1)
