@@ -118,11 +118,11 @@ Partial Public Class Container_dBuV
                     If SignalFrequenz_Array.x_data_Node(i) * 1000000.0 = 0 Then
                         ' As in the average export, a zero first frequency gives a plain DC value
                         ' taken from y3_data_Node.
-                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & CStr(10 + i) & " " & CStr(10 ^ -6 * Pow(10, CDbl(SignalFrequenz_Array.y3_data_Node(i)) / 20)))
+                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & If(i = UBound(SignalFrequenz_Array.x_data_Node), "2", CStr(10 + i)) & " " & CStr(10 ^ -6 * Pow(10, CDbl(SignalFrequenz_Array.y3_data_Node(i)) / 20)))
                     Else
                         ' This uses the same chain, scaling and DC rule as the average export. The
                         ' amplitude comes from y3_data_Node, the RMS values named in the header.
-                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & CStr(10 + i) & " SINE(0 " & CStr(Sqrt(2) * 10 ^ -6 * Pow(10, CDbl(SignalFrequenz_Array.y3_data_Node(i)) / 20)) & " " & CStr(SignalFrequenz_Array.x_data_Node(i) * 1000000.0) & " 0 0 " & CStr(CDbl("0") + 90) & ")")
+                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & If(i = UBound(SignalFrequenz_Array.x_data_Node), "2", CStr(10 + i)) & " SINE(0 " & CStr(Sqrt(2) * 10 ^ -6 * Pow(10, CDbl(SignalFrequenz_Array.y3_data_Node(i)) / 20)) & " " & CStr(SignalFrequenz_Array.x_data_Node(i) * 1000000.0) & " 0 0 " & CStr(CDbl("0") + 90) & ")")
 
                     End If
                 Case UBound(SignalFrequenz_Array.x_data_Node)
@@ -391,12 +391,12 @@ Partial Public Class Container_dBuV
                     If SignalFrequenz_Array.x_data_Node(i) * 1000000.0 = 0 Then
                         ' As in the average export, a zero first frequency gives a plain DC value
                         ' taken from y4_data_Node.
-                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & CStr(10 + i) & " " & CStr(10 ^ -6 * Pow(10, CDbl(SignalFrequenz_Array.y4_data_Node(i)) / 20)))
+                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & If(i = UBound(SignalFrequenz_Array.x_data_Node), "2", CStr(10 + i)) & " " & CStr(10 ^ -6 * Pow(10, CDbl(SignalFrequenz_Array.y4_data_Node(i)) / 20)))
                     Else
                         ' This uses the same chain, scaling and DC rule as the average export. The
                         ' amplitude comes from y4_data_Node, the quasi-peak values named in the
                         ' header.
-                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & CStr(10 + i) & " SINE(0 " & CStr(Sqrt(2) * 10 ^ -6 * Pow(10, CDbl(SignalFrequenz_Array.y4_data_Node(i)) / 20)) & " " & CStr(SignalFrequenz_Array.x_data_Node(i) * 1000000.0) & " 0 0 " & CStr(CDbl("0") + 90) & ")")
+                        Datei.WriteLine("V" & CStr(i + 1) & " 1 " & If(i = UBound(SignalFrequenz_Array.x_data_Node), "2", CStr(10 + i)) & " SINE(0 " & CStr(Sqrt(2) * 10 ^ -6 * Pow(10, CDbl(SignalFrequenz_Array.y4_data_Node(i)) / 20)) & " " & CStr(SignalFrequenz_Array.x_data_Node(i) * 1000000.0) & " 0 0 " & CStr(CDbl("0") + 90) & ")")
 
                     End If
                 Case UBound(SignalFrequenz_Array.x_data_Node)
