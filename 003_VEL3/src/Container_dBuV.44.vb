@@ -45,7 +45,7 @@ Partial Public Class Container_dBuV
 
                 'start hser data line suchen
                 Dim start_Line As Integer = 0
-                For i = 0 To 50
+                For i = 0 To Math.Min(50, UBound(tmp_array_string))
                     X_wert = tmp_array_string(i).Split(faktor_Zahlen_in_Datei, StringSplitOptions.RemoveEmptyEntries)
                     If UBound(X_wert) >= 2 Then
                         If IsNumeric(X_wert(0)) And IsNumeric(X_wert(1)) And IsNumeric(X_wert(2)) Then
@@ -291,7 +291,7 @@ Partial Public Class Container_dBuV
 
                 'start hser data line suchen
                 Dim start_Line As Integer = 0
-                For i = 0 To 50
+                For i = 0 To Math.Min(50, UBound(tmp_array_string))
                     X_wert = tmp_array_string(i).Split(faktor_Zahlen_in_Datei, StringSplitOptions.RemoveEmptyEntries)
                     If UBound(X_wert) >= 2 Then
                         If IsNumeric(X_wert(0)) And IsNumeric(X_wert(1)) And IsNumeric(X_wert(2)) Then
