@@ -378,6 +378,16 @@ Public Class DbuvTests
         Assert.All(CType(n.y1_data_Node, Decimal()), Sub(y) Assert.Equal(60.0, CDbl(y), 6))
     End Sub
 
+    ' CST XY data whose X/Unit line says MHz: the frequencies are kept in MHz
+    <Fact>
+    Public Sub Ergebnisse_CST_X_Unit_MHz()
+        Dim c = Fenster()
+        Dim kopf = {"CST XY Data Exchange Format V2", "Curvelabel = S", "Plot type = Complex", "X/Unit = MHz"}.Concat(Enumerable.Repeat("", 16))
+        Clipboard.SetText(String.Join(vbLf, kopf.Concat(Enumerable.Range(1, 12).Select(Function(i) i & vbTab & "0.001" & vbTab & "0"))) & vbLf)
+        c.CSTData_dBuV_FromClipboardToolStripMenuItem.PerformClick()
+        Assert.Equal(Enumerable.Range(1, 12).Select(Function(i) CDec(i)), CType(CType(c.TreeView_dBuV.Nodes(3).LastNode, My_dBuV_Node).x_data_Node, Decimal()))
+    End Sub
+
     ' limit lines: open two .lim files, min of both, save one and read it back, delete
     <Fact>
     Public Sub Grenzwerte()
@@ -552,6 +562,28 @@ Public Class DbuvTests
         c.ToLTSpiceDataForPlotSettingsToolStripMenuItem.PerformClick()
         Dim ein = Space(12) & "Line: ""dB"" 4 0 "
         Assert.Equal(kopf.Concat({ein & "(1000000,1000) (2000000,10000) ", ein & "(2000000,10000) (3000000,100) ", "   }", "}"}), File.ReadAllLines(plt_neu))
+    End Sub
+
+    ' LTspice TD export (peak): a DC first point of 60 dBuV (linear f axis) is 1 mV; a one-point result closes on pin 2
+    <Fact>
+    Public Sub Ergebnisse_TD_Export_DC_und_ein_Punkt()
+        Dim c = Fenster()
+        c.RadioButton_dBuV_Ergebniss_lin.Checked = True
+        Dim dc = Fdd("td_dc.fdd", 60, 80)
+        File.WriteAllText(dc, File.ReadAllText(dc).Replace(vbCrLf & "1" & vbTab, vbCrLf & "0" & vbTab))
+        Antworte(dc, Fdd("td_eins.fdd", 60))
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        For Each n In {"td_dc", "td_eins"}
+            File.Delete(Path.Combine(Ordner, n & ".lib"))
+            Klick(c, Knoten(c, 3, n))
+            c.diskrete_Quellen_paralell_ToolStripMenuItem1.PerformClick()
+            c.RadioButton_peak_TD_Sim.Checked = True
+            Antworte(Path.Combine(Ordner, n & ".lib"))
+            c.f_Source_for_TD_simulation_export_Start_Button6.PerformClick()
+        Next
+        Assert.Equal("V1 1 10 0.001", File.ReadAllLines(Path.Combine(Ordner, "td_dc.lib"))(7))
+        Assert.StartsWith("V1 1 2 SINE(0 0.00141421356", File.ReadAllLines(Path.Combine(Ordner, "td_eins.lib"))(7))
     End Sub
 
     ' damping against a 55 dBuV limit line (1..5 MHz), and reducing the result to 10 points
