@@ -205,7 +205,7 @@ Kopie_Ende:
                 ' reported and the loop goes on with the next id. The message names the id that
                 ' failed.
                 For i = 0 To UBound(FFT_Prozess_Id) - 1
-                Try
+                    Try
 
                         Nachricht_short_text_dBuv = "send kill to process : " & FFT_Prozess_Id(i)
                         Nachricht_full_text_dBuv = "send kill to process : " & FFT_Prozess_Id(i)
@@ -214,14 +214,14 @@ Kopie_Ende:
                         Dim Proces As Process = Process.GetProcessById(FFT_Prozess_Id(i))
                         Proces.Kill()
 
-                Catch ex As Exception
+                    Catch ex As Exception
 
-                    Nachricht_short_text_dBuv = "process can't kill.." & FFT_Prozess_Id(i)
-                    Nachricht_full_text_dBuv = "process can't kill.." & FFT_Prozess_Id(i)
-                    Nachricht_symbol_dBuv = 5
-                    Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
+                        Nachricht_short_text_dBuv = "process can't kill.." & FFT_Prozess_Id(i)
+                        Nachricht_full_text_dBuv = "process can't kill.." & FFT_Prozess_Id(i)
+                        Nachricht_symbol_dBuv = 5
+                        Meine_Nachricht_dBuV(Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
 
-                End Try
+                    End Try
                 Next
 
             End If

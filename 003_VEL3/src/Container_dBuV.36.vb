@@ -83,12 +83,8 @@ weiter_1:
                 Dim repeat_y_data() As Decimal = Nothing
 
                 ' The same count is appended to the new node's name, e.g. "Sig_repeat_3".
-                Dim repeat_zeit As Integer
-                Try
-                    repeat_zeit = CInt(repeat_Zeitsignal_TextBox.Text)
-                Catch ex As Exception
-                    Exit Sub
-                End Try
+                If Not IsNumeric(repeat_Zeitsignal_TextBox.Text) Then Exit Sub
+                Dim repeat_zeit As Integer = CInt(repeat_Zeitsignal_TextBox.Text)
 
                 repeat_Zeit_Signal_(repeat_zeit, repeat_knoten, repeat_x_data, repeat_y_data)
 

@@ -72,7 +72,7 @@ Module Module_Berechne_FFT
 
                 For k As Double = Array_Start To Array_Ende
                     c = ((2 * Math.PI) * (k - Array_Start)) / Array_Size
-                    c = 1 - (0.42 - 0.5 * Math.Cos((2 * Math.PI) * (k - Array_Start) / Array_Size) + 0.08 * Math.Cos((4 * Math.PI) * (k - Array_Start) / Array_Size))
+                    c = 0.58 + 0.5 * Math.Cos((2 * Math.PI) * (k - Array_Start) / Array_Size) - 0.08 * Math.Cos((4 * Math.PI) * (k - Array_Start) / Array_Size)
                     c = 1 - c
                     Fenster_Real_in((k - Array_Start)) = c * SignalTimeNewSample_Array(k, 1)
                     Fenster_Imag_in((k - Array_Start)) = 0
@@ -656,7 +656,7 @@ Module Module_Berechne_FFT
                 For k As Double = Array_Start To Array_Ende
                     Container_dBuV.ProgressBar1_dBuV.Value = k
                     c = ((2 * Math.PI) * (k - Array_Start)) / Array_Size
-                    c = 1 - (0.42 - 0.5 * Math.Cos((2 * Math.PI) * (k - Array_Start) / Array_Size) + 0.08 * Math.Cos((4 * Math.PI) * (k - Array_Start) / Array_Size))
+                    c = 0.58 + 0.5 * Math.Cos((2 * Math.PI) * (k - Array_Start) / Array_Size) - 0.08 * Math.Cos((4 * Math.PI) * (k - Array_Start) / Array_Size)
                     c = 1 - c
                     Fenster_Real_in((k - Array_Start)) = c * y_SignalTimeNewSample_Array(k)
                     Fenster_Imag_in((k - Array_Start)) = 0
