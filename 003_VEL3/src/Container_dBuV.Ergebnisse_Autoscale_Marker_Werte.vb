@@ -25,7 +25,7 @@ Partial Public Class Container_dBuV
         ' The menu text is the only cursor state. "cursor on" means cursor mode is off and the
         ' item offers to switch it on. Double-clicks are ignored in this state.
         marker_ToolStripMenuItem_dBuV_Ergebnisse.Text = "cursor on"
-        Dim akt_MDI_Child As My_dBuV_Node
+        Dim akt_Ergebnis_Knoten As My_dBuV_Node
 
 
         ' The array starts with one empty slot. Each match fills the last slot and then appends a
@@ -34,14 +34,14 @@ Partial Public Class Container_dBuV
         Dim selektierte_Knoten(0) As My_dBuV_Node
         If TreeView_dBuV.Nodes.Count <> 0 Then
             If TreeView_dBuV.Nodes.Item(3).BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then    'wenn nur ein Knten selektiert wurde(Hauptknoten)
-                For Each akt_MDI_Child In TreeView_dBuV.Nodes.Item(3).Nodes
-                    selektierte_Knoten(UBound(selektierte_Knoten)) = akt_MDI_Child
+                For Each akt_Ergebnis_Knoten In TreeView_dBuV.Nodes.Item(3).Nodes
+                    selektierte_Knoten(UBound(selektierte_Knoten)) = akt_Ergebnis_Knoten
                     ReDim Preserve selektierte_Knoten(UBound(selektierte_Knoten) + 1)
                 Next
             Else    'wenn Unterknoten selektiert wurde
-                For Each akt_MDI_Child In TreeView_dBuV.Nodes.Item(3).Nodes
-                    If akt_MDI_Child.BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then
-                        selektierte_Knoten(UBound(selektierte_Knoten)) = akt_MDI_Child
+                For Each akt_Ergebnis_Knoten In TreeView_dBuV.Nodes.Item(3).Nodes
+                    If akt_Ergebnis_Knoten.BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then
+                        selektierte_Knoten(UBound(selektierte_Knoten)) = akt_Ergebnis_Knoten
                         ReDim Preserve selektierte_Knoten(UBound(selektierte_Knoten) + 1)
                     End If
                 Next
@@ -254,18 +254,18 @@ Partial Public Class Container_dBuV
 
         Dim selektierte_Knoten(0) As My_dBuV_Node
 
-        Dim akt_MDI_Child As My_dBuV_Node
+        Dim akt_Ergebnis_Knoten As My_dBuV_Node
         ' The measurement set must match the one used when cursor mode was entered, or the result
         ' arrays will not line up with the chart.
         If TreeView_dBuV.Nodes.Item(3).BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then    'wenn nur ein Knoten selektiert wurde(Hauptknoten)
-            For Each akt_MDI_Child In TreeView_dBuV.Nodes.Item(3).Nodes
-                selektierte_Knoten(UBound(selektierte_Knoten)) = akt_MDI_Child
+            For Each akt_Ergebnis_Knoten In TreeView_dBuV.Nodes.Item(3).Nodes
+                selektierte_Knoten(UBound(selektierte_Knoten)) = akt_Ergebnis_Knoten
                 ReDim Preserve selektierte_Knoten(UBound(selektierte_Knoten) + 1)
             Next
         Else    'wenn Unterknoten selektiert wurde
-            For Each akt_MDI_Child In TreeView_dBuV.Nodes.Item(3).Nodes
-                If akt_MDI_Child.BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then
-                    selektierte_Knoten(UBound(selektierte_Knoten)) = akt_MDI_Child
+            For Each akt_Ergebnis_Knoten In TreeView_dBuV.Nodes.Item(3).Nodes
+                If akt_Ergebnis_Knoten.BackColor = Knoten_Selektiert_Back_Farbe_dBuV Then
+                    selektierte_Knoten(UBound(selektierte_Knoten)) = akt_Ergebnis_Knoten
                     ReDim Preserve selektierte_Knoten(UBound(selektierte_Knoten) + 1)
                 End If
             Next

@@ -315,7 +315,7 @@ Partial Public Class Container_dBuV
         Dim Punkt_x As Double
         Dim punkt_x_neu As Double
         Dim Zaehler As Double
-        Dim SubleFrequenz_Array_neu(,) As Object
+        Dim korrigiertes_SignalFrequenz_Array(,) As Object
         Dim Counter As Single
         Dim Counter_j As Single
 
@@ -360,7 +360,7 @@ Partial Public Class Container_dBuV
 
         ElseIf Transducer_file_RadioButton.Checked Then
 
-            ReDim SubleFrequenz_Array_neu(2, 0)
+            ReDim korrigiertes_SignalFrequenz_Array(2, 0)
             Dim Transducer_Array(,) As Object = TreeView_dBuV.Nodes(1).Nodes(1).Tag
 
             'Progressbar
@@ -428,10 +428,10 @@ Partial Public Class Container_dBuV
                             'normaler Korrektur wert ... 
                             punkt_x_neu = (((Transducer_Array(1, Counter_j + 1) - Transducer_Array(1, Counter_j)) / (Transducer_Array(0, Counter_j + 1) - Transducer_Array(0, Counter_j)) * (SignalFrequenz_Array(0, Counter) - Transducer_Array(0, Counter_j))) + Transducer_Array(1, Counter_j))
 
-                            SubleFrequenz_Array_neu(0, UBound(SubleFrequenz_Array_neu, 2)) = SignalFrequenz_Array(0, Counter)
-                            SubleFrequenz_Array_neu(1, UBound(SubleFrequenz_Array_neu, 2)) = SignalFrequenz_Array(1, Counter) - punkt_x_neu
-                            SubleFrequenz_Array_neu(2, UBound(SubleFrequenz_Array_neu, 2)) = SignalFrequenz_Array(2, Counter) - punkt_x_neu
-                            ReDim Preserve SubleFrequenz_Array_neu(2, UBound(SubleFrequenz_Array_neu, 2) + 1)
+                            korrigiertes_SignalFrequenz_Array(0, UBound(korrigiertes_SignalFrequenz_Array, 2)) = SignalFrequenz_Array(0, Counter)
+                            korrigiertes_SignalFrequenz_Array(1, UBound(korrigiertes_SignalFrequenz_Array, 2)) = SignalFrequenz_Array(1, Counter) - punkt_x_neu
+                            korrigiertes_SignalFrequenz_Array(2, UBound(korrigiertes_SignalFrequenz_Array, 2)) = SignalFrequenz_Array(2, Counter) - punkt_x_neu
+                            ReDim Preserve korrigiertes_SignalFrequenz_Array(2, UBound(korrigiertes_SignalFrequenz_Array, 2) + 1)
                             ' A frequency equal to a shared curve point takes the lower segment
                             ' only, so each signal point is written once.
                             Exit For
@@ -443,15 +443,15 @@ Partial Public Class Container_dBuV
             Next
 
             'gib die array neu
-            If SubleFrequenz_Array_neu.Length > 3 Then
+            If korrigiertes_SignalFrequenz_Array.Length > 3 Then
                 ' Length > 3 means at least one point was stored besides the spare column. Three
                 ' rows with only the spare column give a length of exactly 3.
-                ReDim Preserve SubleFrequenz_Array_neu(2, UBound(SubleFrequenz_Array_neu, 2) - 1) 'das letzte wahr eine doubl setzung
-                ReDim SignalFrequenz_Array(2, UBound(SubleFrequenz_Array_neu, 2))
+                ReDim Preserve korrigiertes_SignalFrequenz_Array(2, UBound(korrigiertes_SignalFrequenz_Array, 2) - 1) 'das letzte wahr eine doubl setzung
+                ReDim SignalFrequenz_Array(2, UBound(korrigiertes_SignalFrequenz_Array, 2))
                 ' The parameter is ByRef, so the caller's variable now refers to the shorter,
                 ' corrected array. If no point matched, the branch above is skipped and the caller
                 ' keeps the uncorrected array.
-                SignalFrequenz_Array = SubleFrequenz_Array_neu
+                SignalFrequenz_Array = korrigiertes_SignalFrequenz_Array
             End If
 
             'begin setzte die Endwerte begin ausgabe        
