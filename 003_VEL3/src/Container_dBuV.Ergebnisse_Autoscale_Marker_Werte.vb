@@ -49,12 +49,11 @@ Partial Public Class Container_dBuV
 
             If selektierte_Knoten(0) IsNot Nothing Then
 
-                ' x_Min and x_Max work the other way round from their names. x_Min starts low and
-                ' collects the highest end frequency of all measurements. x_Max starts high and
-                ' collects the lowest start frequency. That is why the minimum frequency box is
-                ' later filled from x_Max.
-                Dim x_Min As Double = -1.0
-                Dim x_Max As Double = 1000000000000000000000.0
+                ' groesste_End_Frequenz starts low and collects the highest end frequency of all
+                ' measurements. kleinste_Start_Frequenz starts high and collects the lowest start
+                ' frequency.
+                Dim groesste_End_Frequenz As Double = -1.0
+                Dim kleinste_Start_Frequenz As Double = 1000000000000000000000.0
                 Dim y_Max As Double = -1000000000000000000000.0
                 Dim y_Min As Double = 1000000000000000000000.0
                 Dim a_Wert As Decimal
@@ -79,14 +78,14 @@ Partial Public Class Container_dBuV
                         a_Wert = selektierte_Knoten(i).x_data_Node(index - 1)
                     End If
 
-                    If x_Min < a_Wert Then
-                        x_Min = a_Wert
+                    If groesste_End_Frequenz < a_Wert Then
+                        groesste_End_Frequenz = a_Wert
                     End If
                     ' The first sample is taken as the lowest frequency, which again assumes
                     ' ascending x data.
                     b_Wert = selektierte_Knoten(i).x_data_Node(LBound(selektierte_Knoten(i).x_data_Node))
-                    If x_Max > b_Wert Then
-                        x_Max = b_Wert
+                    If kleinste_Start_Frequenz > b_Wert Then
+                        kleinste_Start_Frequenz = b_Wert
                     End If
 
                     ' Only detectors that are switched on widen the level range. With none
@@ -129,8 +128,8 @@ Partial Public Class Container_dBuV
 
                 ' A zero start frequency would make Math.Log10 in the logarithmic pixel mapping
                 ' return negative infinity.
-                If x_Max = 0 Then
-                    x_Max = 1 * 10 ^ -12
+                If kleinste_Start_Frequenz = 0 Then
+                    kleinste_Start_Frequenz = 1 * 10 ^ -12
                 End If
 
                 ' A flat or empty level range would give a zero-height axis. For example, a flat
@@ -149,12 +148,12 @@ Partial Public Class Container_dBuV
                 If was_zoom = "xy" Then  'autoscale
                     TextBox_dBuV_Ergebnisse_Amplitue_min.Text = my_round(y_Min, "ab", 1.0).ToString
                     TextBox_dBuV_Ergebnisse_Amplitue_max.Text = my_round(y_Max, "auf", 1.0).ToString
-                    TextBox_dBuV_Ergebnisse_Frequenz_min.Text = my_round(x_Max, "ab", 1.0).ToString
-                    TextBox_dBuV_Ergebnisse_Frequenz_max.Text = my_round(x_Min, "auf", 1.0).ToString
+                    TextBox_dBuV_Ergebnisse_Frequenz_min.Text = my_round(kleinste_Start_Frequenz, "ab", 1.0).ToString
+                    TextBox_dBuV_Ergebnisse_Frequenz_max.Text = my_round(groesste_End_Frequenz, "auf", 1.0).ToString
                 End If
                 If was_zoom = "x" Then    'autoscale x
-                    TextBox_dBuV_Ergebnisse_Frequenz_min.Text = my_round(x_Max, "ab", 1.0).ToString
-                    TextBox_dBuV_Ergebnisse_Frequenz_max.Text = my_round(x_Min, "auf", 1.0).ToString
+                    TextBox_dBuV_Ergebnisse_Frequenz_min.Text = my_round(kleinste_Start_Frequenz, "ab", 1.0).ToString
+                    TextBox_dBuV_Ergebnisse_Frequenz_max.Text = my_round(groesste_End_Frequenz, "auf", 1.0).ToString
                 End If
                 If was_zoom = "y" Then    'autoscale y
                     TextBox_dBuV_Ergebnisse_Amplitue_min.Text = my_round(y_Min, "ab", 1.0).ToString
