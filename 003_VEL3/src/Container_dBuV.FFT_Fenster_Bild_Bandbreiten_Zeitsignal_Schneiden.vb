@@ -92,14 +92,14 @@ Partial Public Class Container_dBuV
         ''Kaiser alpha=6 - Fensterfunktion
         If Kaiser6_show_FFT_Winow_CheckBox.Checked = True Then
             Dim alpha As Single = 6
-            Dim faktorenzömer, faktornenner_io As Double
+            Dim faktorzaehler_io, faktornenner_io As Double
             For x = 0 To laenge - 1
                 ' The square-root argument is exactly 0 at both ends and approaches 1 in the
                 ' middle, where numerator and denominator get the same argument and the ratio
                 ' nears 1. VB's / is floating division, so 2 * x / (laenge - 1) is not truncated.
-                faktorenzömer = io_calc(alpha * Math.PI * Math.Sqrt(1 - (((2 * x / (laenge - 1)) - 1) * ((2 * x / (laenge - 1)) - 1))))
+                faktorzaehler_io = io_calc(alpha * Math.PI * Math.Sqrt(1 - (((2 * x / (laenge - 1)) - 1) * ((2 * x / (laenge - 1)) - 1))))
                 faktornenner_io = io_calc(Math.PI * alpha)
-                faktornenner = faktorenzömer / faktornenner_io
+                faktornenner = faktorzaehler_io / faktornenner_io
                 y = faktornenner * p_box.Height
                 g.DrawArc(System.Drawing.Pens.Red, x, p_box.Height - y, 1, 1, 0, 360)
             Next
@@ -108,11 +108,11 @@ Partial Public Class Container_dBuV
         ''Kaiser alpha=18 - Fensterfunktion
         If Kaiser12_show_FFT_Winow_CheckBox.Checked = True Then
             Dim alpha As Single = 18
-            Dim faktorenzömer, faktornenner_io As Double
+            Dim faktorzaehler_io, faktornenner_io As Double
             For x = 0 To laenge - 1
-                faktorenzömer = io_calc(alpha * Math.PI * Math.Sqrt(1 - (((2 * x / (laenge - 1)) - 1) * ((2 * x / (laenge - 1)) - 1))))
+                faktorzaehler_io = io_calc(alpha * Math.PI * Math.Sqrt(1 - (((2 * x / (laenge - 1)) - 1) * ((2 * x / (laenge - 1)) - 1))))
                 faktornenner_io = io_calc(Math.PI * alpha)
-                faktornenner = faktorenzömer / faktornenner_io
+                faktornenner = faktorzaehler_io / faktornenner_io
                 y = faktornenner * p_box.Height
                 g.DrawArc(System.Drawing.Pens.MediumVioletRed, x, p_box.Height - y, 1, 1, 0, 360)
             Next

@@ -126,13 +126,13 @@ Partial Public Class Container_dBuV
         Dim y1_dB(0) As Decimal
         Dim y2_dB(0) As Decimal
         Dim nur_f_MHz_ohne_Offset As Boolean
-        Dim Commens_Zeile As Integer
+        Dim Transducer_Datei_Version As Integer
         Dim Zaehler_Normal_Daten As Integer
         '----------------------------------------
         Dim Einzelner_Datei_Knoten As My_dBuV_Node
         Dim Fehlerf As Exception
 
-        Commens_Zeile = 2
+        Transducer_Datei_Version = 2
         Zaehler_Normal_Daten = 5
         'version = 2  → (ohne Offset 3 Zahlenwerte) feste Kolonnen Breite 4 - 5 - 3 - 5
         'version = 3  →  (with Offset, 3 Zahlenwerte), feste Kolonnen Breite !! 4 - 5 - 4 - 5 
@@ -163,7 +163,7 @@ Partial Public Class Container_dBuV
             ' next line holds three numbers, three columns are read. Otherwise two columns are
             ' read without scaling.
             If InStr(File_stream(CounterFileStream), "[MHz]") Then
-                Commens_Zeile = 3
+                Transducer_Datei_Version = 3
                 Zaehler_Normal_Daten = CounterFileStream
                 '----------------------------------------------------------
                 sep_split = File_stream(CounterFileStream + 1).Split(seps, StringSplitOptions.RemoveEmptyEntries)
@@ -177,7 +177,7 @@ Partial Public Class Container_dBuV
             End If
         Next
         '----------------------------------------------------------
-        If Commens_Zeile = 2 Then
+        If Transducer_Datei_Version = 2 Then
 
             'Version = 2 = feste Kolonnenbreite : kein Offset, 3 Zhalenwerte
 
@@ -278,8 +278,8 @@ Partial Public Class Container_dBuV
         'noch keine Phase in der Korrektur file!!
         If UBound(y2_dB) > 1 Then Einzelner_Datei_Knoten.y2_data_Node = y2_dB
 
-        ' This gives "Transducer_Version2" or "Transducer_Version3", from Commens_Zeile.
-        Einzelner_Datei_Knoten.Datei_roh_Daten_info = "Transducer_Version" & Commens_Zeile
+        ' This gives "Transducer_Version2" or "Transducer_Version3", from Transducer_Datei_Version.
+        Einzelner_Datei_Knoten.Datei_roh_Daten_info = "Transducer_Version" & Transducer_Datei_Version
 
         TreeView_dBuV.Nodes(1).Nodes(1).Nodes.Add(Einzelner_Datei_Knoten)
         TreeView_dBuV.Nodes(1).Nodes(1).Expand()

@@ -261,9 +261,9 @@ Partial Public Class Container_dBuV
         For i As Integer = 0 To UBound(selektierter_Node) - 1
             ' Each node's end time is the last entry of its x data, and the largest across nodes
             ' becomes the time maximum. For example, ends of 0.002 and 0.005 give 0.005.
-            Dim Start_Werte_i As Decimal = selektierter_Node(i).x_data_Node(UBound(selektierter_Node(i).x_data_Node))
-            If max_zeit_i < CType(Start_Werte_i, Double) Then
-                max_zeit_i = Start_Werte_i
+            Dim End_Zeit_i As Decimal = selektierter_Node(i).x_data_Node(UBound(selektierter_Node(i).x_data_Node))
+            If max_zeit_i < CType(End_Zeit_i, Double) Then
+                max_zeit_i = End_Zeit_i
             End If
         Next
 
