@@ -120,8 +120,7 @@ Partial Public Class Container_dBuV
     End Sub
 
     Private Sub show_FFT_Window_PictureBox_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles show_FFT_Window_PictureBox.Paint
-        Dim g As Graphics = e.Graphics
-        filter_window_Zeichnen(g, show_FFT_Window_PictureBox)
+        filter_window_Zeichnen(e.Graphics, show_FFT_Window_PictureBox)
 
     End Sub
 
