@@ -41,8 +41,8 @@ Partial Public Class Container_Modelle
         Dim y_data_Vergleichs_Daten() As Double
         Dim iiiii As Integer
         Dim x_data_Start As Double
-        Dim ca As Double
-        Dim cb As Double
+        Dim x_data_Ende As Double
+        Dim x_data_Schritt As Double
         Dim Anz As Integer
         Dim d_x_data As Double
 
@@ -253,12 +253,12 @@ Partial Public Class Container_Modelle
             Else
 
                 x_data_Start = CDbl(Modelle_Melde_Fenster.Modelle_Kondensator_X_Start_TextBox1.Text)
-                ca = CDbl(Modelle_Melde_Fenster.Modelle_Kondensator_X_Ende_TextBox1.Text)
-                cb = CDbl(Modelle_Melde_Fenster.Modelle_Kondensator_X_Step_TextBox1.Text)
+                x_data_Ende = CDbl(Modelle_Melde_Fenster.Modelle_Kondensator_X_Ende_TextBox1.Text)
+                x_data_Schritt = CDbl(Modelle_Melde_Fenster.Modelle_Kondensator_X_Step_TextBox1.Text)
                 ' This is the number of steps, and the arrays get Anz + 1 points. For example,
                 ' start -10, end 10 and step 0.5 give Anz = 40, so 41 points. A step of zero makes
                 ' the quotient infinite or NaN, and CInt then throws OverflowException.
-                Anz = CInt((ca - x_data_Start) / cb)
+                Anz = CInt((x_data_Ende - x_data_Start) / x_data_Schritt)
                 d_x_data = x_data_Start
                 ReDim x_data_Vergleichs_Daten(Anz)
                 ReDim y_data_Vergleichs_Daten(Anz)
@@ -266,18 +266,18 @@ Partial Public Class Container_Modelle
                     x_data_Vergleichs_Daten(iiiii) = d_x_data
                     ' Nothing stored in a Double is 0, and the curve loop overwrites it.
                     y_data_Vergleichs_Daten(iiiii) = Nothing
-                    d_x_data = d_x_data + cb
+                    d_x_data = d_x_data + x_data_Schritt
                 Next
             End If
 
 
             Dim C0_fit As Double: C0_fit = 8.85E-12
-            Dim C_offset As Double: C_offset = 3500
-            C_offset = CDbl(Modelle_Melde_Fenster.Kondensator_Fit_Er_TextBox3.Text)
+            Dim epsilon_r As Double: epsilon_r = 3500
+            epsilon_r = CDbl(Modelle_Melde_Fenster.Kondensator_Fit_Er_TextBox3.Text)
             ' c_fit scales C0_fit by (Er - 1). For example, Er = 3500 gives 8.85E-12 * 3499, about
             ' 3.097E-8. The default 3500 is always replaced by the text box value on the next
             ' line.
-            Dim c_fit As Double: c_fit = C0_fit * (C_offset - 1)
+            Dim c_fit As Double: c_fit = C0_fit * (epsilon_r - 1)
             Dim al As Double: al = 0.0000005
             al = CDbl(Modelle_Melde_Fenster.Kondensator_Fit_a3_TextBox4.Text)
             For iii = 0 To UBound(x_data_Vergleichs_Daten)
@@ -305,25 +305,25 @@ Partial Public Class Container_Modelle
             Next
             Dim Kondensator_anz_childe_nodes As Integer = Anzahl_der_Unterknoten
 
-            Dim neuer_CKT_E_TIEF As New My_Modelle_Node
-            neuer_CKT_E_TIEF.Text = "Kondensator Fit 3 koeffizienten"
-            neuer_CKT_E_TIEF.Name = "Unterknoten_0_x"
+            Dim neuer_Fit_Knoten As New My_Modelle_Node
+            neuer_Fit_Knoten.Text = "Kondensator Fit 3 koeffizienten"
+            neuer_Fit_Knoten.Name = "Unterknoten_0_x"
             ' aktueller_Node_Kondensator must be set before a fit, otherwise this line throws
             ' NullReferenceException.
-            neuer_CKT_E_TIEF.Tag = "Kondensator Fit aus " & aktueller_Node_Kondensator.Text
-            neuer_CKT_E_TIEF.Modelle_Fitting_Typ = "Kondensator Fit offset"
+            neuer_Fit_Knoten.Tag = "Kondensator Fit aus " & aktueller_Node_Kondensator.Text
+            neuer_Fit_Knoten.Modelle_Fitting_Typ = "Kondensator Fit offset"
 
             Dim Kondensator_Fitting_Koeffizienten(2) As Double
             ' The order k0, r0, c0 matches Koeffizient[0], [1] and [2] in the solver output.
             Kondensator_Fitting_Koeffizienten(0) = k0_solver
             Kondensator_Fitting_Koeffizienten(1) = r0_solver
             Kondensator_Fitting_Koeffizienten(2) = c0_solver
-            neuer_CKT_E_TIEF.Modelle_Fitting_Koeffizienten = Kondensator_Fitting_Koeffizienten
-            neuer_CKT_E_TIEF.Modelle_Fitting_String_Kondensator = Modelle_Kondensator_TextBox8.Text
-            neuer_CKT_E_TIEF.Modelle_Fitting_Kondensator_Er = CDbl(Modelle_Melde_Fenster.Kondensator_Fit_Er_TextBox3.Text)
-            neuer_CKT_E_TIEF.Modelle_Fitting_Kondensator_a3 = CDbl(Modelle_Melde_Fenster.Kondensator_Fit_a3_TextBox4.Text)
-            neuer_CKT_E_TIEF.Modelle_x_data_Node = x_data_Vergleichs_Daten
-            neuer_CKT_E_TIEF.Modelle_y1_data_Node = y_data_Vergleichs_Daten
+            neuer_Fit_Knoten.Modelle_Fitting_Koeffizienten = Kondensator_Fitting_Koeffizienten
+            neuer_Fit_Knoten.Modelle_Fitting_String_Kondensator = Modelle_Kondensator_TextBox8.Text
+            neuer_Fit_Knoten.Modelle_Fitting_Kondensator_Er = CDbl(Modelle_Melde_Fenster.Kondensator_Fit_Er_TextBox3.Text)
+            neuer_Fit_Knoten.Modelle_Fitting_Kondensator_a3 = CDbl(Modelle_Melde_Fenster.Kondensator_Fit_a3_TextBox4.Text)
+            neuer_Fit_Knoten.Modelle_x_data_Node = x_data_Vergleichs_Daten
+            neuer_Fit_Knoten.Modelle_y1_data_Node = y_data_Vergleichs_Daten
 
             ' The index wraps to 0 past the colour palette. Linien_Dicke_Modelle and
             ' Linien_Art_Modelle are read at the same index, so they must be at least as long as
@@ -331,13 +331,13 @@ Partial Public Class Container_Modelle
             If Kondensator_anz_childe_nodes > UBound(Linien_Farben_Modelle) Then
                 Kondensator_anz_childe_nodes = 0
             End If
-            neuer_CKT_E_TIEF.Modelle_data_Node_Strich_Farbe = Linien_Farben_Modelle(Kondensator_anz_childe_nodes)
-            neuer_CKT_E_TIEF.Modelle_data_Node_Strich_Dicke = Linien_Dicke_Modelle(Kondensator_anz_childe_nodes)
-            neuer_CKT_E_TIEF.Modelle_data_Node_Strich_Art = Linien_Art_Modelle(Kondensator_anz_childe_nodes)
-            neuer_CKT_E_TIEF.BackColor = Knoten_Selektiert_Back_Farbe
-            neuer_CKT_E_TIEF.ForeColor = Knoten_Selektiert_Fore_Farbe
-            neuer_CKT_E_TIEF.Modelle_Daten_Typ = "Capacitor_UnterKnoten_Daten"
-            aktueller_Node_Kondensator.Parent.Nodes.Add(neuer_CKT_E_TIEF)
+            neuer_Fit_Knoten.Modelle_data_Node_Strich_Farbe = Linien_Farben_Modelle(Kondensator_anz_childe_nodes)
+            neuer_Fit_Knoten.Modelle_data_Node_Strich_Dicke = Linien_Dicke_Modelle(Kondensator_anz_childe_nodes)
+            neuer_Fit_Knoten.Modelle_data_Node_Strich_Art = Linien_Art_Modelle(Kondensator_anz_childe_nodes)
+            neuer_Fit_Knoten.BackColor = Knoten_Selektiert_Back_Farbe
+            neuer_Fit_Knoten.ForeColor = Knoten_Selektiert_Fore_Farbe
+            neuer_Fit_Knoten.Modelle_Daten_Typ = "Capacitor_UnterKnoten_Daten"
+            aktueller_Node_Kondensator.Parent.Nodes.Add(neuer_Fit_Knoten)
 
         Else
             Kondensator_Fit_Solver_Fehler_wurde_ausgelöst = True

@@ -53,12 +53,12 @@ Partial Public Class Container_Modelle
 
         '***************************************************************************************************
         'erzeuge Daten für  PRE fit des Leistungsarrays
-        Dim speedSetting As String
+        Dim Settings_Pfad As String
 
-        speedSetting = tmp_dir & "\tmp_Fit_Calc\C_Fit_Settings.ini"
+        Settings_Pfad = tmp_dir & "\tmp_Fit_Calc\C_Fit_Settings.ini"
         ' The settings file goes into the folder only after it has been recreated, otherwise the
         ' delete above would remove it.
-        erzeuge_Fit_Settings(speedSetting)
+        erzeuge_Fit_Settings(Settings_Pfad)
         '***************************************************************************************************
 
         Dim fileStream_in As New System.IO.FileStream(tmp_file_in, System.IO.FileMode.Create, System.IO.FileAccess.ReadWrite, System.IO.FileShare.Read)
@@ -139,7 +139,7 @@ Partial Public Class Container_Modelle
         strArray_3(0) = "Fit_Kondensator"
         strArray_3(1) = tmp_file_in
         strArray_3(2) = tmp_file_out
-        strArray_3(3) = speedSetting
+        strArray_3(3) = Settings_Pfad
 
         ' Only the first four entries are set. The rest are Nothing, which equals "" in VB, so the
         ' loop ends after four quoted arguments. The quotes keep paths containing spaces as single
