@@ -16,22 +16,22 @@ Partial Public Class Container_Modelle
 	''' </summary>
 	Sub erzeuge_Netlist_K_Faktoren_LTSpice(path_for_Lib As String, Show_or_Model As String)
 
-		Dim Schaltfrequenz As Double
+		Dim Simulationszeit As Double
 
-		' Despite its name, Schaltfrequenz holds a time. For "show" it covers two periods, e.g.
+		' For "show" the simulation time covers two periods, e.g.
 		' 100 MHz gives 1/1e8 = 10 ns, doubled to 20 ns. Otherwise it is one period, unless the
 		' simulation time box has text.
 		If Show_or_Model = "show" Then
-			Schaltfrequenz = 1 / wandle_text_mit_n_p_f_in_ENG(TextBox_IBIS_Modell_Schaltfrequenz.Text)
-			Schaltfrequenz = Schaltfrequenz * 2 'für zwei Burste
+			Simulationszeit = 1 / wandle_text_mit_n_p_f_in_ENG(TextBox_IBIS_Modell_Schaltfrequenz.Text)
+			Simulationszeit = Simulationszeit * 2 'für zwei Burste
 		Else
-			Schaltfrequenz = 1 / wandle_text_mit_n_p_f_in_ENG(TextBox_IBIS_Modell_Schaltfrequenz.Text)
+			Simulationszeit = 1 / wandle_text_mit_n_p_f_in_ENG(TextBox_IBIS_Modell_Schaltfrequenz.Text)
 			If IBIS_Sim_Zeit_TextBox1.Text = "" Then
-				Schaltfrequenz = 1 / wandle_text_mit_n_p_f_in_ENG(TextBox_IBIS_Modell_Schaltfrequenz.Text)
+				Simulationszeit = 1 / wandle_text_mit_n_p_f_in_ENG(TextBox_IBIS_Modell_Schaltfrequenz.Text)
 			Else
 				' This value is used directly as the simulation time, without taking the
 				' reciprocal.
-				Schaltfrequenz = wandle_text_mit_n_p_f_in_ENG(IBIS_Sim_Zeit_TextBox1.Text)
+				Simulationszeit = wandle_text_mit_n_p_f_in_ENG(IBIS_Sim_Zeit_TextBox1.Text)
 			End If
 		End If
 
@@ -398,7 +398,7 @@ Partial Public Class Container_Modelle
 		' The {Power}, {RLoad}, {Cup}, {Cdown}, {Rout}, {Cout}, {Lout} and {t_sim} placeholders
 		' used above are resolved by these .param lines. The text box values are inserted as
 		' typed.
-		Model_IBIS2Spice_TextBox.AppendText(".param t_sim=" & Schaltfrequenz.ToString & vbCrLf)
+		Model_IBIS2Spice_TextBox.AppendText(".param t_sim=" & Simulationszeit.ToString & vbCrLf)
 		Model_IBIS2Spice_TextBox.AppendText(".param Power=" & TextBox_IBIS_Modell_PWR_Supply.Text & vbCrLf)
 		Model_IBIS2Spice_TextBox.AppendText(".param RLoad=" & TextBox_IBIS_Modell_R_load.Text & vbCrLf)
 		Model_IBIS2Spice_TextBox.AppendText(".param Cup=" & C_up & vbCrLf)

@@ -27,8 +27,8 @@ Partial Public Class Container_Modelle
         aktueller_Node_IBIS.Modelle_IBIS_KPD = Modelle_IBIS_KPD
 
 
-        Dim x_from_0 As Boolean = False
-        Dim x_from_1 As Boolean = False
+        Dim x_Achse_in_log_Darstellung As Boolean = False
+        Dim y_Achse_in_log_Darstellung As Boolean = False
         Dim x_to As Double = 10
         Dim x_von As Double = 0
         Dim y_to As Double = 10
@@ -37,7 +37,7 @@ Partial Public Class Container_Modelle
         Dim Font_ As New Font("Arial", 8)
         ' Draws an empty 0..1 frame first, so the picture box shows axes even when no data comes
         ' back.
-        Module_Grafik_erzeugen.zeichne_Chart_mit_Koordinaten(Me.PictureBox_Mixed, 50, 50, 50, 50, x_from_0, x_from_1, 0, 1, 0, 1, "t[s]", "k", Font_)
+        Module_Grafik_erzeugen.zeichne_Chart_mit_Koordinaten(Me.PictureBox_Mixed, 50, 50, 50, 50, x_Achse_in_log_Darstellung, y_Achse_in_log_Darstellung, 0, 1, 0, 1, "t[s]", "k", Font_)
 
         If Not IsNothing(Modelle_IBIS_KPU) AndAlso Not IsNothing(Modelle_IBIS_KPD) Then
 
@@ -78,7 +78,7 @@ Partial Public Class Container_Modelle
             ReDim Preserve Y(UBound(Y) - 1)
 
             Dim Pen_1 As New Pen(Color.Black, 4)
-            Dim linksbündig As Boolean = False
+            Dim Daten_Punkte_Darstellen As Boolean = False
 
             ' beschriftung and Farbe grow in step, so each label's colour sits at the same index.
             Dim beschriftung(0) As String
@@ -86,7 +86,7 @@ Partial Public Class Container_Modelle
 
 
             ' Redraws the frame with the data range, replacing the 0..1 frame drawn above.
-            Module_Grafik_erzeugen.zeichne_Chart_mit_Koordinaten(Me.PictureBox_Mixed, 50, 50, 50, 50, x_from_0, x_from_1, x_von, x_to, y_von, y_to, "t[s]", "k", Font_)
+            Module_Grafik_erzeugen.zeichne_Chart_mit_Koordinaten(Me.PictureBox_Mixed, 50, 50, 50, 50, x_Achse_in_log_Darstellung, y_Achse_in_log_Darstellung, x_von, x_to, y_von, y_to, "t[s]", "k", Font_)
 
             Pen_1.Color = Color.Red
             Pen_1.DashStyle = Drawing2D.DashStyle.Solid
@@ -97,8 +97,8 @@ Partial Public Class Container_Modelle
             Farbe(UBound(Farbe)) = Pen_1.Color
             ReDim Preserve Farbe(UBound(Farbe) + 1)
 
-            Module_Grafik_erzeugen.zeichne_Chart_mit_Daten_X_Y(Me.PictureBox_Mixed, 50, 50, 50, 50, x_from_0, x_from_1, x_von, x_to, y_von, y_to,
-                                                           1, X, Y, Pen_1, linksbündig, False, 1, False, False)
+            Module_Grafik_erzeugen.zeichne_Chart_mit_Daten_X_Y(Me.PictureBox_Mixed, 50, 50, 50, 50, x_Achse_in_log_Darstellung, y_Achse_in_log_Darstellung, x_von, x_to, y_von, y_to,
+                                                           1, X, Y, Pen_1, Daten_Punkte_Darstellen, False, 1, False, False)
 
             ' ReDim without Preserve resets both arrays to one empty slot before the KPD loop.
             ReDim X(0)
@@ -127,8 +127,8 @@ Partial Public Class Container_Modelle
             ReDim Preserve Farbe(UBound(Farbe) + 1)
 
 
-            Module_Grafik_erzeugen.zeichne_Chart_mit_Daten_X_Y(Me.PictureBox_Mixed, 50, 50, 50, 50, x_from_0, x_from_1,
-                                                               x_von, x_to, y_von, y_to, 1, X, Y, Pen_1, linksbündig, False, 1, False, False)
+            Module_Grafik_erzeugen.zeichne_Chart_mit_Daten_X_Y(Me.PictureBox_Mixed, 50, 50, 50, 50, x_Achse_in_log_Darstellung, y_Achse_in_log_Darstellung,
+                                                               x_von, x_to, y_von, y_to, 1, X, Y, Pen_1, Daten_Punkte_Darstellen, False, 1, False, False)
 
             ' Two dark green lines at k = 1 and k = 0 span the full time range. They are not added
             ' to the legend.
@@ -140,16 +140,16 @@ Partial Public Class Container_Modelle
             Y(0) = 1
             Y(1) = 1
             Pen_1.Color = Color.DarkGreen
-            Module_Grafik_erzeugen.zeichne_Chart_mit_Daten_X_Y(Me.PictureBox_Mixed, 50, 50, 50, 50, x_from_0, x_from_1,
-                                                               x_von, x_to, y_von, y_to, 1, X, Y, Pen_1, linksbündig, False, 1, False, False)
+            Module_Grafik_erzeugen.zeichne_Chart_mit_Daten_X_Y(Me.PictureBox_Mixed, 50, 50, 50, 50, x_Achse_in_log_Darstellung, y_Achse_in_log_Darstellung,
+                                                               x_von, x_to, y_von, y_to, 1, X, Y, Pen_1, Daten_Punkte_Darstellen, False, 1, False, False)
             ReDim X(1)
             ReDim Y(1)
             X(0) = x_von
             X(1) = x_to
             Y(0) = 0
             Y(1) = 0
-            Module_Grafik_erzeugen.zeichne_Chart_mit_Daten_X_Y(Me.PictureBox_Mixed, 50, 50, 50, 50, x_from_0, x_from_1,
-                                                               x_von, x_to, y_von, y_to, 1, X, Y, Pen_1, linksbündig, False, 1, False, False)
+            Module_Grafik_erzeugen.zeichne_Chart_mit_Daten_X_Y(Me.PictureBox_Mixed, 50, 50, 50, 50, x_Achse_in_log_Darstellung, y_Achse_in_log_Darstellung,
+                                                               x_von, x_to, y_von, y_to, 1, X, Y, Pen_1, Daten_Punkte_Darstellen, False, 1, False, False)
 
             Module_Grafik_erzeugen.zeichne_2D_legende(Me.PictureBox_Mixed_Wave_Legende, beschriftung, Farbe)
 

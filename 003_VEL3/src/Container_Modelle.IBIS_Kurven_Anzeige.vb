@@ -464,20 +464,20 @@ Partial Public Class Container_Modelle
                                 ' example, "dV/dt_r 1.6/0.7n 1.2/0.9n 2.0/0.5n" gives typ
                                 ' "1.6/0.7n", min "1.2/0.9n" and max "2.0/0.5n". A matching line
                                 ' with fewer than four fields throws IndexOutOfRangeException.
-                                Dim variable1 = Zeile_Temp.Split(trennzeichen_Leerzeichen, StringSplitOptions.RemoveEmptyEntries)
-                                Model_Info_dV_dt_rise_Min_TXB.Text = variable1(2)
-                                Model_Info_dV_dt_rise_Typ_TXB.Text = variable1(1)
-                                Model_Info_dV_dt_rise_Max_TXB.Text = variable1(3)
+                                Dim Zeilen_Werte = Zeile_Temp.Split(trennzeichen_Leerzeichen, StringSplitOptions.RemoveEmptyEntries)
+                                Model_Info_dV_dt_rise_Min_TXB.Text = Zeilen_Werte(2)
+                                Model_Info_dV_dt_rise_Typ_TXB.Text = Zeilen_Werte(1)
+                                Model_Info_dV_dt_rise_Max_TXB.Text = Zeilen_Werte(3)
                             End If
                             If InStr(Zeile_Temp.ToString, "dV/dt_f") <> 0 Then
                                 Zeile_Temp = Replace(Zeile_Temp, "A", "")
                                 Zeile_Temp = Replace(Zeile_Temp, "V", "")
                                 Zeile_Temp = Replace(Zeile_Temp, "S", "")
                                 Zeile_Temp = Replace(Zeile_Temp, "s", "")
-                                Dim variable1 = Zeile_Temp.Split(trennzeichen_Leerzeichen, StringSplitOptions.RemoveEmptyEntries)
-                                Model_Info_dV_dt_fall_Min_TXB.Text = variable1(2)
-                                Model_Info_dV_dt_fall_Typ_TXB.Text = variable1(1)
-                                Model_Info_dV_dt_fall_Max_TXB.Text = variable1(3)
+                                Dim Zeilen_Werte = Zeile_Temp.Split(trennzeichen_Leerzeichen, StringSplitOptions.RemoveEmptyEntries)
+                                Model_Info_dV_dt_fall_Min_TXB.Text = Zeilen_Werte(2)
+                                Model_Info_dV_dt_fall_Typ_TXB.Text = Zeilen_Werte(1)
+                                Model_Info_dV_dt_fall_Max_TXB.Text = Zeilen_Werte(3)
                             End If
                         End If
                     Next
@@ -528,10 +528,10 @@ Partial Public Class Container_Modelle
                                 ' "C_comp 2.5pF 2.0pF 3.0pF" becomes "C_comp 2.5p 2.0p 3.0p",
                                 ' giving typ "2.5p", min "2.0p" and max "3.0p". Fewer than four
                                 ' fields throws.
-                                Dim variable1 = Zeile_Temp.Split(trennzeichen_Leerzeichen, StringSplitOptions.RemoveEmptyEntries)
-                                Model_Info_C_comp_Min_TXB.Text = variable1(2)
-                                Model_Info_C_comp_Typ_TXB.Text = variable1(1)
-                                Model_Info_C_comp_Max_TXB.Text = variable1(3)
+                                Dim Zeilen_Werte = Zeile_Temp.Split(trennzeichen_Leerzeichen, StringSplitOptions.RemoveEmptyEntries)
+                                Model_Info_C_comp_Min_TXB.Text = Zeilen_Werte(2)
+                                Model_Info_C_comp_Typ_TXB.Text = Zeilen_Werte(1)
+                                Model_Info_C_comp_Max_TXB.Text = Zeilen_Werte(3)
                             End If
                         End If
                     Next

@@ -139,7 +139,7 @@ Partial Public Class Container_Modelle
         Dim thema As String
         Dim trenner() As String = {" ", Chr(&H9)}
         Dim zaehler As Integer
-        Dim Daten_nicht_vorhanden As Boolean = False
+        Dim Block_Info_erkannt As Boolean = False
         Dim aufgesplittet() As String
         Dim Suche_Wonach_ohne_Underline As String
 
@@ -168,11 +168,11 @@ Partial Public Class Container_Modelle
                 ' InStr = 1 means the line starts with the section name, case-insensitively. Once
                 ' seen, the flag stays True for the rest of the scan.
                 If InStr(zeile.ToString.ToLower, thema.ToLower) = 1 Then
-                    Daten_nicht_vorhanden = True
+                    Block_Info_erkannt = True
                 End If
 
                 If InStr(zeile.ToString.ToLower, Suche_Wonach_ohne_Underline.ToLower) = 1 Then
-                    Daten_nicht_vorhanden = True
+                    Block_Info_erkannt = True
                 End If
 
                 zeile = org_Data(zaehler + 1)
@@ -182,12 +182,12 @@ Partial Public Class Container_Modelle
                 End If
 
                 ' After the header, the next line starting with "[" ends the table.
-                If InStr(zeile.ToString, "[") = 1 And Daten_nicht_vorhanden Then
+                If InStr(zeile.ToString, "[") = 1 And Block_Info_erkannt Then
                     Exit For
                 End If
 
                 ' Any line containing "|" is skipped whole.
-                If InStr(zeile.ToString, "|") = 0 And Daten_nicht_vorhanden Then
+                If InStr(zeile.ToString, "|") = 0 And Block_Info_erkannt Then
 
                     zeile = zeile.ToString
                     ' Strips unit letters before splitting. For example, "1.5V" becomes "1.5" and
