@@ -564,7 +564,6 @@ Partial Public Class Container_Modelle
                 ' This centres the legend under the chart. A chart 800 wide with a legend 200 wide
                 ' gives 400 - 100 = 300.
                 Delta_x_legende = Modelle_Kondensator_copy_to_clipborad_PictureBox1.Width / 2 - PictureBox_Modelle_Legende_Kondensator.Width / 2
-                Delta_x_legende = Delta_x_legende
 
 
                 Dim pbox As New PictureBox

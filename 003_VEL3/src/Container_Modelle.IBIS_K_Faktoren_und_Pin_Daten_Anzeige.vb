@@ -313,7 +313,7 @@ Partial Public Class Container_Modelle
 
             ' If no line starts with "C_comp", Model stays empty, the split yields no tokens, and
             ' the index reads throw.
-            Dim daten_ As String() = Model.ToString.Split(t, StringSplitOptions.RemoveEmptyEntries)
+            Dim daten_ As String() = Model.Split(t, StringSplitOptions.RemoveEmptyEntries)
             Model_Info_C_Min_TXB.Text = daten_(2)
             Model_Info_C_Typ_TXB.Text = daten_(1)
             Model_Info_C_Max_TXB.Text = daten_(3)
@@ -326,7 +326,7 @@ Partial Public Class Container_Modelle
                 End If
             Next
 
-            Dim daten__ As String() = Model.ToString.Split(t, StringSplitOptions.RemoveEmptyEntries)
+            Dim daten__ As String() = Model.Split(t, StringSplitOptions.RemoveEmptyEntries)
 
             Model_Info_V_Min_TXB.Text = daten__(3)
             Model_Info_V_Typ_TXB.Text = daten__(2)
@@ -359,7 +359,7 @@ Partial Public Class Container_Modelle
                         End If
                     Next
 
-                    Dim daten_ As String() = Model.ToString.Split(t, StringSplitOptions.RemoveEmptyEntries)
+                    Dim daten_ As String() = Model.Split(t, StringSplitOptions.RemoveEmptyEntries)
                     Model_Info_C_Min_TXB.Text = daten_(2)
                     Model_Info_C_Typ_TXB.Text = daten_(1)
                     Model_Info_C_Max_TXB.Text = daten_(3)
@@ -371,7 +371,7 @@ Partial Public Class Container_Modelle
                         End If
                     Next
 
-                    Dim daten__ As String() = Model.ToString.Split(t, StringSplitOptions.RemoveEmptyEntries)
+                    Dim daten__ As String() = Model.Split(t, StringSplitOptions.RemoveEmptyEntries)
                     Model_Info_V_Min_TXB.Text = daten__(3)
                     Model_Info_V_Typ_TXB.Text = daten__(2)
                     Model_Info_V_Max_TXB.Text = daten__(4)

@@ -438,20 +438,19 @@ Partial Public Class Container_Modelle
                         ElseIf nr_index + 1 >= UBound(aktueller_Node_IBIS.Modelle_Orginal_Daten) Then
                             Exit For
                         End If
-                        If InStr(Zeile_Temp.ToString, "[Ramp]") = 1 Then
+                        If InStr(Zeile_Temp, "[Ramp]") = 1 Then
                             Block_Info_erkannt = True
                         End If
                         Zeile_Temp = aktueller_Node_IBIS.Modelle_Orginal_Daten(nr_index + 1)
                         If IsNothing(Zeile_Temp) Then
                             Exit For
-                        ElseIf InStr(Zeile_Temp.ToString, "[") = 1 And Block_Info_erkannt = True Then
+                        ElseIf InStr(Zeile_Temp, "[") = 1 And Block_Info_erkannt = True Then
                             Exit For
                         End If
 
                         '' Infos aus der Zeile in die TextBoxen einschreiben
-                        If InStr(Zeile_Temp.ToString, "|") = 0 And Block_Info_erkannt = True Then
-                            Zeile_Temp = Zeile_Temp.ToString
-                            If InStr(Zeile_Temp.ToString, "dV/dt_r") <> 0 Then
+                        If InStr(Zeile_Temp, "|") = 0 And Block_Info_erkannt = True Then
+                            If InStr(Zeile_Temp, "dV/dt_r") <> 0 Then
                                 ' Unit letters are removed before splitting so only the numbers
                                 ' and scale suffixes remain. This also turns "dV/dt_r" into
                                 ' "d/dt_r", so the dV/dt_f check below cannot match the same line
@@ -469,7 +468,7 @@ Partial Public Class Container_Modelle
                                 Model_Info_dV_dt_rise_Typ_TXB.Text = Zeilen_Werte(1)
                                 Model_Info_dV_dt_rise_Max_TXB.Text = Zeilen_Werte(3)
                             End If
-                            If InStr(Zeile_Temp.ToString, "dV/dt_f") <> 0 Then
+                            If InStr(Zeile_Temp, "dV/dt_f") <> 0 Then
                                 Zeile_Temp = Replace(Zeile_Temp, "A", "")
                                 Zeile_Temp = Replace(Zeile_Temp, "V", "")
                                 Zeile_Temp = Replace(Zeile_Temp, "S", "")
@@ -514,13 +513,12 @@ Partial Public Class Container_Modelle
                         Zeile_Temp = aktueller_Node_IBIS.Modelle_Orginal_Daten(nr_index)
                         If IsNothing(Zeile_Temp) Then
                             Exit For
-                        ElseIf InStr(Zeile_Temp.ToString, "[") = 1 And Block_Info_erkannt = True Then
+                        ElseIf InStr(Zeile_Temp, "[") = 1 And Block_Info_erkannt = True Then
                             Exit For
                         End If
                         '' Infos aus der Zeile in die TextBoxen einschreiben
-                        If InStr(Zeile_Temp.ToString, "|") = 0 And Block_Info_erkannt = True Then
-                            Zeile_Temp = Zeile_Temp.ToString
-                            If InStr(Zeile_Temp.ToString, "C_comp") <> 0 Then
+                        If InStr(Zeile_Temp, "|") = 0 And Block_Info_erkannt = True Then
+                            If InStr(Zeile_Temp, "C_comp") <> 0 Then
                                 Zeile_Temp = Replace(Zeile_Temp, "A", "")
                                 Zeile_Temp = Replace(Zeile_Temp, "V", "")
                                 Zeile_Temp = Replace(Zeile_Temp, "S", "")

@@ -167,11 +167,11 @@ Partial Public Class Container_Modelle
             If (zaehler + 1) < UBound(org_Data) Then
                 ' InStr = 1 means the line starts with the section name, case-insensitively. Once
                 ' seen, the flag stays True for the rest of the scan.
-                If InStr(zeile.ToString.ToLower, thema.ToLower) = 1 Then
+                If InStr(zeile.ToLower, thema.ToLower) = 1 Then
                     Block_Info_erkannt = True
                 End If
 
-                If InStr(zeile.ToString.ToLower, Suche_Wonach_ohne_Underline.ToLower) = 1 Then
+                If InStr(zeile.ToLower, Suche_Wonach_ohne_Underline.ToLower) = 1 Then
                     Block_Info_erkannt = True
                 End If
 
@@ -182,14 +182,13 @@ Partial Public Class Container_Modelle
                 End If
 
                 ' After the header, the next line starting with "[" ends the table.
-                If InStr(zeile.ToString, "[") = 1 And Block_Info_erkannt Then
+                If InStr(zeile, "[") = 1 And Block_Info_erkannt Then
                     Exit For
                 End If
 
                 ' Any line containing "|" is skipped whole.
-                If InStr(zeile.ToString, "|") = 0 And Block_Info_erkannt Then
+                If InStr(zeile, "|") = 0 And Block_Info_erkannt Then
 
-                    zeile = zeile.ToString
                     ' Strips unit letters before splitting. For example, "1.5V" becomes "1.5" and
                     ' "2ns" becomes "2n", and the remaining letter is passed on to
                     ' wandle_text_mit_n_p_f_in_ENG.
