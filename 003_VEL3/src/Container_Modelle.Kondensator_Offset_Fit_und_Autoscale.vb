@@ -534,10 +534,6 @@ Partial Public Class Container_Modelle
 
     Public Sub show_mixed_signal()
 
-        Dim i As Int32
-
-        i = ComboBox_IBIS_mixed_waveform.SelectedIndex
-
         ' Only the second entry (index 1) has an action, and other selections do nothing.
         If ComboBox_IBIS_mixed_waveform.SelectedIndex = 1 Then
 

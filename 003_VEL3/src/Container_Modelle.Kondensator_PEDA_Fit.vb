@@ -124,12 +124,8 @@ Partial Public Class Container_Modelle
         Next
 
         Dim Daten_Kondensator_Fit_Solver As New System.Diagnostics.Process()
-        Dim solver As String
-        solver = IO.Path.Combine(pfad, "Solver", "Fit_Solver.exe")
-        Dim Solver_arguments As String
-        Solver_arguments = arguments
-        Daten_Kondensator_Fit_Solver.StartInfo.FileName = solver
-        Daten_Kondensator_Fit_Solver.StartInfo.Arguments = Solver_arguments
+        Daten_Kondensator_Fit_Solver.StartInfo.FileName = IO.Path.Combine(pfad, "Solver", "Fit_Solver.exe")
+        Daten_Kondensator_Fit_Solver.StartInfo.Arguments = arguments
         Daten_Kondensator_Fit_Solver.StartInfo.WindowStyle = ProcessWindowStyle.Normal
         Daten_Kondensator_Fit_Solver.StartInfo.UseShellExecute = False
         Daten_Kondensator_Fit_Solver.StartInfo.CreateNoWindow = True
