@@ -9,8 +9,8 @@ Partial Public Class Container_Modelle
     Public Sub save_IBIS_2_LTSpice_2_wave_Form(ByVal RPkg As String, ByVal LPkg As String, ByVal CPkg As String)
         Dim str_Lib_Name As String
         Dim str_Asy_Name As String
-        Dim lx_boxling As Decimal
-        Dim uy_boxunten As Decimal
+        Dim Tabelle_x_Wert As Decimal
+        Dim Tabelle_y_Wert As Decimal
         Dim i As Integer
         Dim N As Integer
         Dim y_Index As Integer = 1
@@ -142,19 +142,19 @@ Partial Public Class Container_Modelle
                 temp_uy = Me.aktueller_Node_IBIS.Modelle_IBIS_Power_Clamp(y_Index, 0)
                 temp_ly = Me.aktueller_Node_IBIS.Modelle_IBIS_Power_Clamp(0, 1)
 
-                Dim aa_demoling As Double = (CDbl(Me.aktueller_Node_IBIS.Modelle_IBIS_Power_Clamp(y_Index, 1)) - temp_uy) / (temp_ly - temp_lx)
+                Dim Steigung_erster_Abschnitt As Double = (CDbl(Me.aktueller_Node_IBIS.Modelle_IBIS_Power_Clamp(y_Index, 1)) - temp_uy) / (temp_ly - temp_lx)
 
                 For i = 0 To N
-                    lx_boxling = Me.aktueller_Node_IBIS.Modelle_IBIS_Power_Clamp(0, i)
+                    Tabelle_x_Wert = Me.aktueller_Node_IBIS.Modelle_IBIS_Power_Clamp(0, i)
                     ' Row 0 holds the voltage and row y_Index (1) the current for column i.
-                    uy_boxunten = Me.aktueller_Node_IBIS.Modelle_IBIS_Power_Clamp(y_Index, i)
+                    Tabelle_y_Wert = Me.aktueller_Node_IBIS.Modelle_IBIS_Power_Clamp(y_Index, i)
 
                     If IBIS_Modell_PSpiceformat = False Then ' LT SPICE
 
-                        Call Model_IBIS2Spice_TextBox.AppendText("+ " & lx_boxling.ToString("E") & " " & uy_boxunten.ToString("E") & "," & vbCrLf)
+                        Call Model_IBIS2Spice_TextBox.AppendText("+ " & Tabelle_x_Wert.ToString("E") & " " & Tabelle_y_Wert.ToString("E") & "," & vbCrLf)
 
                     Else ' Pspice
-                        Call Model_IBIS2Spice_TextBox.AppendText(" (" + lx_boxling.ToString("E") + ", " & uy_boxunten.ToString("E") & ")")
+                        Call Model_IBIS2Spice_TextBox.AppendText(" (" + Tabelle_x_Wert.ToString("E") + ", " & Tabelle_y_Wert.ToString("E") & ")")
 
                     End If
                 Next
@@ -195,18 +195,18 @@ Partial Public Class Container_Modelle
                 temp_uy = Me.aktueller_Node_IBIS.Modelle_IBIS_GND_Clamp(y_Index, 0)
                 temp_ly = Me.aktueller_Node_IBIS.Modelle_IBIS_GND_Clamp(0, 1)
 
-                Dim aa_demoling As Double = (CDbl(Me.aktueller_Node_IBIS.Modelle_IBIS_GND_Clamp(y_Index, 1)) - temp_uy) / (temp_ly - temp_lx)
+                Dim Steigung_erster_Abschnitt As Double = (CDbl(Me.aktueller_Node_IBIS.Modelle_IBIS_GND_Clamp(y_Index, 1)) - temp_uy) / (temp_ly - temp_lx)
 
                 For i = 0 To N
-                    lx_boxling = Me.aktueller_Node_IBIS.Modelle_IBIS_GND_Clamp(0, i)
-                    uy_boxunten = Me.aktueller_Node_IBIS.Modelle_IBIS_GND_Clamp(y_Index, i)
+                    Tabelle_x_Wert = Me.aktueller_Node_IBIS.Modelle_IBIS_GND_Clamp(0, i)
+                    Tabelle_y_Wert = Me.aktueller_Node_IBIS.Modelle_IBIS_GND_Clamp(y_Index, i)
 
                     If IBIS_Modell_PSpiceformat = False Then ' LT SPICE
-                        Call Model_IBIS2Spice_TextBox.AppendText("+ " & lx_boxling.ToString("E") & " " & uy_boxunten.ToString("E") & "," & vbCrLf)
+                        Call Model_IBIS2Spice_TextBox.AppendText("+ " & Tabelle_x_Wert.ToString("E") & " " & Tabelle_y_Wert.ToString("E") & "," & vbCrLf)
 
                     Else
 
-                        Call Model_IBIS2Spice_TextBox.AppendText(" (" + lx_boxling.ToString("E") + ", " & uy_boxunten.ToString("E") & ")")
+                        Call Model_IBIS2Spice_TextBox.AppendText(" (" + Tabelle_x_Wert.ToString("E") + ", " & Tabelle_y_Wert.ToString("E") & ")")
 
                     End If
 
@@ -247,14 +247,14 @@ Partial Public Class Container_Modelle
                 ' Start
                 For i = 0 To N
 
-                    lx_boxling = Me.aktueller_Node_IBIS.Modelle_IBIS_PullUp(0, i)
-                    uy_boxunten = Me.aktueller_Node_IBIS.Modelle_IBIS_PullUp(y_Index, i)
+                    Tabelle_x_Wert = Me.aktueller_Node_IBIS.Modelle_IBIS_PullUp(0, i)
+                    Tabelle_y_Wert = Me.aktueller_Node_IBIS.Modelle_IBIS_PullUp(y_Index, i)
 
                     If IBIS_Modell_PSpiceformat = False Then ' LT SPICE
-                        Call Model_IBIS2Spice_TextBox.AppendText("+ " & lx_boxling.ToString("E") & " " & uy_boxunten.ToString("E") & "," & vbCrLf)
+                        Call Model_IBIS2Spice_TextBox.AppendText("+ " & Tabelle_x_Wert.ToString("E") & " " & Tabelle_y_Wert.ToString("E") & "," & vbCrLf)
 
                     Else
-                        Call Model_IBIS2Spice_TextBox.AppendText(" (" + lx_boxling.ToString("E") + ", " & uy_boxunten.ToString("E") & ")")
+                        Call Model_IBIS2Spice_TextBox.AppendText(" (" + Tabelle_x_Wert.ToString("E") + ", " & Tabelle_y_Wert.ToString("E") & ")")
 
                     End If
 
@@ -292,14 +292,14 @@ Partial Public Class Container_Modelle
                 ' Start
                 For i = 0 To N
 
-                    lx_boxling = Me.aktueller_Node_IBIS.Modelle_IBIS_PullDown(0, i)
-                    uy_boxunten = Me.aktueller_Node_IBIS.Modelle_IBIS_PullDown(y_Index, i)
+                    Tabelle_x_Wert = Me.aktueller_Node_IBIS.Modelle_IBIS_PullDown(0, i)
+                    Tabelle_y_Wert = Me.aktueller_Node_IBIS.Modelle_IBIS_PullDown(y_Index, i)
 
                     If IBIS_Modell_PSpiceformat = False Then ' LT SPICE
-                        Call Model_IBIS2Spice_TextBox.AppendText("+ " & lx_boxling.ToString("E") & " " & uy_boxunten.ToString("E") & "," & vbCrLf)
+                        Call Model_IBIS2Spice_TextBox.AppendText("+ " & Tabelle_x_Wert.ToString("E") & " " & Tabelle_y_Wert.ToString("E") & "," & vbCrLf)
 
                     Else
-                        Call Model_IBIS2Spice_TextBox.AppendText(" (" + lx_boxling.ToString("E") + ", " & uy_boxunten.ToString("E") & ")")
+                        Call Model_IBIS2Spice_TextBox.AppendText(" (" + Tabelle_x_Wert.ToString("E") + ", " & Tabelle_y_Wert.ToString("E") & ")")
 
                     End If
 
@@ -344,14 +344,14 @@ Partial Public Class Container_Modelle
 
             For i = 0 To N
 
-                lx_boxling = Ku_up_1(0, i)
-                uy_boxunten = Ku_up_1(1, i)
+                Tabelle_x_Wert = Ku_up_1(0, i)
+                Tabelle_y_Wert = Ku_up_1(1, i)
 
                 If IBIS_Modell_PSpiceformat = False Then ' LT SPICE
-                    Call Model_IBIS2Spice_TextBox.AppendText("+ " & lx_boxling.ToString("E") & " " & uy_boxunten.ToString("E") & "," & vbCrLf)
+                    Call Model_IBIS2Spice_TextBox.AppendText("+ " & Tabelle_x_Wert.ToString("E") & " " & Tabelle_y_Wert.ToString("E") & "," & vbCrLf)
 
                 Else
-                    Call Model_IBIS2Spice_TextBox.AppendText(" " & lx_boxling.ToString("E") & " " & uy_boxunten.ToString("E") & " ")
+                    Call Model_IBIS2Spice_TextBox.AppendText(" " & Tabelle_x_Wert.ToString("E") & " " & Tabelle_y_Wert.ToString("E") & " ")
 
                 End If
 
@@ -395,14 +395,14 @@ Partial Public Class Container_Modelle
 
             For i = 0 To N
 
-                lx_boxling = Ku_dn_1(0, i)
-                uy_boxunten = Ku_dn_1(1, i)
+                Tabelle_x_Wert = Ku_dn_1(0, i)
+                Tabelle_y_Wert = Ku_dn_1(1, i)
 
                 If IBIS_Modell_PSpiceformat = False Then ' LT SPICE
-                    Call Model_IBIS2Spice_TextBox.AppendText("+ " & lx_boxling.ToString("E") & " " & uy_boxunten.ToString("E") & "," & vbCrLf)
+                    Call Model_IBIS2Spice_TextBox.AppendText("+ " & Tabelle_x_Wert.ToString("E") & " " & Tabelle_y_Wert.ToString("E") & "," & vbCrLf)
 
                 Else
-                    Call Model_IBIS2Spice_TextBox.AppendText(" " & lx_boxling.ToString("E") & " " & uy_boxunten.ToString("E") & " ")
+                    Call Model_IBIS2Spice_TextBox.AppendText(" " & Tabelle_x_Wert.ToString("E") & " " & Tabelle_y_Wert.ToString("E") & " ")
 
                 End If
 

@@ -67,21 +67,21 @@ Partial Public Class Container_Modelle
                 speicher_TxTBox_in_Datei(Speicher_Start_FloderOhneExtension & "\" & clean_filename_node & ".txt", A_Feld_TextBox_1)
 
 
-                Dim Inductauifanz(UBound(aktueller_Node_Impedance.x_data_Node, 1)) As Double
-                Dim Inductresitanz(UBound(aktueller_Node_Impedance.x_data_Node, 1)) As Double
+                Dim Inductor_R_Werte(UBound(aktueller_Node_Impedance.x_data_Node, 1)) As Double
+                Dim Inductor_L_Werte(UBound(aktueller_Node_Impedance.x_data_Node, 1)) As Double
 
                 Dim A_Feld_TextBox As New TextBox
                 A_Feld_TextBox.Visible = False
                 For i = 0 To UBound(aktueller_Node_Impedance.x_data_Node, 1)
 
                     'munge calculation - Inductance
-                    Inductresitanz(i) = aktueller_Node_Impedance.y_data_Node_IM(i) / (2 * Math.PI * aktueller_Node_Impedance.x_data_Node(i) * 1000000.0)
+                    Inductor_L_Werte(i) = aktueller_Node_Impedance.y_data_Node_IM(i) / (2 * Math.PI * aktueller_Node_Impedance.x_data_Node(i) * 1000000.0)
 
                     ' The real part is taken as resistance in ohms. The line above takes IM /
                     ' (2·π·x·1e6) as inductance, so x_data is read as megahertz. Example: IM =
                     ' 62.83 Ω at x = 1 gives 10 µH.
-                    Inductauifanz(i) = aktueller_Node_Impedance.y_data_Node_RE(i)
-                    A_Feld_TextBox.AppendText(aktueller_Node_Impedance.x_data_Node(i).ToString & "  " & Inductauifanz(i) & "  " & Inductresitanz(i) & vbNewLine)
+                    Inductor_R_Werte(i) = aktueller_Node_Impedance.y_data_Node_RE(i)
+                    A_Feld_TextBox.AppendText(aktueller_Node_Impedance.x_data_Node(i).ToString & "  " & Inductor_R_Werte(i) & "  " & Inductor_L_Werte(i) & vbNewLine)
                 Next
                 ' R and L hold UBound entries, one fewer than the samples, and R(j-1), L(j-1)
                 ' belong to segment j of every wire.
@@ -114,13 +114,13 @@ Partial Public Class Container_Modelle
                 ' 0.06 Ω.
                 For i = 0 To UBound(aktueller_Node_Impedance.x_data_Node, 1) - 1
                     'munge calculation - R L same distance - must be done first
-                    R(i) = (Math.Abs(Inductauifanz(i + 1) - Inductauifanz(i))) * wire_anzahl
+                    R(i) = (Math.Abs(Inductor_R_Werte(i + 1) - Inductor_R_Werte(i))) * wire_anzahl
                     ' R and L sit on the same two nodes, so a zero-ohm resistor would short the
                     ' inductor. A zero step becomes 1 nΩ instead.
                     If R(i) = 0 Then
                         R(i) = 0.000000001
                     End If
-                    L(i) = Math.Abs(Inductresitanz(i + 1) - Inductresitanz(i))
+                    L(i) = Math.Abs(Inductor_L_Werte(i + 1) - Inductor_L_Werte(i))
                 Next
 
                 Dim clean_filename_Gruppe As String = CleanFilename(aktueller_Node_Impedance.Parent.Text, "")
@@ -130,7 +130,7 @@ Partial Public Class Container_Modelle
                 Dim SUBCKKT_Name As String = clean_filename_Gruppe & "_VEL_Inductor_" & wire_anzahl & "_wire"
                 Dim anzahl_segmente = wire_anzahl
                 Dim port As Integer = 1
-                Dim port_hkl As Integer
+                Dim wire_Index As Integer
                 'generate the subktkt line
                 Dim Inductor_SubCirKuitln_In As String()
                 ReDim Inductor_SubCirKuitln_In(0)
@@ -141,7 +141,7 @@ Partial Public Class Container_Modelle
 
                 ' Each wire gets two pins, port(2k-1) at its start and port(2k) at its end.
                 ' Example: 2 wires give port1 port2 port3 port4.
-                For port_hkl = 0 To elements - 1
+                For wire_Index = 0 To elements - 1
                     Inductor_SubCirKuitln_ausgabe = Inductor_SubCirKuitln_ausgabe & " port" & port
                     port = port + 1
                     Inductor_SubCirKuitln_ausgabe = Inductor_SubCirKuitln_ausgabe & " port" & port
