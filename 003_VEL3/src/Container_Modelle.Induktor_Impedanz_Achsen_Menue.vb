@@ -345,7 +345,7 @@ Partial Public Class Container_Modelle
         ' A level 1 selection is the material node itself, and a level 2 selection uses its
         ' parent.
         If ausgabe_knoten(0).Level = 1 Then
-            material_node = DirectCast(ausgabe_knoten(0), My_Modelle_Node)
+            material_node = ausgabe_knoten(0)
             Inductor_node = DirectCast(material_node.FirstNode, My_Modelle_Node)
         End If
 
