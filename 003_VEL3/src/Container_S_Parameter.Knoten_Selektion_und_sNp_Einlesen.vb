@@ -276,16 +276,16 @@ Partial Public Class Container_S_Parameter
                     ' Header names are the text before each "(" (the even parts of the split),
                     ' joined with a trailing space. Only the exact order S11 S12 S21 S22 is
                     ' accepted.
-                    Dim aaa As Object = _txt_array_Daten(0).Split(New String() {" ", vbTab}, StringSplitOptions.RemoveEmptyEntries)
-                    Dim ssa As String = ""
-                    For r = 1 To UBound(aaa)
-                        Dim s_p_name As Object = Split(aaa(r), "(")
+                    Dim Kopfzeilen_Felder As Object = _txt_array_Daten(0).Split(New String() {" ", vbTab}, StringSplitOptions.RemoveEmptyEntries)
+                    Dim S_Parameter_Namen As String = ""
+                    For r = 1 To UBound(Kopfzeilen_Felder)
+                        Dim s_p_name As Object = Split(Kopfzeilen_Felder(r), "(")
                         For j = 0 To UBound(s_p_name) Step 2
-                            ssa = ssa & s_p_name(j) & " "
+                            S_Parameter_Namen = S_Parameter_Namen & s_p_name(j) & " "
                         Next j
 
                     Next r
-                    If ssa <> "S11 S12 S21 S22 " Then
+                    If S_Parameter_Namen <> "S11 S12 S21 S22 " Then
                         Nachricht_short_text_dBuv = "The order is wrong, S11 S12 S21 S22 is needed !"
                         Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
                         Nachricht_symbol_dBuv = 5

@@ -218,10 +218,10 @@ Partial Public Class Container_S_Parameter
 
 
         '------------- erzeuge neue Knote an den Tree
-        Dim strutopath As Array
+        Dim S_Parameter_Datenpunkte As Array
         Dim s_parameter_data(,,) As Double = New Double(0, 0, 0) {}
         Dim my_freq_paramter As Decimal() = Nothing
-        strutopath = Erstelle_S_Paramter_Array_aus_Knoten(Knoten_mit_orginal_Daten)
+        S_Parameter_Datenpunkte = Erstelle_S_Paramter_Array_aus_Knoten(Knoten_mit_orginal_Daten)
         my_freq_paramter = Erstelle_Frequency_Paramter_Array_aus_Knoten(Knoten_mit_orginal_Daten)
         Dim Z_re_parameter_data(UBound(my_freq_paramter)) As Decimal
         Dim Z_im_parameter_data(UBound(my_freq_paramter)) As Decimal
@@ -230,7 +230,7 @@ Partial Public Class Container_S_Parameter
         Dim Z_phase_parameter_data(UBound(my_freq_paramter)) As Decimal
         Dim von_eins_nach_null As Integer = 1    ' weil Array von 0 bis´und nicht von 1 bis
         ' The reference impedance is 50 ohm.
-        Berechne_Z_aus_S(strutopath, 50.0, s_parameter_data)                                    ' aus den S-paramter berechne ich die Z-parameter  wenn 50 dann is ein Lastwiderstand oder 1 so ist es mir lieber
+        Berechne_Z_aus_S(S_Parameter_Datenpunkte, 50.0, s_parameter_data)                                    ' aus den S-paramter berechne ich die Z-parameter  wenn 50 dann is ein Lastwiderstand oder 1 so ist es mir lieber
 
 
         ' The frequency array and the converted data must have the same number of points.

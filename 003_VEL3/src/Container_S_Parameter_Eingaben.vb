@@ -281,10 +281,10 @@ Public Class Container_S_Parameter_Eingaben
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
 
         ' With 3 pins, the filter reads "s3p files (*.s3p)|*.s3p".
-        Dim y22 As String = ("s" & TextBox_Anzahl_Pins.Text & "p" & " files (*." & "s" & TextBox_Anzahl_Pins.Text & "p)|*." & "s" & TextBox_Anzahl_Pins.Text & "p")
+        Dim Datei_Filter As String = ("s" & TextBox_Anzahl_Pins.Text & "p" & " files (*." & "s" & TextBox_Anzahl_Pins.Text & "p)|*." & "s" & TextBox_Anzahl_Pins.Text & "p")
 
         SaveFileDialog1.FileName = ""
-        SaveFileDialog1.Filter = y22
+        SaveFileDialog1.Filter = Datei_Filter
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             If SaveFileDialog1.FileName = "" Then Exit Sub
             Dim sp_Path_check As Boolean = False
@@ -568,10 +568,10 @@ Public Class Container_S_Parameter_Eingaben
             Container_S_Parameter.lbl_Fortschritt_S_Parameter.Text = "Lese Daten in tree...... start"
             Threading.Thread.Sleep(200)
 
-            Dim bbbb As String = ""
-            Container_S_Parameter.lese_sNp_file_neu(SaveFileDialog1.FileName, bbbb)
-            ' An empty bbbb after loading is reported as no data read.
-            If bbbb <> "" Then
+            Dim Fehler As String = ""
+            Container_S_Parameter.lese_sNp_file_neu(SaveFileDialog1.FileName, Fehler)
+            ' An empty Fehler after loading is reported as no data read.
+            If Fehler <> "" Then
                 Container_S_Parameter.lbl_Fortschritt_S_Parameter.Text = "Lese Daten in tree...... ende"
             Else
                 Container_S_Parameter.lbl_Fortschritt_S_Parameter.Text = "keine Daten gelesen !"

@@ -282,9 +282,9 @@ Partial Public Class Container_S_Parameter
         Knoten_ID_Nummer += 10
 
         Dim Haupt_MY_TreeNode_S_Par_Node_Name As String = "RLC_" & tmp_Knoten.Text
-        Dim Haupt_MY_TreeNode_S_Par_O_eter As String = "Z"
+        Dim Haupt_MY_TreeNode_S_Par_Daten_Typ As String = "Z"
 
-        Erzeuge_einen_Hauptknoten_fuer_informationen_zum_Vektor_Fit_und_RLC_Modell(Haupt_MY_TreeNode_S_Par_Node_Name, CStr(Anzahl_aktueller_Modelle), Knoten_ID_Nummer, Haupt_MY_TreeNode_S_Par_O_eter)
+        Erzeuge_einen_Hauptknoten_fuer_informationen_zum_Vektor_Fit_und_RLC_Modell(Haupt_MY_TreeNode_S_Par_Node_Name, CStr(Anzahl_aktueller_Modelle), Knoten_ID_Nummer, Haupt_MY_TreeNode_S_Par_Daten_Typ)
         S_Parameter_in_Z_Parameter(False, aktueller_Node, Knoten_ID_Nummer, 50)
 
         ' CInt throws on non-numeric text. Values of zero or below are reset to 1 in the box and
