@@ -34,10 +34,10 @@ Partial Public Class Container_S_Parameter
                     'der knoten, der zum selektierten knoten am meisten links liegt ist gesucht und kommt hier in die variable Q_Input
                     'hier muss nach den Z-Parametern gesucht werden
                     TreeView_S_parameter.SelectedNode = Knoten_mit_Daten 'markiere den ausgewählten knoten
-                    mutterknoten = CType(Knoten_mit_Daten, My_S_Parameter_Node)
+                    mutterknoten = Knoten_mit_Daten
                 Else
                     'hier geht es um einen ergebnisknoten...suche nach der childnodes eines bereits markierten knotens
-                    mutterknoten = CType(Knoten_mit_Daten, My_S_Parameter_Node)
+                    mutterknoten = Knoten_mit_Daten
                     'hier steht dann der neue knoten selektiert da
                     TreeView_S_parameter.SelectedNode = Knoten_mit_Daten 'markiere den ausgewählten knotenknoten
                 End If
@@ -62,7 +62,7 @@ Partial Public Class Container_S_Parameter
                 'anzahl der childnodes (y-werte) ermitteln: es ist die UBound der qx-nodes
                 knoten_anzahl = TreeView_S_parameter.SelectedNode.GetNodeCount(False) - 1
                 'anzahl der X-messpunkte: entspricht der wurzel der childnode anzahl
-                daten_anzahl = CDbl(Math.Sqrt(CDbl(TreeView_S_parameter.SelectedNode.GetNodeCount(False))))
+                daten_anzahl = Math.Sqrt(CDbl(TreeView_S_parameter.SelectedNode.GetNodeCount(False)))
                 'wir legen ein s-parameter array an, das ist genauso groß wie ein ergebnis array
                 'das bedeutet, es wird das erste childnode mit qx-daten gesucht und in variable Input_Q_node übergeben
                 'dann wird der index der matrixX_werte weitergezählt, die anzahl ergibt sich aus der länge der X-daten
@@ -267,10 +267,10 @@ Partial Public Class Container_S_Parameter
                     'der knoten, der zum selektierten knoten am meisten links liegt ist gesucht und kommt hier in die variable Q_Input
                     'hier muss nach den Z-Parametern gesucht werden
                     TreeView_S_parameter.SelectedNode = Knoten_mit_Daten 'markiere den ausgewählten knoten
-                    mutterknoten = CType(Knoten_mit_Daten, My_S_Parameter_Node)
+                    mutterknoten = Knoten_mit_Daten
                 Else
                     'hier geht es um einen ergebnisknoten...suche nach der childnodes eines bereits markierten knotens
-                    mutterknoten = CType(Knoten_mit_Daten, My_S_Parameter_Node)
+                    mutterknoten = Knoten_mit_Daten
                     'hier steht dann der neue knoten selektiert da
                     TreeView_S_parameter.SelectedNode = Knoten_mit_Daten 'markiere den ausgewählten knotenknoten
                 End If
@@ -295,7 +295,7 @@ Partial Public Class Container_S_Parameter
                 'anzahl der childnodes (y-werte) ermitteln: es ist die UBound der qx-nodes
                 knoten_anzahl = TreeView_S_parameter.SelectedNode.GetNodeCount(False) - 1
                 'anzahl der X-messpunkte: entspricht der wurzel der childnode anzahl
-                daten_anzahl = CDbl(Math.Sqrt(CDbl(TreeView_S_parameter.SelectedNode.GetNodeCount(False))))
+                daten_anzahl = Math.Sqrt(CDbl(TreeView_S_parameter.SelectedNode.GetNodeCount(False)))
                 'wir legen ein s-parameter array an, das ist genauso groß wie ein ergebnis array
                 'das bedeutet, es wird das erste childnode mit qx-daten gesucht und in variable Input_Q_node übergeben
                 'dann wird der index der matrixX_werte weitergezählt, die anzahl ergibt sich aus der länge der X-daten

@@ -211,7 +211,7 @@ Public Class Container_S_Parameter_Eingaben
                 Anzahl_zeile = Anzahl_zeile + 1
             End If
         Next
-        notwendige_Array_Größe = CInt(Anzahl_zeile)
+        notwendige_Array_Größe = Anzahl_zeile
     End Function
 
     Sub oeffne_s2p_file(spath As String, ByRef daten_von_2_port_file As Array)
