@@ -4,7 +4,7 @@
 Module Analog_Simulation
 
     ''' <summary>
-    ''' Startet LTspice mit "-b netFile -ascii" (wie Container_Modelle.19.vb); die raw Datei mit gleichem
+    ''' Startet LTspice mit "-b netFile -ascii" (wie IBIS_Start_K_Faktoren_Berechnung_LTSpice); die raw Datei mit gleichem
     ''' Namen entsteht neben der Netzliste. Die Netzliste nennt ihre .lib Dateien ohne Pfad, daher läuft
     ''' LTspice im Ordner der Netzliste. Wartet höchstens 100 Sekunden.
     ''' </summary>
