@@ -260,7 +260,7 @@ Module Module_Berechne_FFT
             AllMax_SignalTimeArray = 0
         End If
 
-        ' This counting loop and the copy at 255 must keep the same bounds and exit test, or the
+        ' This counting loop and the copy loop below must keep the same bounds and exit test, or the
         ' copy overruns the array sized from y.
         For i = AllMax_SignalTimeArray To UBound(SignalTimeArray)
             My.Application.DoEvents()
@@ -551,7 +551,7 @@ Module Module_Berechne_FFT
             l = NV2
 11:
             ' Reversed-carry increment of i1: halve l and subtract while the top bits are set,
-            ' then add the first clear bit at 513.
+            ' then add the first clear bit at label 12.
             If l > i1 Then GoTo 12 Else i1 = i1 - l : l = l / 2
             GoTo 11
 12:
@@ -568,7 +568,7 @@ Module Module_Berechne_FFT
             WR = 1
             WI = 0
             ' The twiddle step is e^(-iπ/L2); the minus sign on the sine makes this a forward
-            ' transform. WR/WI are advanced by complex multiplication at 541-543 instead of
+            ' transform. WR/WI are advanced by complex multiplication at the end of the K loop instead of
             ' calling Cos/Sin for every K.
             Wx = CType(System.Math.Cos(System.Math.PI / CType(L2, Double)), Decimal)
             Wy = CType(-System.Math.Sin(System.Math.PI / CType(L2, Double)), Decimal)
@@ -871,8 +871,8 @@ Module Module_Berechne_FFT
                 Nachricht_full_text_dBuv = "warning, sample points for signal :  " & anz
                 Nachricht_symbol_dBuv = 4
                 Container_dBuV.Meine_Nachricht_dBuV(Container_dBuV.Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
-                ' Over the limit, Nukleus switches to resampling at the finest source step (806
-                ' sets B to it), and NNFFT is chosen again later from the actual step.
+                ' Over the limit, Nukleus switches to resampling at the finest source step (B is
+                ' set to it below), and NNFFT is chosen again later from the actual step.
                 anz = CType(Speicher_Limit, Double)
                 Nukleus = True
 
@@ -933,8 +933,8 @@ Module Module_Berechne_FFT
                 Bandbreite = CType(1 / (dTime), Decimal) / 2
                 For i = 1 To 256
                     ' NNFFT is chosen again as the power of two above sample rate / bandwidth. If
-                    ' the resulting RBW exceeds 0.62 of the bandwidth, the factor is doubled at
-                    ' 854.
+                    ' the resulting RBW exceeds 0.62 of the bandwidth, the factor is doubled
+                    ' below.
                     If 2 ^ i > CType(2 * Bandbreite, Double) / (CType(Daten_Simulation_Array(c, 2), Double) * 1000) Then Exit For
                 Next i
                 NNFFT = CType(2 ^ i, Decimal)
@@ -1082,7 +1082,7 @@ Module Module_Berechne_FFT
 
                     Case Else
 
-                        ' Without a window, the doubled magnitude at 1006 is twice the RMS value;
+                        ' Without a window, the doubled magnitude below is twice the RMS value;
                         ' the -6 dB offset halves it again.
                         Fensterkorrektur = -6
 
@@ -1356,7 +1356,7 @@ Module Module_Berechne_FFT
 
             Fenster_Nummer = 0
             ' This loop only counts windows to size grösse_XY_daten. Its stepping and stop
-            ' condition must match the loop at 1260, or the column index will overrun.
+            ' condition must match the window loop below, or the column index will overrun.
             Do
 
                 My.Application.DoEvents()
