@@ -333,14 +333,14 @@ Module Module_Berechne_FFT
             Dim smodus As IO.StreamWriter
             ' The folder text is joined without a separator, so it must end in one.
             ' FileMode.Create overwrites an existing file.
-            Dim ziel_fsample As String = CType(Container_dBuV.TextBox_speicher_Daten_Nach.Text & "Fenster_Data_" & Fensternummer & ".txt", String)
+            Dim ziel_fsample As String = Container_dBuV.TextBox_speicher_Daten_Nach.Text & "Fenster_Data_" & Fensternummer & ".txt"
 
-            fsample = New IO.FileStream(CType(ziel_fsample, String), IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
+            fsample = New IO.FileStream(ziel_fsample, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
             smodus = New IO.StreamWriter(fsample)
             Form_Protokol.TextBox1.Text = Form_Protokol.TextBox1.Text & "schreibe Daten des Fenster nach : " & Container_dBuV.TextBox_speicher_Daten_Nach.Text & "Fenster_Data_" & Fensternummer & ".txt" & vbCrLf
             For i = 0 To UBound(SignalTime_Array_Original_umgebung, 1)
                 My.Application.DoEvents()
-                datensatz = CType(SignalTime_Array_Original_umgebung(i, 0) & " " & SignalTime_Array_Original_umgebung(i, 1), String)
+                datensatz = SignalTime_Array_Original_umgebung(i, 0) & " " & SignalTime_Array_Original_umgebung(i, 1)
                 smodus.WriteLine(datensatz)
             Next
             smodus.Close()
@@ -466,14 +466,14 @@ Module Module_Berechne_FFT
             Dim datensatz As String
             Dim fsample As IO.FileStream
             Dim smodus As IO.StreamWriter
-            Dim ziel_fsample As String = CType(Container_dBuV.TextBox_speicher_Daten_Nach.Text & "sampling_Data_" & Fensternummer & ".txt", String)
+            Dim ziel_fsample As String = Container_dBuV.TextBox_speicher_Daten_Nach.Text & "sampling_Data_" & Fensternummer & ".txt"
 
-            fsample = New IO.FileStream(CType(ziel_fsample, String), IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
+            fsample = New IO.FileStream(ziel_fsample, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
             smodus = New IO.StreamWriter(fsample)
             Form_Protokol.TextBox1.Text = Form_Protokol.TextBox1.Text & "schreibe Daten nach dem Sampling nach : " & Container_dBuV.TextBox_speicher_Daten_Nach.Text & "sampling_Data_" & Fensternummer & ".txt" & vbCrLf
             For i = 0 To UBound(SignalTimeNewSample_Array, 1)
                 My.Application.DoEvents()
-                datensatz = CType(SignalTimeNewSample_Array(i, 0) & " " & SignalTimeNewSample_Array(i, 1), String)
+                datensatz = SignalTimeNewSample_Array(i, 0) & " " & SignalTimeNewSample_Array(i, 1)
                 smodus.WriteLine(datensatz)
             Next
             smodus.Close()
@@ -817,15 +817,15 @@ Module Module_Berechne_FFT
             anz = (aktueller_Knoten.x_data_Node(UBound(aktueller_Knoten.x_data_Node)) - aktueller_Knoten.x_data_Node(LBound(aktueller_Knoten.x_data_Node))) / B
             d1 = aktueller_Knoten.x_data_Node(LBound(aktueller_Knoten.x_data_Node))
             d2 = aktueller_Knoten.x_data_Node(UBound(aktueller_Knoten.x_data_Node))
-            anz = Math.Ceiling(CType(anz, Double)) - 1.0R
+            anz = Math.Ceiling(anz) - 1.0R
             Nukleus = False
-            Nukleus_sample_max = CType((My.Computer.Info.AvailablePhysicalMemory / 2), Double)
+            Nukleus_sample_max = (My.Computer.Info.AvailablePhysicalMemory / 2)
             Nukleus_sample_max = Nukleus_sample_max / 1024
             Nukleus_sample_max = Nukleus_sample_max / 1024
             Nukleus_sample_max = Nukleus_sample_max / 1024
             ' Only this last assignment takes effect: half the free physical memory divided by 16,
             ' the size of one Decimal, as a count of samples.
-            Nukleus_sample_max = CType((My.Computer.Info.AvailablePhysicalMemory / 2 / 16), Double)
+            Nukleus_sample_max = (My.Computer.Info.AvailablePhysicalMemory / 2 / 16)
 
             If Container_dBuV.dBuV_Speicher_Max_RadioButton3.Checked = True Then
                 Speicher_Limit = 4000000
@@ -884,7 +884,7 @@ Module Module_Berechne_FFT
                 anz = (aktueller_Knoten.x_data_Node(UBound(aktueller_Knoten.x_data_Node)) - aktueller_Knoten.x_data_Node(LBound(aktueller_Knoten.x_data_Node))) / B
                 d1 = aktueller_Knoten.x_data_Node(LBound(aktueller_Knoten.x_data_Node))
                 d2 = aktueller_Knoten.x_data_Node(UBound(aktueller_Knoten.x_data_Node))
-                anz = Math.Ceiling(CType(anz, Double)) - 1.0R
+                anz = Math.Ceiling(anz) - 1.0R
 
             End If
 
@@ -921,16 +921,16 @@ Module Module_Berechne_FFT
 
             ' The step is taken from samples 1 and 2, so the resampled array must have at least
             ' three entries with uniform spacing.
-            Dim dTime As Decimal = CType((SignalTimeNewSample_Array_Sampling(2) - SignalTimeNewSample_Array_Sampling(1)), Decimal)
+            Dim dTime As Decimal = (SignalTimeNewSample_Array_Sampling(2) - SignalTimeNewSample_Array_Sampling(1))
             ' Bandbreite is the Nyquist frequency, half the sample rate.
-            Dim Bandbreite As Decimal = CType(1 / (dTime), Decimal) / 2
+            Dim Bandbreite As Decimal = 1 / (dTime) / 2
             Dim RBW As Decimal
             ' RBW in kHz is 1/(dTime·NNFFT)/1000, rounded to two decimals. For 13.56 ns and 8192
             ' this gives 9.0.
             RBW = CType(Math.Round(1 / (CType(dTime, Single) * CType(NNFFT, Single)) / 1000.0#, 2), Decimal)
             If Nukleus = True Then
-                dTime = CType((SignalTimeNewSample_Array_Sampling(2) - SignalTimeNewSample_Array_Sampling(1)), Decimal)
-                Bandbreite = CType(1 / (dTime), Decimal) / 2
+                dTime = (SignalTimeNewSample_Array_Sampling(2) - SignalTimeNewSample_Array_Sampling(1))
+                Bandbreite = 1 / (dTime) / 2
                 For i = 1 To 256
                     ' NNFFT is chosen again as the power of two above sample rate / bandwidth. If
                     ' the resulting RBW exceeds 0.62 of the bandwidth, the factor is doubled
@@ -1005,8 +1005,8 @@ Module Module_Berechne_FFT
                 If Container_dBuV.dBuV_no_over_Lap_fast_Algo_RadioButton2.Checked = True Then
 
                     'FFT Bereich berechnen
-                    t_F_s = CType((NNFFT * (fenn - 1)), Decimal)
-                    t_F_e = CType(((NNFFT * (CType(fenn, Decimal))) - 1), Decimal)
+                    t_F_s = (NNFFT * (fenn - 1))
+                    t_F_e = ((NNFFT * (CType(fenn, Decimal))) - 1)
 
                 End If
 
@@ -1015,14 +1015,14 @@ Module Module_Berechne_FFT
                     'FFT Bereich berechnen
                     If fenn = 1 Then
                         t_F_s = 0
-                        t_F_e = (CType(NNFFT, Decimal) - 1)
+                        t_F_e = (NNFFT - 1)
                         ' If the data are shorter than the first full window, the code jumps to
                         ' the "too small" message at 1000.
                         If UBound(SignalTimeNewSample_Array_Sampling) >= t_F_e Then GoTo 2001
                         GoTo 1000
                     Else
-                        t_F_s = (((CType(t_F_e, Decimal) + 1) - (CType(NNFFT, Decimal) / 2)))
-                        t_F_e = (t_F_s + (CType(NNFFT, Decimal) - 1))
+                        t_F_s = (((t_F_e + 1) - (NNFFT / 2)))
+                        t_F_e = (t_F_s + (NNFFT - 1))
                     End If
 
                 End If
