@@ -11,12 +11,12 @@ Module Modul_Komplex_Rechnen
     ''' </summary>
     Public Function polar_complex(ByVal C1_in As String) As String
         Dim out As String = ""
-        Dim i_ As Double
+        Dim Mag_ As Double
         Dim re_ As Double
         Dim im_ As Double
 
         Dim c1 As Object
-        Dim meter As Double
+        Dim Phase_ As Double
         Dim rad_nach_grad As Double
 
         rad_nach_grad = (180 / System.Math.PI)
@@ -27,31 +27,31 @@ Module Modul_Komplex_Rechnen
 
         'Mag=sqrt(x^2+y^2)
         'Ph=atan(y/x)*
-        i_ = System.Math.Sqrt(re_ ^ 2 + im_ ^ 2)
+        Mag_ = System.Math.Sqrt(re_ ^ 2 + im_ ^ 2)
         ' Atan alone only covers -90 to 90 degrees, so these branches pick the quadrant and the
         ' result lies in -180 to 180. An input of 0i0 falls into the else branch and yields
         ' magnitude 0 at phase -90.
         If re_ = 0 Then
             If im_ > 0 Then
-                meter = 90
+                Phase_ = 90
             Else
-                meter = -90
+                Phase_ = -90
             End If
         Else
             If re_ > 0 Then
-                meter = System.Math.Atan((im_ / re_)) * rad_nach_grad
+                Phase_ = System.Math.Atan((im_ / re_)) * rad_nach_grad
             Else
                 ' Left half plane: -1i0 gives 0 + 180 = 180, and -1i-1 gives 45 - 180 = -135.
                 If im_ >= 0 Then
-                    meter = System.Math.Atan((im_ / re_)) * rad_nach_grad
-                    meter += 180
+                    Phase_ = System.Math.Atan((im_ / re_)) * rad_nach_grad
+                    Phase_ += 180
                 Else
-                    meter = System.Math.Atan((im_ / re_)) * rad_nach_grad
-                    meter -= 180
+                    Phase_ = System.Math.Atan((im_ / re_)) * rad_nach_grad
+                    Phase_ -= 180
                 End If
             End If
         End If
-        out = i_.ToString & "i" & meter.ToString
+        out = Mag_.ToString & "i" & Phase_.ToString
 
         Return out
     End Function
@@ -267,7 +267,7 @@ Module Modul_Komplex_Rechnen
         Dim re_ As Double
         Dim im_ As Double
 
-        Dim meter As Double
+        Dim Phase_ As Double
         Dim Mag_ As Double
         Dim rad_nach_grad As Double
 
@@ -282,24 +282,24 @@ Module Modul_Komplex_Rechnen
         Mag_ = 20 * System.Math.Log10(System.Math.Sqrt(re_ ^ 2 + im_ ^ 2))
         If re_ = 0 Then
             If im_ > 0 Then
-                meter = 90
+                Phase_ = 90
             Else
-                meter = -90
+                Phase_ = -90
             End If
         Else
             If re_ > 0 Then
-                meter = System.Math.Atan((im_ / re_)) * rad_nach_grad
+                Phase_ = System.Math.Atan((im_ / re_)) * rad_nach_grad
             Else
                 If im_ >= 0 Then
-                    meter = System.Math.Atan((im_ / re_)) * rad_nach_grad
-                    meter += 180
+                    Phase_ = System.Math.Atan((im_ / re_)) * rad_nach_grad
+                    Phase_ += 180
                 Else
-                    meter = System.Math.Atan((im_ / re_)) * rad_nach_grad
-                    meter -= 180
+                    Phase_ = System.Math.Atan((im_ / re_)) * rad_nach_grad
+                    Phase_ -= 180
                 End If
             End If
         End If
-        out = Mag_.ToString & "i" & meter.ToString
+        out = Mag_.ToString & "i" & Phase_.ToString
 
         Return out
     End Function
@@ -354,7 +354,7 @@ Module Modul_Komplex_Rechnen
         Dim re_ As Double
         Dim im_ As Double
 
-        Dim meter As Double
+        Dim Phase_ As Double
         Dim rad_nach_grad As Double
 
         rad_nach_grad = (180 / System.Math.PI)
@@ -366,24 +366,24 @@ Module Modul_Komplex_Rechnen
         'Ph=atan(y/x)*
         If re_ = 0 Then
             If im_ > 0 Then
-                meter = 90
+                Phase_ = 90
             Else
-                meter = -90
+                Phase_ = -90
             End If
         Else
             If re_ > 0 Then
-                meter = System.Math.Atan((im_ / re_)) * rad_nach_grad
+                Phase_ = System.Math.Atan((im_ / re_)) * rad_nach_grad
             Else
                 If im_ >= 0 Then
-                    meter = System.Math.Atan((im_ / re_)) * rad_nach_grad
-                    meter += 180
+                    Phase_ = System.Math.Atan((im_ / re_)) * rad_nach_grad
+                    Phase_ += 180
                 Else
-                    meter = System.Math.Atan((im_ / re_)) * rad_nach_grad
-                    meter -= 180
+                    Phase_ = System.Math.Atan((im_ / re_)) * rad_nach_grad
+                    Phase_ -= 180
                 End If
             End If
         End If
-        out = meter
+        out = Phase_
 
         Return out
     End Function
@@ -394,7 +394,7 @@ Module Modul_Komplex_Rechnen
         Dim re_ As Double
         Dim im_ As Double
 
-        Dim meter As Double
+        Dim Phase_ As Double
         Dim Mag_ As Double
         Dim rad_nach_grad As Double
 
@@ -410,24 +410,24 @@ Module Modul_Komplex_Rechnen
         Mag_ = System.Math.Sqrt(re_ ^ 2 + im_ ^ 2)
         If re_ = 0 Then
             If im_ > 0 Then
-                meter = 90
+                Phase_ = 90
             Else
-                meter = -90
+                Phase_ = -90
             End If
         Else
             If re_ > 0 Then
-                meter = System.Math.Atan((im_ / re_)) * rad_nach_grad
+                Phase_ = System.Math.Atan((im_ / re_)) * rad_nach_grad
             Else
                 If im_ >= 0 Then
-                    meter = System.Math.Atan((im_ / re_)) * rad_nach_grad
-                    meter += 180
+                    Phase_ = System.Math.Atan((im_ / re_)) * rad_nach_grad
+                    Phase_ += 180
                 Else
-                    meter = System.Math.Atan((im_ / re_)) * rad_nach_grad
-                    meter -= 180
+                    Phase_ = System.Math.Atan((im_ / re_)) * rad_nach_grad
+                    Phase_ -= 180
                 End If
             End If
         End If
-        out = Mag_.ToString & "i" & meter.ToString
+        out = Mag_.ToString & "i" & Phase_.ToString
 
         Return out
     End Function
