@@ -181,10 +181,9 @@ Module SVG_Module_Grafik_erzeugen
                     Abstand__y_Achsen_dB_Skala = y_Ende_Value / 10
                 End If
 
-                ' The height of a sample text serves as the minimum vertical gap between labels,
-                ' whatever the variable name says.
+                ' The height of a sample text serves as the minimum vertical gap between labels.
                 Text_Groeße = Grafik_fuer_Chart.MeasureString("test", Schrift)
-                Dim Text_Pixel_breite As Integer = Text_Groeße.Height + 1
+                Dim Text_Pixel_Abstand As Integer = Text_Groeße.Height + 1
 
                 Dim zeichnen_y_zahl As Boolean = True
 
@@ -202,7 +201,7 @@ Module SVG_Module_Grafik_erzeugen
                     ' The next tick lies above this one, at a smaller pixel y. If it is closer
                     ' than one text height, this label is left out, but never two in a row.
                     ' Every tick still gets its grid line.
-                    If y_Pixel_Start - Text_Pixel_breite < y_Pixel_ende And zeichnen_y_zahl = True Then
+                    If y_Pixel_Start - Text_Pixel_Abstand < y_Pixel_ende And zeichnen_y_zahl = True Then
 
                         zeichnen_y_zahl = False
 
@@ -375,10 +374,10 @@ Module SVG_Module_Grafik_erzeugen
             ' teste aus wieviel Zeichen die x-Achsenbeschriftung besteht
             Dim max_länge As Boolean = False
             Dim i_hilf As Double
-            Dim x_Datei_Name_Min As Double
+            Dim x_Gitter_Schritt As Double
             ' Five equal steps. x_Ende_Value must exceed x_Start_Value.
-            x_Datei_Name_Min = (x_Ende_Value - x_Start_Value) / 5
-            For i_hilf = x_Start_Value To x_Ende_Value Step x_Datei_Name_Min
+            x_Gitter_Schritt = (x_Ende_Value - x_Start_Value) / 5
+            For i_hilf = x_Start_Value To x_Ende_Value Step x_Gitter_Schritt
                 If i_hilf > x_Ende_Value Then
                     Exit For
                 End If
@@ -405,7 +404,7 @@ Module SVG_Module_Grafik_erzeugen
             End If
 
             Dim Q As Double
-            For Q = x_Start_Value To x_Ende_Value Step x_Datei_Name_Min
+            For Q = x_Start_Value To x_Ende_Value Step x_Gitter_Schritt
                 ' Keeps floating-point step overshoot from drawing past the end.
                 If Q > x_Ende_Value Then
                     Exit For
@@ -441,7 +440,7 @@ Module SVG_Module_Grafik_erzeugen
             y_pos = Pixel_offset_zeichenbereich_oben
 
             Dim Anzahl_Kommastellen_int As Integer
-            Dim X_Datei_Name_Min As Double
+            Dim x_Achsen_Wert As Double
             Dim Abstand_Valu_x As Double
             Dim u As Double
             Dim Text_Groeße As SizeF
@@ -450,8 +449,8 @@ Module SVG_Module_Grafik_erzeugen
             Dim Kommazahl As String
             Dim Hilfswert() As String
             Dim Hilfswert_x As Double
-            Dim Achse_String() As Double
-            ReDim Achse_String(0)
+            Dim Achse_Werte() As Double
+            ReDim Achse_Werte(0)
 
             ' For starts below 10, u is the smallest power of ten that lifts the start to 1 or
             ' more, and it is also the number of decimals. Adding half a unit and rounding moves
@@ -468,8 +467,8 @@ Module SVG_Module_Grafik_erzeugen
 
                 Next
                 Anzahl_Kommastellen_int = u
-                x_Datei_Name_Min = (x_Start_Value) + 5 / (multiplikator * 10)
-                x_Datei_Name_Min = Math.Round(x_Datei_Name_Min, Anzahl_Kommastellen_int)
+                x_Achsen_Wert = (x_Start_Value) + 5 / (multiplikator * 10)
+                x_Achsen_Wert = Math.Round(x_Achsen_Wert, Anzahl_Kommastellen_int)
 
             Else
                 ' From 10 upward the start is scaled below 1 by the next power of ten. Example:
@@ -483,19 +482,19 @@ Module SVG_Module_Grafik_erzeugen
                 Next
                 multiplikator = 10
                 Anzahl_Kommastellen_int = 1
-                x_Datei_Name_Min = (x_Start_Value / Abstand_Valu_x) + ((5 / (multiplikator * 10)))
-                x_Datei_Name_Min = Math.Round(x_Datei_Name_Min, Anzahl_Kommastellen_int)
+                x_Achsen_Wert = (x_Start_Value / Abstand_Valu_x) + ((5 / (multiplikator * 10)))
+                x_Achsen_Wert = Math.Round(x_Achsen_Wert, Anzahl_Kommastellen_int)
 
-                x_Datei_Name_Min = x_Datei_Name_Min * Abstand_Valu_x
+                x_Achsen_Wert = x_Achsen_Wert * Abstand_Valu_x
 
                 multiplikator = (Abstand_Valu_x / 10)
             End If
 
-            ' Achse_String holds the start, then each tick. Its last slot is set to x_Ende_Value
+            ' Achse_Werte holds the start, then each tick. Its last slot is set to x_Ende_Value
             ' after the loop.
-            Achse_String(UBound(Achse_String, 1)) = x_Start_Value
+            Achse_Werte(UBound(Achse_Werte, 1)) = x_Start_Value
 
-            ReDim Preserve Achse_String(UBound(Achse_String, 1) + 1)
+            ReDim Preserve Achse_Werte(UBound(Achse_Werte, 1) + 1)
 
             ' Both branches step by one unit of the current tick's leading digit. 0.03
             ' ("3.000E-02") steps by 0.01, and 300 ("3.000E+02") by 100, giving 300, 400, … 900,
@@ -503,14 +502,14 @@ Module SVG_Module_Grafik_erzeugen
             Do
                 If x_Start_Value < 10 Then
 
-                    Kommazahl = x_Datei_Name_Min.ToString("0.000E+00")
+                    Kommazahl = x_Achsen_Wert.ToString("0.000E+00")
                     Hilfswert = Split(Kommazahl, "E")
                     Hilfswert_x = Hilfswert(1)
 
                     multiplikator = Math.Pow(10, Hilfswert_x)
                     multiplikator = 1 / (multiplikator) ' Decimal hoch Hilfswert_x
                 Else
-                    Kommazahl = x_Datei_Name_Min.ToString("0.000E+00")
+                    Kommazahl = x_Achsen_Wert.ToString("0.000E+00")
                     Hilfswert = Split(Kommazahl, "E")
                     Hilfswert_x = Hilfswert(1)
 
@@ -518,59 +517,59 @@ Module SVG_Module_Grafik_erzeugen
 
                 End If
 
-                Achse_String(UBound(Achse_String, 1)) = CDec(x_Datei_Name_Min)
+                Achse_Werte(UBound(Achse_Werte, 1)) = CDec(x_Achsen_Wert)
 
-                ReDim Preserve Achse_String(UBound(Achse_String, 1) + 1)
+                ReDim Preserve Achse_Werte(UBound(Achse_Werte, 1) + 1)
 
                 If x_Start_Value < 10 Then
-                    x_Datei_Name_Min = x_Datei_Name_Min + (1 / multiplikator)
+                    x_Achsen_Wert = x_Achsen_Wert + (1 / multiplikator)
                 Else
-                    x_Datei_Name_Min = x_Datei_Name_Min + multiplikator
+                    x_Achsen_Wert = x_Achsen_Wert + multiplikator
                 End If
 
-                If x_Datei_Name_Min >= x_Ende_Value Then
+                If x_Achsen_Wert >= x_Ende_Value Then
                     Exit Do
                 End If
             Loop
-            Achse_String(UBound(Achse_String, 1)) = x_Ende_Value
+            Achse_Werte(UBound(Achse_Werte, 1)) = x_Ende_Value
 
             Dim x_Pixel_alt As Integer = 0
             Dim x_Pixel_ende_alt As Integer = 1000000
             ' Any exception here ends tick drawing with no message. Lines and labels already drawn
             ' remain.
             Try
-                For Q As Integer = 0 To UBound(Achse_String, 1)
+                For Q As Integer = 0 To UBound(Achse_Werte, 1)
 
                     ' Pixel positions above 1000000 are clamped so the assignment to the Integer
                     ' xPixel stays in range.
-                    If Pixel_offset_zeichenbereich_links + xo_pos / (Math.Log10(x_Ende_Value) - Math.Log10(x_Start_Value)) * (Math.Log10(Achse_String(Q)) - Math.Log10(multiplikator_Start)) > 1000000 Then
+                    If Pixel_offset_zeichenbereich_links + xo_pos / (Math.Log10(x_Ende_Value) - Math.Log10(x_Start_Value)) * (Math.Log10(Achse_Werte(Q)) - Math.Log10(multiplikator_Start)) > 1000000 Then
                         xPixel = 1000000
 
                     Else
-                        xPixel = Pixel_offset_zeichenbereich_links + xo_pos / (Math.Log10(x_Ende_Value) - Math.Log10(x_Start_Value)) * (Math.Log10(Achse_String(Q)) - Math.Log10(multiplikator_Start))
+                        xPixel = Pixel_offset_zeichenbereich_links + xo_pos / (Math.Log10(x_Ende_Value) - Math.Log10(x_Start_Value)) * (Math.Log10(Achse_Werte(Q)) - Math.Log10(multiplikator_Start))
                     End If
 
                     renderer.DrawLine(myPen_Liniengrau, xPixel, yo_pos + 2, xPixel, y_pos)
                     ' A label is drawn only if its left edge lies right of the previous label's
                     ' right edge. The start label (Q = 0) is always drawn.
                     If Q >= 1 Then
-                        Text_Groeße = Grafik_fuer_Chart.MeasureString(Achse_String(Q), Schrift)
+                        Text_Groeße = Grafik_fuer_Chart.MeasureString(Achse_Werte(Q), Schrift)
                         Dim x_Zahl_Text_Pixel_breite As Integer = Text_Groeße.Width
                         x_Pixel_ende_alt = xPixel - x_Zahl_Text_Pixel_breite / 2
                         If x_Pixel_ende_alt > x_Pixel_alt Then
-                            Text_Groeße = Grafik_fuer_Chart.MeasureString(Achse_String(Q), Schrift)
+                            Text_Groeße = Grafik_fuer_Chart.MeasureString(Achse_Werte(Q), Schrift)
                             x_Zahl_Text_Pixel_breite = Text_Groeße.Width
 
-                            renderer.DrawText(Achse_String(Q).ToString, Schrift, Brushes.Black, CSng(xPixel - x_Zahl_Text_Pixel_breite / 2), yo_pos + 5, 0)
+                            renderer.DrawText(Achse_Werte(Q).ToString, Schrift, Brushes.Black, CSng(xPixel - x_Zahl_Text_Pixel_breite / 2), yo_pos + 5, 0)
                             x_Pixel_alt = xPixel + x_Zahl_Text_Pixel_breite / 2
                         End If
                     Else
 
                         If x_Pixel_alt < x_Pixel_ende_alt Then
-                            Text_Groeße = Grafik_fuer_Chart.MeasureString(Achse_String(Q), Schrift)
+                            Text_Groeße = Grafik_fuer_Chart.MeasureString(Achse_Werte(Q), Schrift)
                             Dim x_Zahl_Text_Pixel_breite As Integer = Text_Groeße.Width
 
-                            renderer.DrawText(Achse_String(Q).ToString, Schrift, Brushes.Black, CSng(xPixel - x_Zahl_Text_Pixel_breite / 2), yo_pos + 5, 0)
+                            renderer.DrawText(Achse_Werte(Q).ToString, Schrift, Brushes.Black, CSng(xPixel - x_Zahl_Text_Pixel_breite / 2), yo_pos + 5, 0)
                             x_Pixel_alt = xPixel + x_Zahl_Text_Pixel_breite / 2
                         End If
                     End If
