@@ -8,7 +8,7 @@ Public Class Hauptfenster
     Sub check_komma_punkt()
         Sleep(10)
 
-        If CStr(String.Format("{0:0.0}", 0)(1)) <> CStr(".") Then
+        If CStr(String.Format("{0:0.0}", 0)(1)) <> "." Then
             Punkt_Komma_Fenster.ShowDialog()
             Application.Exit()
             Anwendung_Beenden = True
@@ -784,7 +784,7 @@ Public Class Hauptfenster
             c = localControl
 
             c.Visible = False
-            If CStr(c.Name) = CStr(Container_Name) Then
+            If c.Name = Container_Name Then
                 c.Visible = True
             End If
 
@@ -887,7 +887,7 @@ Public Class Hauptfenster
         Sleep(500)
 
         If Not IsNothing(LTSpice_Path) Then
-            If CStr(LTSpice_Path) <> CStr("") Then
+            If LTSpice_Path <> "" Then
 
                 Dim Dateiname_ini_Spice As String = Application.StartupPath + "\ini\Spice.ini"
                 Dim fs As New System.IO.FileStream(Dateiname_ini_Spice, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
@@ -906,8 +906,8 @@ Public Class Hauptfenster
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         If Not IsNothing(LTSpice_Path) Then
-            If CStr(LTSpice_Path) <> CStr("") Then
-                Nachricht_short_text_dBuv = "LTSpice found : " & CStr(LTSpice_Path)
+            If LTSpice_Path <> "" Then
+                Nachricht_short_text_dBuv = "LTSpice found : " & LTSpice_Path
                 Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
                 Nachricht_symbol_dBuv = 2
 
