@@ -79,8 +79,7 @@ Module Modul_Datei_Operation
         '  Diese Funktion liefert als Ergebnis den nur_Pfad vom gesamten Pfad. 
         '    z.B. L:\verz1\verz2\abcd.asd wird L:\verz1\verz2 zurückgegeben
         '---------------------------------------------------------------------------------
-        Dim ergebnis As String = Strings.Left(spath, Len(spath) - Len(nur_FileName(spath)))
-        Return ergebnis
+        Return Strings.Left(spath, Len(spath) - Len(nur_FileName(spath)))
     End Function
     Public Function nur_FileName(ByVal spath As String) As String
         '---------------------------------------------------------------------------------
@@ -227,21 +226,18 @@ Module Modul_Datei_Operation
     End Function
     Public Function datum_erstellt(ByVal sPath As String) As Integer
         'Das Ergebnis dieser Funktion ist das Datum, in dem der Pfad geändert wurde.
-        Dim ergebnis As Integer = CInt(Format(System.IO.File.GetLastWriteTime(sPath), "yyyyMMdd"))
-        Return ergebnis
+        Return CInt(Format(System.IO.File.GetLastWriteTime(sPath), "yyyyMMdd"))
 
     End Function
     Public Function ist_File_vorhanden(ByVal sPath As String) As Boolean
 
         'Das Ergebnis dieser Funktion ist von der Existenz des gesamten Pfades abhängig.
         'Wenn der gesamte Pfad in Windows vorhanden ist, wird True zurückgegeben, ansonsten False.
-        Dim ergebnis As Boolean = File.Exists(sPath)
-        Return ergebnis
+        Return File.Exists(sPath)
     End Function
 
     Public Function ist_Folder_vorhanden(ByVal sPath As String) As Boolean
-        Dim ergebnis As Boolean = Directory.Exists(sPath)
-        Return ergebnis
+        Return Directory.Exists(sPath)
     End Function
 
     Public Function FileInUse(sFile As String) As Boolean
