@@ -136,7 +136,7 @@ Module Modul_Komplex_Rechnen
         Dim out As String = ""
         Dim c1 As Object
         c1 = Split(C1_in, "i")
-        out = CStr(10 ^ (CDbl(c1(0)) / 20) & "i") & c1(1)
+        out = 10 ^ (CDbl(c1(0)) / 20) & "i" & c1(1)
         ' c1(0) in dB => es gilt: MagInLin = 10^(MagInDB/20)
         ' Phase1(1)=Phase1
 
