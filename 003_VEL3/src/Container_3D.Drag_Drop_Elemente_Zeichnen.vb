@@ -9,9 +9,8 @@ Partial Public Class Container_3D
 #End Region
 #Region "Allerlei"
     Private Sub TreeView_3D_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TreeView_3D.KeyUp
-        ' e.Control is Boolean, and its "True"/"False" text converts back, so this records whether
-        ' Ctrl is held.
-        STRG_press_3D = CBool(e.Control.ToString)
+        ' Records whether Ctrl is held.
+        STRG_press_3D = e.Control
         Dim tn As TreeNode
 
         Dim Punkt_Auswahl_3D(0) As TreeNode

@@ -183,7 +183,7 @@ Partial Public Class Container_3D
             Next
 
             ' The models root is found by the name "Hauptknoten" followed by its index.
-            If e.Node.Name = ("Hauptknoten" & Treeview_3D_Modelle).ToString Then
+            If e.Node.Name = "Hauptknoten" & Treeview_3D_Modelle Then
                 Container_3D_ContextMenuStrip.Items(2).Visible = True
                 Container_3D_ContextMenuStrip.Items(3).Visible = True
                 Container_3D_ContextMenuStrip.Items(6).Visible = True
@@ -618,7 +618,7 @@ Partial Public Class Container_3D
 
         ' Set on every key press in the tree. It is True only while Ctrl is held. Releasing Ctrl
         ' fires no KeyDown, so the flag stays True until the next key press here.
-        STRG_press_3D = e.Control.ToString
+        STRG_press_3D = e.Control
 
     End Sub
 
