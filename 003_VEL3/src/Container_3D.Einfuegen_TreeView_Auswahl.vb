@@ -113,7 +113,6 @@ Partial Public Class Container_3D
                     tmp_node_sub.BackColor = Color.White
                     tmp_node_sub.ForeColor = Color.Black
                     tmp_node_sub.Tag = data_tmp_rein
-                    Dim tmp_data() As String = CType(tmp_node_sub.Tag, Object).split(" ")
                     TreeView_3D.SelectedNode.Nodes.Add(tmp_node_sub)
                     Exit Sub
                 End If

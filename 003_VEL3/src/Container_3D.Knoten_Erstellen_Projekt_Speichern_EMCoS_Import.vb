@@ -401,7 +401,6 @@ Partial Public Class Container_3D
                     newNode1.BackColor = Color.White
                     newNode1.ForeColor = Color.Black
                     newNode1.Tag = data_haupt
-                    Dim arr() As String = newNode1.Tag.split(" ")
 
                     ' The import is attached under whatever node is selected, so a node must be
                     ' selected.
