@@ -41,8 +41,8 @@ Partial Public Class Container_3D
         Dim Knoten_u_f_vorhanden As Boolean = False
 
 
-        If TreeView_3D.Nodes(7).Nodes(0).Nodes.Count <> 0 Then
-            For Each Knoten In TreeView_3D.Nodes(7).Nodes(0).Nodes
+        If TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(0).Nodes.Count <> 0 Then
+            For Each Knoten In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(0).Nodes
                 If Knoten.BackColor = Knoten_Selektiert_Back_Farbe Then
                     Knoten_zum_darstellen_Vorhanden = True
                     Exit For
@@ -50,8 +50,8 @@ Partial Public Class Container_3D
             Next
         End If
 
-        If TreeView_3D.Nodes(7).Nodes(1).Nodes.Count <> 0 Then
-            For Each Knoten In TreeView_3D.Nodes(7).Nodes(1).Nodes
+        If TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(1).Nodes.Count <> 0 Then
+            For Each Knoten In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(1).Nodes
                 If Knoten.BackColor = Knoten_Selektiert_Back_Farbe Then
                     Knoten_3D_vorhanden = True
                     Exit For
@@ -59,8 +59,8 @@ Partial Public Class Container_3D
             Next
         End If
 
-        If TreeView_3D.Nodes(7).Nodes(2).Nodes.Count <> 0 Then
-            For Each Knoten In TreeView_3D.Nodes(7).Nodes(2).Nodes
+        If TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(2).Nodes.Count <> 0 Then
+            For Each Knoten In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(2).Nodes
                 If Knoten.BackColor = Knoten_Selektiert_Back_Farbe Then
                     Knoten_u_f_vorhanden = True
                     Exit For
@@ -81,7 +81,7 @@ Partial Public Class Container_3D
         End If
 
         If Knoten_zum_darstellen_Vorhanden Then
-            For Each Knoten In TreeView_3D.Nodes(7).Nodes(0).Nodes
+            For Each Knoten In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(0).Nodes
                 If Knoten.BackColor = Knoten_Selektiert_Back_Farbe Then
                     ' Knoten_3D always keeps one empty slot at the end: each selected node fills
                     ' the last slot, then the array grows by one. With two selected nodes it has
@@ -93,7 +93,7 @@ Partial Public Class Container_3D
         End If
 
         If Knoten_3D_vorhanden Then
-            For Each Knoten In TreeView_3D.Nodes(7).Nodes(1).Nodes
+            For Each Knoten In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(1).Nodes
                 If Knoten.BackColor = Knoten_Selektiert_Back_Farbe Then
                     Knoten_3D(UBound(Knoten_3D)) = Knoten
                     ReDim Preserve Knoten_3D(UBound(Knoten_3D) + 1)
@@ -104,7 +104,7 @@ Partial Public Class Container_3D
 
         If Knoten_u_f_vorhanden Then
 
-            For Each Knoten In TreeView_3D.Nodes(7).Nodes(2).Nodes
+            For Each Knoten In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(2).Nodes
                 If Knoten.BackColor = Knoten_Selektiert_Back_Farbe Then
                     Knoten_3D(UBound(Knoten_3D)) = Knoten
                     ReDim Preserve Knoten_3D(UBound(Knoten_3D) + 1)

@@ -20,11 +20,10 @@ Partial Public Class Container_3D
 
         If e.KeyCode = Keys.ControlKey Then
 
-            ' The result group sits at fixed root index 7, and its children 0, 1 and 2 hold the
-            ' 3D, i(f) and u(f) results the messages below name. Reordering the root nodes breaks
-            ' these lookups.
-            If TreeView_3D.Nodes(7).Nodes(0).Nodes.Count <> 0 Then
-                For Each tn In TreeView_3D.Nodes(7).Nodes(0).Nodes
+            ' The children 0, 1 and 2 of the result group Treeview_3D_Ergebnisse_tmp hold the 3D,
+            ' i(f) and u(f) results the messages below name.
+            If TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(0).Nodes.Count <> 0 Then
+                For Each tn In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(0).Nodes
                     ' Selection is marked by the node's background color, not by
                     ' TreeView.SelectedNode, so several result nodes can count as selected at
                     ' once.
@@ -35,8 +34,8 @@ Partial Public Class Container_3D
                 Next
             End If
 
-            If TreeView_3D.Nodes(7).Nodes(1).Nodes.Count <> 0 Then
-                For Each tn In TreeView_3D.Nodes(7).Nodes(1).Nodes
+            If TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(1).Nodes.Count <> 0 Then
+                For Each tn In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(1).Nodes
                     If tn.BackColor = Knoten_Selektiert_Back_Farbe Then
                         check_if_Vorwärts = True
                         Exit For
@@ -44,8 +43,8 @@ Partial Public Class Container_3D
                 Next
             End If
 
-            If TreeView_3D.Nodes(7).Nodes(2).Nodes.Count <> 0 Then
-                For Each tn In TreeView_3D.Nodes(7).Nodes(2).Nodes
+            If TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(2).Nodes.Count <> 0 Then
+                For Each tn In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(2).Nodes
                     If tn.BackColor = Knoten_Selektiert_Back_Farbe Then
                         check_if_Rückwärts = True
                         Exit For
@@ -71,7 +70,7 @@ Partial Public Class Container_3D
 
         If e.KeyCode = Keys.ControlKey Then
             If check_3D_neg = True Then
-                For Each tn In TreeView_3D.Nodes(7).Nodes(0).Nodes
+                For Each tn In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(0).Nodes
                     If tn.BackColor = Knoten_Selektiert_Back_Farbe Then
                         ' Each match fills the last slot and then grows the array by one, so the
                         ' array always ends in an empty slot. For example, two selected nodes give
@@ -83,7 +82,7 @@ Partial Public Class Container_3D
             End If
 
             If check_if_Vorwärts = True Then
-                For Each tn In TreeView_3D.Nodes(7).Nodes(1).Nodes
+                For Each tn In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(1).Nodes
                     If tn.BackColor = Knoten_Selektiert_Back_Farbe Then
                         Punkt_Auswahl_3D(UBound(Punkt_Auswahl_3D)) = tn
                         ReDim Preserve Punkt_Auswahl_3D(UBound(Punkt_Auswahl_3D) + 1)
@@ -95,7 +94,7 @@ Partial Public Class Container_3D
             End If
 
             If check_if_Rückwärts = True Then
-                For Each tn In TreeView_3D.Nodes(7).Nodes(2).Nodes
+                For Each tn In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(2).Nodes
                     If tn.BackColor = Knoten_Selektiert_Back_Farbe Then
                         Punkt_Auswahl_3D(UBound(Punkt_Auswahl_3D)) = tn
                         ReDim Preserve Punkt_Auswahl_3D(UBound(Punkt_Auswahl_3D) + 1)
