@@ -36,15 +36,15 @@ Partial Public Class Container_3D
 
         Dim Knoten As TreeNode
         Dim Knoten_3D(0) As TreeNode
-        Dim Knoten_zum_darstellen_Vorhanden As Boolean = False
         Dim Knoten_3D_vorhanden As Boolean = False
+        Dim Knoten_i_f_vorhanden As Boolean = False
         Dim Knoten_u_f_vorhanden As Boolean = False
 
 
         If TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(0).Nodes.Count <> 0 Then
             For Each Knoten In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(0).Nodes
                 If Knoten.BackColor = Knoten_Selektiert_Back_Farbe Then
-                    Knoten_zum_darstellen_Vorhanden = True
+                    Knoten_3D_vorhanden = True
                     Exit For
                 End If
             Next
@@ -53,7 +53,7 @@ Partial Public Class Container_3D
         If TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(1).Nodes.Count <> 0 Then
             For Each Knoten In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(1).Nodes
                 If Knoten.BackColor = Knoten_Selektiert_Back_Farbe Then
-                    Knoten_3D_vorhanden = True
+                    Knoten_i_f_vorhanden = True
                     Exit For
                 End If
             Next
@@ -69,18 +69,18 @@ Partial Public Class Container_3D
         End If
 
         'Überprüfung ob zu viele Ausgabedatensätze ausgewählt sind damit es keine Überschneidungen gibt
-        If Knoten_zum_darstellen_Vorhanden And Knoten_3D_vorhanden = True Then
+        If Knoten_3D_vorhanden And Knoten_i_f_vorhanden = True Then
             MessageBox.Show("Es können keine Ergebnisse gemischt werden !, 3D und i(f)", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
-        ElseIf Knoten_zum_darstellen_Vorhanden And Knoten_u_f_vorhanden = True Then
+        ElseIf Knoten_3D_vorhanden And Knoten_u_f_vorhanden = True Then
             MessageBox.Show("Es können keine Ergebnisse gemischt werden !, 3D und u(f)", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
-        ElseIf Knoten_3D_vorhanden And Knoten_u_f_vorhanden = True Then
+        ElseIf Knoten_i_f_vorhanden And Knoten_u_f_vorhanden = True Then
             MessageBox.Show("Es können keine Ergebnisse gemischt werden !, i(f) und u(f)", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
 
-        If Knoten_zum_darstellen_Vorhanden Then
+        If Knoten_3D_vorhanden Then
             For Each Knoten In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(0).Nodes
                 If Knoten.BackColor = Knoten_Selektiert_Back_Farbe Then
                     ' Knoten_3D always keeps one empty slot at the end: each selected node fills
@@ -92,7 +92,7 @@ Partial Public Class Container_3D
             Next
         End If
 
-        If Knoten_3D_vorhanden Then
+        If Knoten_i_f_vorhanden Then
             For Each Knoten In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(1).Nodes
                 If Knoten.BackColor = Knoten_Selektiert_Back_Farbe Then
                     Knoten_3D(UBound(Knoten_3D)) = Knoten

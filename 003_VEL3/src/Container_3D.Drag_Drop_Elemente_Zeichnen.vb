@@ -14,9 +14,9 @@ Partial Public Class Container_3D
         Dim tn As TreeNode
 
         Dim Punkt_Auswahl_3D(0) As TreeNode
-        Dim check_3D_neg As Boolean = False
-        Dim check_if_Vorwärts As Boolean = False
-        Dim check_if_Rückwärts As Boolean = False
+        Dim check_3D As Boolean = False
+        Dim check_i_f As Boolean = False
+        Dim check_u_f As Boolean = False
 
         If e.KeyCode = Keys.ControlKey Then
 
@@ -28,7 +28,7 @@ Partial Public Class Container_3D
                     ' TreeView.SelectedNode, so several result nodes can count as selected at
                     ' once.
                     If tn.BackColor = Knoten_Selektiert_Back_Farbe Then
-                        check_3D_neg = True
+                        check_3D = True
                         Exit For
                     End If
                 Next
@@ -37,7 +37,7 @@ Partial Public Class Container_3D
             If TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(1).Nodes.Count <> 0 Then
                 For Each tn In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(1).Nodes
                     If tn.BackColor = Knoten_Selektiert_Back_Farbe Then
-                        check_if_Vorwärts = True
+                        check_i_f = True
                         Exit For
                     End If
                 Next
@@ -46,7 +46,7 @@ Partial Public Class Container_3D
             If TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(2).Nodes.Count <> 0 Then
                 For Each tn In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(2).Nodes
                     If tn.BackColor = Knoten_Selektiert_Back_Farbe Then
-                        check_if_Rückwärts = True
+                        check_u_f = True
                         Exit For
                     End If
                 Next
@@ -55,13 +55,13 @@ Partial Public Class Container_3D
             ' VB evaluates "=" before "And", so each test means both groups have a selected node.
             ' Any selected pair aborts before anything is collected, so at most one group below is
             ' gathered.
-            If check_3D_neg And check_if_Vorwärts = True Then
+            If check_3D And check_i_f = True Then
                 MessageBox.Show("Es können keine Ergebnisse gemischt werden !, 3D und i(f)", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
-            ElseIf check_3D_neg And check_if_Rückwärts = True Then
+            ElseIf check_3D And check_u_f = True Then
                 MessageBox.Show("Es können keine Ergebnisse gemischt werden !, 3D und u(f)", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
-            ElseIf check_if_Vorwärts And check_if_Rückwärts = True Then
+            ElseIf check_i_f And check_u_f = True Then
                 MessageBox.Show("Es können keine Ergebnisse gemischt werden !, i(f) und u(f)", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
@@ -69,7 +69,7 @@ Partial Public Class Container_3D
         End If
 
         If e.KeyCode = Keys.ControlKey Then
-            If check_3D_neg = True Then
+            If check_3D = True Then
                 For Each tn In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(0).Nodes
                     If tn.BackColor = Knoten_Selektiert_Back_Farbe Then
                         ' Each match fills the last slot and then grows the array by one, so the
@@ -81,7 +81,7 @@ Partial Public Class Container_3D
                 Next
             End If
 
-            If check_if_Vorwärts = True Then
+            If check_i_f = True Then
                 For Each tn In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(1).Nodes
                     If tn.BackColor = Knoten_Selektiert_Back_Farbe Then
                         Punkt_Auswahl_3D(UBound(Punkt_Auswahl_3D)) = tn
@@ -93,7 +93,7 @@ Partial Public Class Container_3D
                 Knoten_zum_Darstellen = Punkt_Auswahl_3D.Clone
             End If
 
-            If check_if_Rückwärts = True Then
+            If check_u_f = True Then
                 For Each tn In TreeView_3D.Nodes(Treeview_3D_Ergebnisse_tmp).Nodes(2).Nodes
                     If tn.BackColor = Knoten_Selektiert_Back_Farbe Then
                         Punkt_Auswahl_3D(UBound(Punkt_Auswahl_3D)) = tn
@@ -143,15 +143,15 @@ Partial Public Class Container_3D
             ' again.
             targetTreeView.SelectedNode = movingNode
 
-            Dim treeview_3D_Alte_Koordinaten_Eintragen As TreeNode = New TreeNode
+            Dim Modell_Knoten As TreeNode = New TreeNode
 
-            treeview_3D_Alte_Koordinaten_Eintragen = Nothing
+            Modell_Knoten = Nothing
 
             ' Removes only the first "Modell_Gruppe" under the models node that has no children
             ' left, such as a group the moved model just emptied.
-            For Each treeview_3D_Alte_Koordinaten_Eintragen In TreeView_3D.Nodes(Treeview_3D_Modelle).Nodes
-                If treeview_3D_Alte_Koordinaten_Eintragen.Name = "Modell_Gruppe" And treeview_3D_Alte_Koordinaten_Eintragen.GetNodeCount(False) = 0 Then
-                    treeview_3D_Alte_Koordinaten_Eintragen.Remove()
+            For Each Modell_Knoten In TreeView_3D.Nodes(Treeview_3D_Modelle).Nodes
+                If Modell_Knoten.Name = "Modell_Gruppe" And Modell_Knoten.GetNodeCount(False) = 0 Then
+                    Modell_Knoten.Remove()
                     ' Exits right after Remove because changing the collection inside For Each
                     ' would throw, so at most one empty group is removed per drop.
                     Exit Sub
