@@ -387,10 +387,10 @@ Partial Public Class Container_dBuV
             End If
         Next
         If Not ausgewählte_Knoten(0) Is Nothing Then
-            Dim Mit_UnterOrdnern As Boolean = True
-            Dim Ordner As Double() = Nothing
-            Dim Unterordner As Double() = Nothing
-            Suche_min_limit(ausgewählte_Knoten, Ordner, Unterordner, Mit_UnterOrdnern)
+            Dim Erzeuge_Daten_knoten As Boolean = True
+            Dim x_limits_Array As Double() = Nothing
+            Dim y_limits_Array As Double() = Nothing
+            Suche_min_limit(ausgewählte_Knoten, x_limits_Array, y_limits_Array, Erzeuge_Daten_knoten)
         End If
     End Sub
     '################################### show und edit Limit Data in DatagridView
