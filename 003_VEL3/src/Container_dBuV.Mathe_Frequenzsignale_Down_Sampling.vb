@@ -336,8 +336,8 @@ Partial Public Class Container_dBuV
 
     Private Sub FromCSVDataFreqPeakAvgQPeakRMSToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FromCSVDataFreqPeakAvgQPeakRMSToolStripMenuItem.Click
         Nachrichten_ListView_dBuV.Items.Clear() 'Lösch den Inhalt der ListView
-        Dim Importier_Einheit As String = "V"
-        Dim Importier_Unit As String = "PAQR"
+        Dim Mag_in As String = "V"
+        Dim Wert_als_Speichern As String = "PAQR"
         Dim t1 As My_dBuV_Node
         Dim Selected_Node_dBuV(0) As My_dBuV_Node
 
@@ -368,7 +368,7 @@ Partial Public Class Container_dBuV
                 Dim FileName_aaa As String
                 For i = 0 To UBound(Selected_Node_dBuV) - 1
                     FileName_aaa = Selected_Node_dBuV(i).Text
-                    CSV_file_erstellen(Path_aaa & "\", FileName_aaa, Selected_Node_dBuV(i), Importier_Einheit, Importier_Unit)
+                    CSV_file_erstellen(Path_aaa & "\", FileName_aaa, Selected_Node_dBuV(i), Mag_in, Wert_als_Speichern)
                 Next
             End If
         Else
@@ -377,12 +377,12 @@ Partial Public Class Container_dBuV
             If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ' The part returned by nur_FileName is removed from the chosen path. The remainder
                 ' goes in the same argument position as the folder in the multi-file call above.
-                Dim PFAD As String = Modul_Datei_Operation.nur_FileName(SaveFileDialog1.FileName)
-                Dim FileName As String = Replace(SaveFileDialog1.FileName, PFAD, "")
+                Dim selectierte_Datei As String = Modul_Datei_Operation.nur_FileName(SaveFileDialog1.FileName)
+                Dim selectierter_Pfad As String = Replace(SaveFileDialog1.FileName, selectierte_Datei, "")
                 ' Replace removes every ".csv" in the name, not only the extension.
-                PFAD = Replace(PFAD, ".csv", "")
-                Letzter_Pfad = FileName
-                CSV_file_erstellen(FileName, PFAD, Selected_Node_dBuV(0), Importier_Einheit, Importier_Unit)
+                selectierte_Datei = Replace(selectierte_Datei, ".csv", "")
+                Letzter_Pfad = selectierter_Pfad
+                CSV_file_erstellen(selectierter_Pfad, selectierte_Datei, Selected_Node_dBuV(0), Mag_in, Wert_als_Speichern)
             End If
         End If
     End Sub
