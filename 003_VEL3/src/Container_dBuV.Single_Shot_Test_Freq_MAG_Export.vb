@@ -168,7 +168,7 @@ Partial Public Class Container_dBuV
         Dim Points_input() As Decimal
         Dim i As Integer
         Dim SinglePoint As Integer
-        Dim TEEIILLLL As Decimal
+        Dim y4_Daten_min As Decimal
 
         Dim FenstersamplingsFrequenz As Decimal
 
@@ -228,13 +228,13 @@ Partial Public Class Container_dBuV
         ' Forward overwrites Set_Signal_input in place.
         MathNet.Numerics.IntegralTransforms.Fourier.Forward(Set_Signal_input)
 
-        Dim aaaa As String
-        aaaa = "D:/FFT_Test_Roh_Daten_Math_Numerics_RE_IM.txt"
+        Dim Dateiname_Rohdaten_RE_IM As String
+        Dateiname_Rohdaten_RE_IM = "D:/FFT_Test_Roh_Daten_Math_Numerics_RE_IM.txt"
 
         Dim outputFile_math_net_numerics_Komplex As System.IO.FileStream
         Dim outputData_math_net_numerics_Komplex As IO.StreamWriter
         ' Create overwrites the dump from any earlier click.
-        outputFile_math_net_numerics_Komplex = New System.IO.FileStream(aaaa, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
+        outputFile_math_net_numerics_Komplex = New System.IO.FileStream(Dateiname_Rohdaten_RE_IM, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
         outputData_math_net_numerics_Komplex = New IO.StreamWriter(outputFile_math_net_numerics_Komplex)
         outputData_math_net_numerics_Komplex.WriteLine("Rohdaten nach MathNet.Numerics.IntegralTransforms.Fourier.Forward ")
         outputData_math_net_numerics_Komplex.WriteLine("Nr.:" + vbTab + "RE" + vbTab + "IM")
@@ -248,12 +248,12 @@ Partial Public Class Container_dBuV
         outputData_math_net_numerics_Komplex.Dispose()
         outputFile_math_net_numerics_Komplex.Dispose()
         '*******************************************************************************************************************************************************
-        Dim aaaa_b As String
-        aaaa_b = "D:/FFT_Test_Roh_Daten_Math_Numerics.txt"
+        Dim Dateiname_Rohdaten_Mag_Phase As String
+        Dateiname_Rohdaten_Mag_Phase = "D:/FFT_Test_Roh_Daten_Math_Numerics.txt"
 
         Dim outputFile_math_net_numerics As System.IO.FileStream
         Dim outputData_math_net_numerics As IO.StreamWriter
-        outputFile_math_net_numerics = New System.IO.FileStream(aaaa_b, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
+        outputFile_math_net_numerics = New System.IO.FileStream(Dateiname_Rohdaten_Mag_Phase, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
         outputData_math_net_numerics = New IO.StreamWriter(outputFile_math_net_numerics)
         outputData_math_net_numerics.WriteLine("Freq" + vbTab + "MAG" + vbTab + "Phase")
         Dim Mag_lin As Decimal
@@ -363,11 +363,11 @@ Partial Public Class Container_dBuV
         Dim knoten_abstand_zeit As Double = Frequenz(UBound(Frequenz)) * 1000000.0
         knoten_abstand_zeit *= 2
         Dim zeit_abstand As Decimal = 1 / knoten_abstand_zeit
-        Dim aaaa_c As String
-        aaaa_c = "D:/IFFT_Test_Time.txt"
+        Dim Dateiname_iFFT_Zeit As String
+        Dateiname_iFFT_Zeit = "D:/IFFT_Test_Time.txt"
         Dim outputFile_math_net_numerics_itime As System.IO.FileStream
         Dim outputData_math_net_numerics_itime As IO.StreamWriter
-        outputFile_math_net_numerics_itime = New System.IO.FileStream(aaaa_c, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
+        outputFile_math_net_numerics_itime = New System.IO.FileStream(Dateiname_iFFT_Zeit, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
         outputData_math_net_numerics_itime = New IO.StreamWriter(outputFile_math_net_numerics_itime)
         outputData_math_net_numerics_itime.WriteLine("time" + vbTab + "Time_nach_iFFT")
 
@@ -382,31 +382,29 @@ Partial Public Class Container_dBuV
         '*****************************************************************************************************************************************************************************
         ' create single shot to file 
         Dim array(25) As String
-        Dim Array_Freq_Reflev_Reflev_level() As Decimal
-        Dim Array_Freq_Reflev() As Decimal
-        Dim Array_Freq() As Decimal
-        Dim Reflev_level As Decimal
-        Dim Reflev As Decimal
-        Dim Reflev_TOF As Decimal
-        Dim Ref_Level As Decimal
-        Dim Ref_Level_TOF As Decimal
-        Dim Ref_comment As Decimal
-        Dim Ref_comment_TOF As Decimal
+        Dim Array_Frequenz() As Decimal
+        Dim Array_Mag_dBuV() As Decimal
+        Dim Array_Phase() As Decimal
+        Dim y1_Daten_min As Decimal
+        Dim y1_Daten_max As Decimal
+        Dim y4_Daten_max As Decimal
+        Dim y2_Daten_min As Decimal
+        Dim y2_Daten_max As Decimal
+        Dim y3_Daten_min As Decimal
+        Dim y3_Daten_max As Decimal
 
 
-        ' The names do not match the contents: frequencies go into Array_Freq_Reflev_Reflev_level,
-        ' dBµV levels into Array_Freq_Reflev and phases into Array_Freq.
-        Array_Freq_Reflev_Reflev_level = Frequenz
-        Array_Freq_Reflev = Mag_dbuV
-        Array_Freq = Phase_deg
-        Reflev_level = 1000000000000000000D
-        Reflev = -1000000000000000000D
-        Reflev_TOF = -1000000000000000000D
-        Ref_Level = 1000000000000000000D
-        Ref_Level_TOF = -1000000000000000000D
-        Ref_comment = 1000000000000000000D
-        Ref_comment_TOF = -1000000000000000000D
-        TEEIILLLL = 1000000000000000000D
+        Array_Frequenz = Frequenz
+        Array_Mag_dBuV = Mag_dbuV
+        Array_Phase = Phase_deg
+        y1_Daten_min = 1000000000000000000D
+        y1_Daten_max = -1000000000000000000D
+        y4_Daten_max = -1000000000000000000D
+        y2_Daten_min = 1000000000000000000D
+        y2_Daten_max = -1000000000000000000D
+        y3_Daten_min = 1000000000000000000D
+        y3_Daten_max = -1000000000000000000D
+        y4_Daten_min = 1000000000000000000D
 
         array(0) = "&H04AA &H04FF &HH000 &H04FF &02A1"
         array(1) = "chksum = &HH00"
@@ -414,7 +412,7 @@ Partial Public Class Container_dBuV
         array(3) = DateTime.Now
         ' The header count is the last frequency index plus 25, e.g. 512 + 25 = 537 for 1024
         ' points.
-        array(4) = UBound(Array_Freq_Reflev_Reflev_level) + 25
+        array(4) = UBound(Array_Frequenz) + 25
         array(5) = "vel 3.0 beta develop ///"
         array(6) = "|||||0|0|res|res|res|"
         array(7) = "|||||0|0|res|res|res|"
@@ -451,7 +449,7 @@ Partial Public Class Container_dBuV
         Dim neue_spalte As String = "phase"
 
         ' The dBµV array fills three curve slots of the new result.
-        Call erzeuge_einen_Knoten_Ergebnis_dBuV("Neu_Single_Shot", "Single_Shot", "Settings noch hinzufügen", Array_Freq_Reflev_Reflev_level, Array_Freq_Reflev, Reflev_level, Reflev, Array_Freq, Ref_Level, Ref_Level_TOF, Array_Freq_Reflev, Ref_comment, Ref_comment_TOF, Array_Freq_Reflev, TEEIILLLL, Reflev_TOF, array, neue_spalte)
+        Call erzeuge_einen_Knoten_Ergebnis_dBuV("Neu_Single_Shot", "Single_Shot", "Settings noch hinzufügen", Array_Frequenz, Array_Mag_dBuV, y1_Daten_min, y1_Daten_max, Array_Phase, y2_Daten_min, y2_Daten_max, Array_Mag_dBuV, y3_Daten_min, y3_Daten_max, Array_Mag_dBuV, y4_Daten_min, y4_Daten_max, array, neue_spalte)
 
         '*****************************************************************************************************************************************************************************
     End Sub
@@ -514,12 +512,12 @@ Partial Public Class Container_dBuV
 
         MathNet.Numerics.IntegralTransforms.Fourier.Forward(Set_Signal_input)
 
-        Dim aaaa As String
-        aaaa = "D:/Math_Frequenz_Rohdaten_aus_ZeitKnoten0.txt"
+        Dim Dateiname_Rohdaten_RE_IM As String
+        Dateiname_Rohdaten_RE_IM = "D:/Math_Frequenz_Rohdaten_aus_ZeitKnoten0.txt"
 
         Dim outputFile_math_net_numerics_Komplex As System.IO.FileStream
         Dim outputData_math_net_numerics_Komplex As IO.StreamWriter
-        outputFile_math_net_numerics_Komplex = New System.IO.FileStream(aaaa, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
+        outputFile_math_net_numerics_Komplex = New System.IO.FileStream(Dateiname_Rohdaten_RE_IM, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
         outputData_math_net_numerics_Komplex = New IO.StreamWriter(outputFile_math_net_numerics_Komplex)
         outputData_math_net_numerics_Komplex.WriteLine("Rohdaten nach VEL Single Shot ")
         outputData_math_net_numerics_Komplex.WriteLine("Nr.:" + vbTab + "RE" + vbTab + "IM")
@@ -538,11 +536,11 @@ Partial Public Class Container_dBuV
         ' zeitskala für die Zeitverlauf nach inverserFFT
         Dim knoten_abstand_zeit As Double = 1 / FenstersamplingsFrequenz
         Dim zeit_abstand As Decimal = 1 / knoten_abstand_zeit
-        Dim aaaa_c As String
-        aaaa_c = "D:/IFFT_Test_Time.txt"
+        Dim Dateiname_iFFT_Zeit As String
+        Dateiname_iFFT_Zeit = "D:/IFFT_Test_Time.txt"
         Dim outputFile_math_net_numerics_itime As System.IO.FileStream
         Dim outputData_math_net_numerics_itime As IO.StreamWriter
-        outputFile_math_net_numerics_itime = New System.IO.FileStream(aaaa_c, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
+        outputFile_math_net_numerics_itime = New System.IO.FileStream(Dateiname_iFFT_Zeit, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
         outputData_math_net_numerics_itime = New IO.StreamWriter(outputFile_math_net_numerics_itime)
         outputData_math_net_numerics_itime.WriteLine("time" + vbTab + "Time_nach_iFFT")
 
