@@ -217,26 +217,26 @@ Partial Public Class Container_dBuV
 
 
                     'die Einstellungen transferieren von dem aus das Signalgenerator_Signal bestimmt werden
-                    Dim x_DBuV_min As Decimal = 1000000000000000D
+                    Dim y1_Daten_min As Decimal = 1000000000000000D
                     ' This block runs only when the check returns False. Files that fail the check
                     ' are skipped with no message. Each min starts at 1e15 and each max at 1e-15
                     ' before being handed to the node builder.
-                    Dim x_DBuV_max As Decimal = 0.000000000000001D
-                    Dim x_F_min As Decimal = 1000000000000000D
-                    Dim x_F_max As Decimal = 0.000000000000001D
+                    Dim y1_Daten_max As Decimal = 0.000000000000001D
+                    Dim y2_Daten_min As Decimal = 1000000000000000D
+                    Dim y2_Daten_max As Decimal = 0.000000000000001D
 
-                    Dim x_Education_min As Decimal = 1000000000000000D
-                    Dim x_Education_max As Decimal = 0.000000000000001D
-                    Dim x_Education_translation_neu_min As Decimal = 1000000000000000D
-                    Dim x_Education_translation_neu_max As Decimal = 0.000000000000001D
+                    Dim y3_Daten_min As Decimal = 1000000000000000D
+                    Dim y3_Daten_max As Decimal = 0.000000000000001D
+                    Dim y4_Daten_min As Decimal = 1000000000000000D
+                    Dim y4_Daten_max As Decimal = 0.000000000000001D
 
 
                     ' phase_name is the only argument that differs from the freq/MAG/phase import,
                     ' which passes "phase".
                     Dim phase_name As String = ""
                     'hier aufpacken
-                    erzeuge_einen_Knoten_Ergebnis_dBuV(nur_FileName_ohne_Extension(OpenFileDialog1.FileNames(i)), Node_Name, "Settings noch hinzufügen", rs_x, rs_y, x_DBuV_min, x_DBuV_max, rs_y2, x_F_min, x_F_max, rs_y3 _
-                                                       , x_Education_min, x_Education_max, rs_y4, x_Education_translation_neu_min, x_Education_translation_neu_max, rs_label, phase_name)
+                    erzeuge_einen_Knoten_Ergebnis_dBuV(nur_FileName_ohne_Extension(OpenFileDialog1.FileNames(i)), Node_Name, "Settings noch hinzufügen", rs_x, rs_y, y1_Daten_min, y1_Daten_max, rs_y2, y2_Daten_min, y2_Daten_max, rs_y3 _
+                                                       , y3_Daten_min, y3_Daten_max, rs_y4, y4_Daten_min, y4_Daten_max, rs_label, phase_name)
 
                     Label1_dBuV.Text = "import csv end..!"
 
@@ -323,23 +323,23 @@ Partial Public Class Container_dBuV
 
 
                     'die Einstellungen transferieren von dem aus das Signalgenerator_Signal bestimmt werden
-                    Dim x_DBuV_min As Decimal = 1000000000000000D
-                    Dim x_DBuV_max As Decimal = 0.000000000000001D
-                    Dim x_F_min As Decimal = 1000000000000000D
-                    Dim x_F_max As Decimal = 0.000000000000001D
+                    Dim y1_Daten_min As Decimal = 1000000000000000D
+                    Dim y1_Daten_max As Decimal = 0.000000000000001D
+                    Dim y2_Daten_min As Decimal = 1000000000000000D
+                    Dim y2_Daten_max As Decimal = 0.000000000000001D
 
-                    Dim x_Education_min As Decimal = 1000000000000000D
-                    Dim x_Education_max As Decimal = 0.000000000000001D
-                    Dim x_Education_translation_neu_min As Decimal = 1000000000000000D
-                    Dim x_Education_translation_neu_max As Decimal = 0.000000000000001D
+                    Dim y3_Daten_min As Decimal = 1000000000000000D
+                    Dim y3_Daten_max As Decimal = 0.000000000000001D
+                    Dim y4_Daten_min As Decimal = 1000000000000000D
+                    Dim y4_Daten_max As Decimal = 0.000000000000001D
 
 
                     ' "phase" is what sets this import apart from the peak import, which passes an
                     ' empty phase_name.
                     Dim phase_name As String = "phase"
                     'hier aufpacken
-                    erzeuge_einen_Knoten_Ergebnis_dBuV(nur_FileName_ohne_Extension(OpenFileDialog1.FileNames(i)), Node_Name, "Settings noch hinzufügen", rs_x, rs_y, x_DBuV_min, x_DBuV_max, rs_y2, x_F_min, x_F_max, rs_y3 _
-                                                       , x_Education_min, x_Education_max, rs_y4, x_Education_translation_neu_min, x_Education_translation_neu_max, rs_label, phase_name)
+                    erzeuge_einen_Knoten_Ergebnis_dBuV(nur_FileName_ohne_Extension(OpenFileDialog1.FileNames(i)), Node_Name, "Settings noch hinzufügen", rs_x, rs_y, y1_Daten_min, y1_Daten_max, rs_y2, y2_Daten_min, y2_Daten_max, rs_y3 _
+                                                       , y3_Daten_min, y3_Daten_max, rs_y4, y4_Daten_min, y4_Daten_max, rs_label, phase_name)
 
                     Label1_dBuV.Text = "import csv end..!"
 
