@@ -259,18 +259,18 @@ Partial Public Class Container_dBuV
 
         ' These start values are passed straight on to the node creation call and are not changed
         ' here.
-        Dim Text_max_hold_marker_1 As Decimal = 1000000000000000000D
-        Dim Text_max_hold_marker_1____ As Decimal = -1000000000000000000D
-        Dim Text_max_hold_marker_2___ As Decimal = 1000000000000000000D
-        Dim Text_max_hold_marker_2_past_x As Decimal = -1000000000000000000D
-        Dim Text_max_hold_marker_2____ As Decimal = 1000000000000000000D
-        Dim Text_max_hold_marker_3_past_x As Decimal = -1000000000000000000D
-        Dim Text_max_hold_marker_3 As Decimal = 1000000000000000000D
-        Dim Text_max_hold_marker_3_ As Decimal = -1000000000000000000D
+        Dim y1_Daten_min As Decimal = 1000000000000000000D
+        Dim y1_Daten_max As Decimal = -1000000000000000000D
+        Dim y3_Daten_min As Decimal = 1000000000000000000D
+        Dim y2_Daten_max As Decimal = -1000000000000000000D
+        Dim y2_Daten_min As Decimal = 1000000000000000000D
+        Dim y3_Daten_max As Decimal = -1000000000000000000D
+        Dim y4_Daten_min As Decimal = 1000000000000000000D
+        Dim y4_Daten_max As Decimal = -1000000000000000000D
 
 
 
-        Dim new_name As String = "avg"
+        Dim y2_phase_oder_avg As String = "avg"
         Dim store_name As String = "my_max_hold"
 
         Dim my_text As String = ""
@@ -317,7 +317,7 @@ Partial Public Class Container_dBuV
 
         ' The x axis comes from the first result, which the checks above have matched against all
         ' the others.
-        erzeuge_einen_Knoten_Ergebnis_dBuV(store_name, "max_hold_by_user", "Settings noch hinzufügen", selektierte_Ergebnisse_node(0).x_data_Node, y_1, Text_max_hold_marker_1, Text_max_hold_marker_1____, y_2, Text_max_hold_marker_2____, Text_max_hold_marker_2_past_x, y_3, Text_max_hold_marker_2___, Text_max_hold_marker_3_past_x, y_4, Text_max_hold_marker_3, Text_max_hold_marker_3_, Kopfdaten, new_name)
+        erzeuge_einen_Knoten_Ergebnis_dBuV(store_name, "max_hold_by_user", "Settings noch hinzufügen", selektierte_Ergebnisse_node(0).x_data_Node, y_1, y1_Daten_min, y1_Daten_max, y_2, y2_Daten_min, y2_Daten_max, y_3, y3_Daten_min, y3_Daten_max, y_4, y4_Daten_min, y4_Daten_max, Kopfdaten, y2_phase_oder_avg)
 
     End Sub
 
