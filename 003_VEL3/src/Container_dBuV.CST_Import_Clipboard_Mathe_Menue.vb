@@ -34,7 +34,7 @@ Partial Public Class Container_dBuV
 
 
         Dim multiplikations_faktor As Double = 1000000
-        Dim faktor_Zahlen_in_Datei As String() = {" ", vbTab}
+        Dim Trennzeichen As String() = {" ", vbTab}
         Dim X_wert() As String
         Dim connector_string As String = ""
 
@@ -46,7 +46,7 @@ Partial Public Class Container_dBuV
                 'start hser data line suchen
                 Dim start_Line As Integer = 0
                 For i = 0 To Math.Min(50, UBound(tmp_array_string))
-                    X_wert = tmp_array_string(i).Split(faktor_Zahlen_in_Datei, StringSplitOptions.RemoveEmptyEntries)
+                    X_wert = tmp_array_string(i).Split(Trennzeichen, StringSplitOptions.RemoveEmptyEntries)
                     If UBound(X_wert) >= 2 Then
                         If IsNumeric(X_wert(0)) And IsNumeric(X_wert(1)) And IsNumeric(X_wert(2)) Then
                             start_Line = i
@@ -67,7 +67,7 @@ Partial Public Class Container_dBuV
                     ' A "Plot type" line whose third field is "Real" ends the import without a
                     ' message. Only data with both real and imaginary columns is taken.
                     If InStr(tmp_array_string(i), "Plot type") <> 0 Then
-                        X_wert = tmp_array_string(i).Split(faktor_Zahlen_in_Datei, StringSplitOptions.RemoveEmptyEntries)
+                        X_wert = tmp_array_string(i).Split(Trennzeichen, StringSplitOptions.RemoveEmptyEntries)
                         If X_wert(2) = "Real" Then
                             Linke_Maus_Taste_blockiert = False
                             Label1_dBuV.Visible = False
@@ -114,7 +114,7 @@ Partial Public Class Container_dBuV
                     ' fields 2 to 5 are joined without spaces and fields 6 and 7 are added with
                     ' spaces.
                     If InStr(tmp_array_string(i), "Curvelabel") <> 0 Then
-                        X_wert = tmp_array_string(i).Split(faktor_Zahlen_in_Datei, StringSplitOptions.RemoveEmptyEntries)
+                        X_wert = tmp_array_string(i).Split(Trennzeichen, StringSplitOptions.RemoveEmptyEntries)
                         If UBound(X_wert) > 6 Then
                             connector_string = "CST import " & X_wert(2) & X_wert(3) & X_wert(4) & X_wert(5) & " " & X_wert(6) & " " & X_wert(7)
                         Else
@@ -152,7 +152,7 @@ Partial Public Class Container_dBuV
 
                     ' Field 0 is the frequency, field 1 the real part and field 2 the imaginary
                     ' part.
-                    Dim sec As Object = tmp_array_string(i).Split(faktor_Zahlen_in_Datei, StringSplitOptions.RemoveEmptyEntries)
+                    Dim sec As Object = tmp_array_string(i).Split(Trennzeichen, StringSplitOptions.RemoveEmptyEntries)
                     x_string = sec(1)
                     y_string = sec(2)
 
@@ -282,7 +282,7 @@ Partial Public Class Container_dBuV
 
 
         Dim multiplikations_faktor As Double = 1000000
-        Dim faktor_Zahlen_in_Datei As String() = {" ", vbTab}
+        Dim Trennzeichen As String() = {" ", vbTab}
         Dim X_wert() As String
         Dim connector_string As String = ""
 
@@ -292,7 +292,7 @@ Partial Public Class Container_dBuV
                 'start hser data line suchen
                 Dim start_Line As Integer = 0
                 For i = 0 To Math.Min(50, UBound(tmp_array_string))
-                    X_wert = tmp_array_string(i).Split(faktor_Zahlen_in_Datei, StringSplitOptions.RemoveEmptyEntries)
+                    X_wert = tmp_array_string(i).Split(Trennzeichen, StringSplitOptions.RemoveEmptyEntries)
                     If UBound(X_wert) >= 2 Then
                         If IsNumeric(X_wert(0)) And IsNumeric(X_wert(1)) And IsNumeric(X_wert(2)) Then
                             start_Line = i
@@ -311,7 +311,7 @@ Partial Public Class Container_dBuV
                 'kontrollieren ob es ein realteilsignal ist
                 For i = 0 To Math.Min(50, UBound(tmp_array_string))
                     If InStr(tmp_array_string(i), "Plot type") <> 0 Then
-                        X_wert = tmp_array_string(i).Split(faktor_Zahlen_in_Datei, StringSplitOptions.RemoveEmptyEntries)
+                        X_wert = tmp_array_string(i).Split(Trennzeichen, StringSplitOptions.RemoveEmptyEntries)
                         If X_wert(2) = "Real" Then
                             Linke_Maus_Taste_blockiert = False
                             Label1_dBuV.Visible = False
@@ -337,7 +337,7 @@ Partial Public Class Container_dBuV
                 'curve labe lesen
                 For i = 1 To start_Line
                     If InStr(tmp_array_string(i), "Curvelabel") <> 0 Then
-                        X_wert = tmp_array_string(i).Split(faktor_Zahlen_in_Datei, StringSplitOptions.RemoveEmptyEntries)
+                        X_wert = tmp_array_string(i).Split(Trennzeichen, StringSplitOptions.RemoveEmptyEntries)
                         If UBound(X_wert) > 6 Then
                             connector_string = "CST import " & X_wert(2) & X_wert(3) & X_wert(4) & X_wert(5) & " " & X_wert(6) & " " & X_wert(7)
                         Else
@@ -371,7 +371,7 @@ Partial Public Class Container_dBuV
                     My.Application.DoEvents()
                     ProgressBar1_dBuV.Value = i
 
-                    Dim sec As Object = tmp_array_string(i).Split(faktor_Zahlen_in_Datei, StringSplitOptions.RemoveEmptyEntries)
+                    Dim sec As Object = tmp_array_string(i).Split(Trennzeichen, StringSplitOptions.RemoveEmptyEntries)
                     x_string = sec(1)
                     y_string = sec(2)
 
