@@ -68,9 +68,8 @@ Partial Public Class Container_dBuV
         Dim Betrag_lin_array() As Decimal
         Dim Phase_array() As Decimal
         ' Assigning the Double quotient to Int32 rounds half to even, so UBound 7 gives 4 and
-        ' UBound 5 gives 2. The CInt that follows changes nothing.
+        ' UBound 5 gives 2.
         Dim Faktor_Ende_zu_50_prozent As Int32 = UBound(Spannung_Betrag_lin_array_iFFT) / 2
-        Faktor_Ende_zu_50_prozent = CInt(Faktor_Ende_zu_50_prozent)
 
         'array spiegeln
         ReDim Betrag_lin_array(Faktor_Ende_zu_50_prozent)
