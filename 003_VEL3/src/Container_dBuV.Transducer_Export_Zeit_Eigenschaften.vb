@@ -220,8 +220,8 @@ Partial Public Class Container_dBuV
 
     Private Sub Export_Freq_MAG_Phase_DataToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Export_Freq_MAG_Phase_DataToolStripMenuItem.Click
 
-        Dim py_kurz1 As String = "V"
-        Dim py_kurz2 As String = "MP"
+        Dim Mag_in As String = "V"
+        Dim Wert_als_Speichern As String = "MP"
         Dim aktueller_Node As My_dBuV_Node
         Dim Selektierter_Knoten(0) As My_dBuV_Node
 
@@ -260,7 +260,7 @@ Partial Public Class Container_dBuV
                     ' A "\" is added because SelectedPath has no trailing separator. The
                     ' single-file path built from the save dialog keeps the separator left in
                     ' front of the file name.
-                    CSV_file_erstellen(selectierter_Pfad & "\", selectierte_Datei, Selektierter_Knoten(i), py_kurz1, py_kurz2)
+                    CSV_file_erstellen(selectierter_Pfad & "\", selectierte_Datei, Selektierter_Knoten(i), Mag_in, Wert_als_Speichern)
                 Next i
             End If
 
@@ -278,7 +278,7 @@ Partial Public Class Container_dBuV
                 selectierter_Pfad = Replace(SaveFileDialog1.FileName, selectierte_Datei, "", 1, -1, CompareMethod.Binary)
                 selectierte_Datei = Replace(selectierte_Datei, ".csv", "", 1, -1, CompareMethod.Binary)
                 Letzter_Pfad = selectierter_Pfad
-                CSV_file_erstellen(selectierter_Pfad, selectierte_Datei, Selektierter_Knoten(0), py_kurz1, py_kurz2)
+                CSV_file_erstellen(selectierter_Pfad, selectierte_Datei, Selektierter_Knoten(0), Mag_in, Wert_als_Speichern)
             End If
         End If
     End Sub
