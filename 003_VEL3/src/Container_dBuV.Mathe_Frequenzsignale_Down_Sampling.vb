@@ -363,12 +363,12 @@ Partial Public Class Container_dBuV
                 FolderBrowserDialog1.SelectedPath = Letzter_Pfad
             End If
             If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Dim Path_aaa As String = FolderBrowserDialog1.SelectedPath
+                Dim selectierter_Pfad As String = FolderBrowserDialog1.SelectedPath
                 Letzter_Pfad = FolderBrowserDialog1.SelectedPath
-                Dim FileName_aaa As String
+                Dim selectierte_Datei As String
                 For i = 0 To UBound(Selected_Node_dBuV) - 1
-                    FileName_aaa = Selected_Node_dBuV(i).Text
-                    CSV_file_erstellen(Path_aaa & "\", FileName_aaa, Selected_Node_dBuV(i), Mag_in, Wert_als_Speichern)
+                    selectierte_Datei = Selected_Node_dBuV(i).Text
+                    CSV_file_erstellen(selectierter_Pfad & "\", selectierte_Datei, Selected_Node_dBuV(i), Mag_in, Wert_als_Speichern)
                 Next
             End If
         Else
