@@ -193,12 +193,12 @@ weiter_1:
         Dim Trennzeichen() As String = {",", " ", vbTab}
         Dim hz_fak_String() As String = New String(0) {}
         Dim hz_fak As Decimal = 1
-        Dim first_debug_info As Boolean = False
+        Dim Einheit_Zeile_gefunden As Boolean = False
 
         'Einheit in der Datei suchen und der Faktor wird entsprechend gesetzt
         For ddd = 0 To UBound(Read_file_content)
             If InStr(Read_file_content(ddd), "# ") <> 0 Then
-                first_debug_info = True
+                Einheit_Zeile_gefunden = True
 
                 hz_fak_String(UBound(hz_fak_String)) = Read_file_content(ddd)
                 ReDim Preserve hz_fak_String(UBound(hz_fak_String) + 1)
@@ -207,15 +207,15 @@ weiter_1:
 
                 For ggg = 0 To UBound(Helper_ar)
 
-                    Dim pupuo As String = Helper_ar(ggg)
+                    Dim Einheit_Text As String = Helper_ar(ggg)
 
                     ' These checks run in this order because "KHZ", "MHZ" and "GHZ" all contain
                     ' "HZ". A later match overrides an earlier one. For example, "# GHz" first
                     ' sets 0.000001, then 1000. The last unit token across all "# " lines wins.
-                    If InStr(pupuo.ToUpper, "HZ") <> 0 Then hz_fak = 0.000001D
-                    If InStr(pupuo.ToUpper, "KHZ") <> 0 Then hz_fak = 0.001D
-                    If InStr(pupuo.ToUpper, "MHZ") <> 0 Then hz_fak = 1
-                    If InStr(pupuo.ToUpper, "GHZ") <> 0 Then hz_fak = 1000
+                    If InStr(Einheit_Text.ToUpper, "HZ") <> 0 Then hz_fak = 0.000001D
+                    If InStr(Einheit_Text.ToUpper, "KHZ") <> 0 Then hz_fak = 0.001D
+                    If InStr(Einheit_Text.ToUpper, "MHZ") <> 0 Then hz_fak = 1
+                    If InStr(Einheit_Text.ToUpper, "GHZ") <> 0 Then hz_fak = 1000
                 Next
 
 
@@ -223,7 +223,7 @@ weiter_1:
         Next
 
         ' Without a "# " header line, hz_fak stays 1, so numbers are taken as MHz.
-        If first_debug_info = False Then
+        If Einheit_Zeile_gefunden = False Then
 
             Nachricht_short_text_dBuv = "no comand line found, default SI unit is : [MHz], or use in the first line # Hz, MHz, GHz"
             Nachricht_full_text_dBuv = Nachricht_short_text_dBuv
