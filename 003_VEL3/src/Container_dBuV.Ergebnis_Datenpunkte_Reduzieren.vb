@@ -167,7 +167,7 @@ Partial Public Class Container_dBuV
                     log_anteil = CInt(Log_reduziere_in_Punkten_TextBox.Text)
 
                     Dim Meldung As String = ""
-                    Call Resample_Frequenzverteilung.Frequenz_Punkte_Array_Lin_Log_Kombiniert(CDbl(Frequenz_start), CDbl(Frequenz_stop), lin_anteil, log_anteil, Frequenz_Punkte_Array, Meldung) ' ourdaten ist hierbei ab 1 !!!
+                    Call Resample_Frequenzverteilung.Frequenz_Punkte_Array_Lin_Log_Kombiniert(Frequenz_start, Frequenz_stop, lin_anteil, log_anteil, Frequenz_Punkte_Array, Meldung) ' ourdaten ist hierbei ab 1 !!!
 
                     ' Range splitting runs after the lin/log grid and is handed the same array;
                     ' clearing Meldung means only its message is checked below. Mode is Max unless
@@ -365,23 +365,23 @@ Partial Public Class Container_dBuV
 
                             For wert_index = frequenz_find_start_index To frequenz_find_stop_index
                                 If y1_data_clone(wert_index) >= y1_found_amp_max Then
-                                    y1_found_amp_max = CDec(y1_data_clone(wert_index))
+                                    y1_found_amp_max = y1_data_clone(wert_index)
                                 End If
                                 If y2_data_clone(wert_index) >= y2_found_amp_max Then
-                                    y2_found_amp_max = CDec(y2_data_clone(wert_index))
+                                    y2_found_amp_max = y2_data_clone(wert_index)
                                 End If
                                 If y3_data_clone(wert_index) >= y3_found_amp_max Then
-                                    y3_found_amp_max = CDec(y3_data_clone(wert_index))
+                                    y3_found_amp_max = y3_data_clone(wert_index)
                                 End If
                                 If y4_data_clone(wert_index) >= y4_found_amp_max Then
-                                    y4_found_amp_max = CDec(y4_data_clone(wert_index))
+                                    y4_found_amp_max = y4_data_clone(wert_index)
                                 End If
                             Next
 
-                            y1_data_filtered(Frequenzpunkt_Index) = CDec(y1_found_amp_max)
-                            y2_data_filtered(Frequenzpunkt_Index) = CDec(y2_found_amp_max)
-                            y3_data_filtered(Frequenzpunkt_Index) = CDec(y3_found_amp_max)
-                            y4_data_filtered(Frequenzpunkt_Index) = CDec(y4_found_amp_max)
+                            y1_data_filtered(Frequenzpunkt_Index) = y1_found_amp_max
+                            y2_data_filtered(Frequenzpunkt_Index) = y2_found_amp_max
+                            y3_data_filtered(Frequenzpunkt_Index) = y3_found_amp_max
+                            y4_data_filtered(Frequenzpunkt_Index) = y4_found_amp_max
 
                         End If
 
@@ -476,23 +476,23 @@ Partial Public Class Container_dBuV
 
                             For wert_index = frequenz_find_start_index To frequenz_find_stop_index
                                 If y1_data_clone(wert_index) >= y1_found_amp_max Then
-                                    y1_found_amp_max = CDec(y1_data_clone(wert_index))
+                                    y1_found_amp_max = y1_data_clone(wert_index)
                                 End If
                                 If y2_data_clone(wert_index) >= y2_found_amp_max Then
-                                    y2_found_amp_max = CDec(y2_data_clone(wert_index))
+                                    y2_found_amp_max = y2_data_clone(wert_index)
                                 End If
                                 If y3_data_clone(wert_index) >= y3_found_amp_max Then
-                                    y3_found_amp_max = CDec(y3_data_clone(wert_index))
+                                    y3_found_amp_max = y3_data_clone(wert_index)
                                 End If
                                 If y4_data_clone(wert_index) >= y4_found_amp_max Then
-                                    y4_found_amp_max = CDec(y4_data_clone(wert_index))
+                                    y4_found_amp_max = y4_data_clone(wert_index)
                                 End If
                             Next
 
-                            y1_data_filtered(Frequenzpunkt_Index) = CDec(y1_found_amp_max)
-                            y2_data_filtered(Frequenzpunkt_Index) = CDec(y2_found_amp_max)
-                            y3_data_filtered(Frequenzpunkt_Index) = CDec(y3_found_amp_max)
-                            y4_data_filtered(Frequenzpunkt_Index) = CDec(y4_found_amp_max)
+                            y1_data_filtered(Frequenzpunkt_Index) = y1_found_amp_max
+                            y2_data_filtered(Frequenzpunkt_Index) = y2_found_amp_max
+                            y3_data_filtered(Frequenzpunkt_Index) = y3_found_amp_max
+                            y4_data_filtered(Frequenzpunkt_Index) = y4_found_amp_max
 
                         End If
 
@@ -539,23 +539,23 @@ Partial Public Class Container_dBuV
 
                         For wert_index = frequenz_find_start_index To frequenz_find_stop_index
                             If y1_data_clone(wert_index) >= y1_found_amp_max Then
-                                y1_found_amp_max = CDec(y1_data_clone(wert_index))
+                                y1_found_amp_max = y1_data_clone(wert_index)
                             End If
                             If y2_data_clone(wert_index) >= y2_found_amp_max Then
-                                y2_found_amp_max = CDec(y2_data_clone(wert_index))
+                                y2_found_amp_max = y2_data_clone(wert_index)
                             End If
                             If y3_data_clone(wert_index) >= y3_found_amp_max Then
-                                y3_found_amp_max = CDec(y3_data_clone(wert_index))
+                                y3_found_amp_max = y3_data_clone(wert_index)
                             End If
                             If y4_data_clone(wert_index) >= y4_found_amp_max Then
-                                y4_found_amp_max = CDec(y4_data_clone(wert_index))
+                                y4_found_amp_max = y4_data_clone(wert_index)
                             End If
                         Next
 
-                        y1_data_filtered(Frequenzpunkt_Index) = CDec(y1_found_amp_max)
-                        y2_data_filtered(Frequenzpunkt_Index) = CDec(y2_found_amp_max)
-                        y3_data_filtered(Frequenzpunkt_Index) = CDec(y3_found_amp_max)
-                        y4_data_filtered(Frequenzpunkt_Index) = CDec(y4_found_amp_max)
+                        y1_data_filtered(Frequenzpunkt_Index) = y1_found_amp_max
+                        y2_data_filtered(Frequenzpunkt_Index) = y2_found_amp_max
+                        y3_data_filtered(Frequenzpunkt_Index) = y3_found_amp_max
+                        y4_data_filtered(Frequenzpunkt_Index) = y4_found_amp_max
 
 
                     Next ' frequenzpunkt_lesen
@@ -599,23 +599,23 @@ Partial Public Class Container_dBuV
 
                         For wert_index = frequenz_find_start_index To frequenz_find_stop_index
                             If y1_data_clone(wert_index) <= y1_found_amp_min Then
-                                y1_found_amp_min = CDec(y1_data_clone(wert_index))
+                                y1_found_amp_min = y1_data_clone(wert_index)
                             End If
                             If y2_data_clone(wert_index) <= y2_found_amp_min Then
-                                y2_found_amp_min = CDec(y2_data_clone(wert_index))
+                                y2_found_amp_min = y2_data_clone(wert_index)
                             End If
                             If y3_data_clone(wert_index) <= y3_found_amp_min Then
-                                y3_found_amp_min = CDec(y3_data_clone(wert_index))
+                                y3_found_amp_min = y3_data_clone(wert_index)
                             End If
                             If y4_data_clone(wert_index) <= y4_found_amp_min Then
-                                y4_found_amp_min = CDec(y4_data_clone(wert_index))
+                                y4_found_amp_min = y4_data_clone(wert_index)
                             End If
                         Next
 
-                        y1_data_filtered(Frequenzpunkt_Index) = CDec(y1_found_amp_min)
-                        y2_data_filtered(Frequenzpunkt_Index) = CDec(y2_found_amp_min)
-                        y3_data_filtered(Frequenzpunkt_Index) = CDec(y3_found_amp_min)
-                        y4_data_filtered(Frequenzpunkt_Index) = CDec(y4_found_amp_min)
+                        y1_data_filtered(Frequenzpunkt_Index) = y1_found_amp_min
+                        y2_data_filtered(Frequenzpunkt_Index) = y2_found_amp_min
+                        y3_data_filtered(Frequenzpunkt_Index) = y3_found_amp_min
+                        y4_data_filtered(Frequenzpunkt_Index) = y4_found_amp_min
 
 
                     Next ' frequenzpunkt_Lesen
@@ -640,7 +640,7 @@ Partial Public Class Container_dBuV
                 Label1_dBuV.Text = ""
                 ' The + 10 margin keeps ProgressBar.Value, set from the sample index below, inside
                 ' Maximum.
-                ProgressBar1_dBuV.Maximum = CInt(UBound(Ausgewählte_Nodes_Collection(Ausgewählter_Index).x_data_Node)) + 10
+                ProgressBar1_dBuV.Maximum = UBound(Ausgewählte_Nodes_Collection(Ausgewählter_Index).x_data_Node) + 10
                 ' Runs on the UI thread; DoEvents lets the form repaint before the long loop.
                 My.Application.DoEvents()
                 Dim Messwert_prewalue As Double ' der letzte

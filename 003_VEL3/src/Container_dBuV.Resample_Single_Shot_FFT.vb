@@ -168,7 +168,7 @@ weiter_mit_Datei:
         '-------------------------- Test Teil ob RBW und Punkte Stimmen ------------------------
         If Single_Shot_RadioButton1.Checked Then
             scope_rbw = CDec(Single_Shot_TextBox1.Text)
-            temp_d = CDec(x_SignalTimeArray(UBound(x_SignalTimeArray))) / CDec(scope_rbw)
+            temp_d = x_SignalTimeArray(UBound(x_SignalTimeArray)) / scope_rbw
             ' Finds the smallest power of two strictly greater than end time / step. Example:
             ' 0.001 s / 1e-6 s = 1000 gives 1024, and exactly 1024 gives 2048. Only the last time
             ' value is used, so the span is measured from time zero.
@@ -183,7 +183,7 @@ weiter_mit_Datei:
 
         If Single_Shot_RadioButton2.Checked Then
             scope_rbw = CDec(Single_Shot_TextBox2.Text)
-            temp_d = CDec(x_SignalTimeArray(UBound(x_SignalTimeArray))) / CDec(scope_rbw)
+            temp_d = x_SignalTimeArray(UBound(x_SignalTimeArray)) / scope_rbw
 
 
             For i = 1 To 256
@@ -206,7 +206,7 @@ weiter_mit_Datei:
         Form_Protokol.TextBox1.Text = Form_Protokol.TextBox1.Text & "FFT anzahl der Sample Punkte : " & Anzahl_Sample_Punkte_langer_als_Time_Array & vbNewLine
         ' From here scope_rbw holds the time step of the 2^n grid, e.g. 0.001 s / 1024 ≈ 9.77e-7
         ' s, until it is recomputed as the bin spacing.
-        scope_rbw = CDec(x_SignalTimeArray(UBound(x_SignalTimeArray))) / CDec(Anzahl_Sample_Punkte_langer_als_Time_Array)
+        scope_rbw = x_SignalTimeArray(UBound(x_SignalTimeArray)) / CDec(Anzahl_Sample_Punkte_langer_als_Time_Array)
 
         Form_Protokol.TextBox1.Text = Form_Protokol.TextBox1.Text & "neue schrittweite aus 2 hoch n array : " & scope_rbw & vbNewLine
 
@@ -216,7 +216,7 @@ weiter_mit_Datei:
         Punkte_und_Laenge_Richtig = Anzahl_Sample_Punkte_langer_als_Time_Array
         Dim scope_von_Punkte As Decimal = 0
 
-        Dim scope_bis_Punkte = CDec(x_SignalTimeArray(UBound(x_SignalTimeArray)))
+        Dim scope_bis_Punkte = x_SignalTimeArray(UBound(x_SignalTimeArray))
         Dim dc_punkt_auf_schieben_da_ein_min_freqs_vorhanden_nach_fft(0) As Decimal
         Dim dc_punkt_auf_schieben_da_ein_min_freqs_vorhanden(0) As Decimal
         Dim dc_punkt_auf_schieben_da_ein_min_freqs_vorhanden_nach_fft_Grund_Rauschpegel(0) As Decimal
@@ -372,7 +372,7 @@ weiter_mit_Datei:
             My.Application.DoEvents()
             ProgressBar2_dBuV.Value = i
             '
-            dc_punkt_auf_schieben_da_ein_min_freqs_vorhanden_nach_fft(i) = CDec(scope_rbw) * CDec(i) * CDec(1000)
+            dc_punkt_auf_schieben_da_ein_min_freqs_vorhanden_nach_fft(i) = scope_rbw * CDec(i) * CDec(1000)
 
             ' Converts volts to dBµV as 20 · log10(V / 1 µV), so 1 mV gives 60 dBµV. A zero
             ' magnitude gives Log(0) = negative infinity, which CDec rejects with an

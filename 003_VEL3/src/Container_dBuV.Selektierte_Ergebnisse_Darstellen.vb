@@ -247,10 +247,9 @@ Partial Public Class Container_dBuV
                                 ' the legend swatch matches the curve.
                                 Stift.Color = ColorTranslator.FromWin32(aktuelle_peak_Ergebnisse_Nodes(x).Farbe_data_Node_y1)
 
-                                ' The stored dash style number is cast straight to DashStyle, and
-                                ' the stored width is converted to a whole number of pixels.
+                                ' The stored dash style number is cast straight to DashStyle.
                                 Stift.DashStyle = CType(aktuelle_peak_Ergebnisse_Nodes(x).Strich_Art_data_Node_y1, Drawing2D.DashStyle)
-                                Stift.Width = CType(aktuelle_peak_Ergebnisse_Nodes(x).Strich_Dicke_data_Node_y1, Int32)
+                                Stift.Width = aktuelle_peak_Ergebnisse_Nodes(x).Strich_Dicke_data_Node_y1
                                 ' The prefixes peak, avg, qp and rms are padded with spaces so the
                                 ' names line up in the legend.
                                 Legenden_Items(UBound(Legenden_Items)) = "peak : " & aktuelle_peak_Ergebnisse_Nodes(x).Text
@@ -287,7 +286,7 @@ Partial Public Class Container_dBuV
                                 Stift.Color = ColorTranslator.FromWin32(aktuelle_peak_Ergebnisse_Nodes(x).Farbe_data_Node_y2)
 
                                 Stift.DashStyle = CType(aktuelle_peak_Ergebnisse_Nodes(x).Strich_Art_data_Node_y2, Drawing2D.DashStyle)
-                                Stift.Width = CType(aktuelle_peak_Ergebnisse_Nodes(x).Strich_Dicke_data_Node_y2, Int32)
+                                Stift.Width = aktuelle_peak_Ergebnisse_Nodes(x).Strich_Dicke_data_Node_y2
                                 Legenden_Items(UBound(Legenden_Items)) = "avg  : " & aktuelle_peak_Ergebnisse_Nodes(x).Text
                                 ReDim Preserve Legenden_Items(UBound(Legenden_Items) + 1)
                                 Legende_Farbe(UBound(Legende_Farbe)) = ColorTranslator.FromWin32(aktuelle_peak_Ergebnisse_Nodes(x).Farbe_data_Node_y2)
@@ -319,7 +318,7 @@ Partial Public Class Container_dBuV
                                 Stift.Color = ColorTranslator.FromWin32(aktuelle_peak_Ergebnisse_Nodes(x).Farbe_data_Node_y3)
 
                                 Stift.DashStyle = CType(aktuelle_peak_Ergebnisse_Nodes(x).Strich_Art_data_Node_y3, Drawing2D.DashStyle)
-                                Stift.Width = CType(aktuelle_peak_Ergebnisse_Nodes(x).Strich_Dicke_data_Node_y3, Int32)
+                                Stift.Width = aktuelle_peak_Ergebnisse_Nodes(x).Strich_Dicke_data_Node_y3
                                 Legenden_Items(UBound(Legenden_Items)) = "qp   : " & aktuelle_peak_Ergebnisse_Nodes(x).Text
                                 ReDim Preserve Legenden_Items(UBound(Legenden_Items) + 1)
                                 Legende_Farbe(UBound(Legende_Farbe)) = ColorTranslator.FromWin32(aktuelle_peak_Ergebnisse_Nodes(x).Farbe_data_Node_y3)
@@ -351,7 +350,7 @@ Partial Public Class Container_dBuV
                                 Stift.Color = ColorTranslator.FromWin32(aktuelle_peak_Ergebnisse_Nodes(x).Farbe_data_Node_y4)
 
                                 Stift.DashStyle = CType(aktuelle_peak_Ergebnisse_Nodes(x).Strich_Art_data_Node_y4, Drawing2D.DashStyle)
-                                Stift.Width = CType(aktuelle_peak_Ergebnisse_Nodes(x).Strich_Dicke_data_Node_y4, Int32)
+                                Stift.Width = aktuelle_peak_Ergebnisse_Nodes(x).Strich_Dicke_data_Node_y4
                                 Legenden_Items(UBound(Legenden_Items)) = "rms  : " & aktuelle_peak_Ergebnisse_Nodes(x).Text
                                 ReDim Preserve Legenden_Items(UBound(Legenden_Items) + 1)
                                 Legende_Farbe(UBound(Legende_Farbe)) = ColorTranslator.FromWin32(aktuelle_peak_Ergebnisse_Nodes(x).Farbe_data_Node_y4)
@@ -393,7 +392,7 @@ Partial Public Class Container_dBuV
                     Stift.Color = ColorTranslator.FromWin32(aktuelle_Limit_Nodes(x).Farbe_data_Node_y1)
 
                     Stift.DashStyle = CType(aktuelle_Limit_Nodes(x).Strich_Art_data_Node_y1, Drawing2D.DashStyle)
-                    Stift.Width = CType(aktuelle_Limit_Nodes(x).Strich_Dicke_data_Node_y1, Int32)
+                    Stift.Width = aktuelle_Limit_Nodes(x).Strich_Dicke_data_Node_y1
 
                     Legenden_Items(UBound(Legenden_Items)) = "limit : " & aktuelle_Limit_Nodes(x).Text
 

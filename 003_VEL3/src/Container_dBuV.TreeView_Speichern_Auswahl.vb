@@ -292,8 +292,7 @@ Partial Public Class Container_dBuV
 
     Dim STRG_Taste_Start As Boolean
     Private Sub TreeView_dBuV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TreeView_dBuV.KeyDown
-        ' e.Control.ToString yields "True" or "False", which CBool turns back into a Boolean.
-        STRG_press_dBuV = CBool(e.Control.ToString)
+        STRG_press_dBuV = e.Control
         STRG_Taste_Start = e.Control
         ' Space rescales the chart of the active tab: index 0 is time data, index 1 is results.
         If e.KeyValue = Keys.Space Then
@@ -361,7 +360,7 @@ Partial Public Class Container_dBuV
                 aktueller_Node.BeginEdit()
             End If
         End If
-        STRG_press_dBuV = CBool(e.Control.ToString)
+        STRG_press_dBuV = e.Control
         ' Releasing Ctrl redraws by the branch of the last click: 0 time signals, 2 or 3 results.
         If e.KeyCode = System.Windows.Forms.Keys.ControlKey Then
             If Letzter_Node_Maus_Klick = 0 Then

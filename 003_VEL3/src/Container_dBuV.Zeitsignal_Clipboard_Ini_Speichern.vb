@@ -50,7 +50,7 @@ Partial Public Class Container_dBuV
 
             Dim grafik As Graphics
 
-            grafik = Graphics.FromImage(CType(clipboard_Bild, Image))
+            grafik = Graphics.FromImage(clipboard_Bild)
 
             ' Without a legend image nothing is put on the clipboard in this branch.
             If IsNothing(Legende) Then
@@ -80,7 +80,7 @@ Partial Public Class Container_dBuV
             grafik.DrawImage(Legende, Ursprung_x, Ursprung_y, PictureBox_dBuV_Zeitdaten_Legende.Width, PictureBox_dBuV_Zeitdaten_Legende.Height)
 
             Clipboard.Clear()
-            Clipboard.SetImage(CType(clipboard_Bild, Image))
+            Clipboard.SetImage(clipboard_Bild)
             grafik.Dispose()
 
         Else
@@ -98,7 +98,7 @@ Partial Public Class Container_dBuV
 
             Dim grafik As Graphics
 
-            grafik = Graphics.FromImage(CType(clipboard_Bild, Image))
+            grafik = Graphics.FromImage(clipboard_Bild)
 
             If IsNothing(Legende) Then
                 grafik.Dispose()
@@ -110,7 +110,6 @@ Partial Public Class Container_dBuV
             ' This centers the legend horizontally. For example, a graph 800 wide and a legend 300
             ' wide give 250.
             Ursprung_x = CInt(PictureBox_dBuV_clipboard_Zeitdaten.Width / 2 - PictureBox_dBuV_Zeitdaten_Legende.Width / 2)
-            Ursprung_x = CInt(Ursprung_x)
 
             Dim Grafik_Box As New PictureBox
 
@@ -141,7 +140,7 @@ Partial Public Class Container_dBuV
             grafik.DrawImage(PictureBox_dBuV_Zeitdaten_Legende.Image, Ursprung_x, PictureBox_dBuV_clipboard_Zeitdaten.Height)
 
             Clipboard.Clear()
-            Clipboard.SetImage(CType(clipboard_Bild, Image))
+            Clipboard.SetImage(clipboard_Bild)
             grafik.Dispose()
         End If
 Kopie_Ende:
