@@ -96,12 +96,12 @@ Partial Public Class Container_dBuV
             End If
 
             ' Only the first loaded transducer node is used.
-            Dim bid_My_dBuV_Node As My_dBuV_Node = TreeView_dBuV.Nodes(1).Nodes(1).Nodes(0)
+            Dim Transducer_Knoten As My_dBuV_Node = TreeView_dBuV.Nodes(1).Nodes(1).Nodes(0)
 
-            Dim x_Transducer_file() As Decimal = bid_My_dBuV_Node.x_data_Node
-            Dim y1_Transducer_file() As Decimal = bid_My_dBuV_Node.y1_data_Node
+            Dim x_Transducer_file() As Decimal = Transducer_Knoten.x_data_Node
+            Dim y1_Transducer_file() As Decimal = Transducer_Knoten.y1_data_Node
 
-            Dim y2_Transducer_file() As Decimal = bid_My_dBuV_Node.y2_data_Node
+            Dim y2_Transducer_file() As Decimal = Transducer_Knoten.y2_data_Node
 
             iii = 0
             Label1_dBuV.Visible = True

@@ -109,9 +109,9 @@ Partial Public Class Container_dBuV
                 ' The same flag is reused as the output of the correction step.
                 FFT_Berechnung_Fehler = False
 
-                Dim effekt_daten_sampeln As Boolean = False
+                Dim Nur_Korrektur_der_Peak_Werte As Boolean = False
 
-                berechne_Korrektur_Ergebnis_neu_x_y(fr1, peak1, avg1, qp1, an, FFT_Berechnung_Fehler, Berechnung, effekt_daten_sampeln, n_colect(index1).Text)
+                berechne_Korrektur_Ergebnis_neu_x_y(fr1, peak1, avg1, qp1, an, FFT_Berechnung_Fehler, Berechnung, Nur_Korrektur_der_Peak_Werte, n_colect(index1).Text)
 
                 If FFT_Berechnung_Fehler Then
                     Nachricht_short_text_dBuv = "abort : " & System.DateTime.Now & " error in corection !"
@@ -338,9 +338,9 @@ Partial Public Class Container_dBuV
 
                     'hier die Korrektur der Messergebi
                     Dim Berechnung As String = "unknown"
-                    Dim effekt_daten_sampeln As Boolean = False
+                    Dim Nur_Korrektur_der_Peak_Werte As Boolean = False
 
-                    berechne_Korrektur_Ergebnis_neu_x_y(fr1, peak1, avg1, qp1, an, FFT_Berechnung_Fehler, Berechnung, effekt_daten_sampeln, n_colect(index1).Text)
+                    berechne_Korrektur_Ergebnis_neu_x_y(fr1, peak1, avg1, qp1, an, FFT_Berechnung_Fehler, Berechnung, Nur_Korrektur_der_Peak_Werte, n_colect(index1).Text)
 
                     'Berechnung kann abgebrochen worden sein.
                     If Not FFT_läuft Then

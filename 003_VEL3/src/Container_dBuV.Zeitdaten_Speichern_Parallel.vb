@@ -174,7 +174,7 @@ Partial Public Class Container_dBuV
         Dim yn As Double
         Dim Sammlung_time(0) As String
         Dim Sammlung_pegel(0) As String
-        Dim Anzahl_glinechem_Pegel As Integer
+        Dim Start_gleicher_Pegel As Integer
 
         Label1_dBuV.Visible = True
         ProgressBar1_dBuV.Visible = True
@@ -219,7 +219,7 @@ Partial Public Class Container_dBuV
 
         'jetzt  alle gleichen pegel entfernen
         For i = 0 To UBound(Sammlung_pegel) - 1
-            Anzahl_glinechem_Pegel = -1
+            Start_gleicher_Pegel = -1
             If Not (Sammlung_time.Length > i + 1) Then
                 Exit For
             End If
@@ -232,13 +232,13 @@ Partial Public Class Container_dBuV
                 End If
                 ' Remembers where the run started; for levels 5,10,10,10,20 at t0..t4 this writes
                 ' t0 5, t1 10, t3 10, t4 20, keeping both ends of the flat part.
-                If (Anzahl_glinechem_Pegel = -1) Then
-                    Anzahl_glinechem_Pegel = i
+                If (Start_gleicher_Pegel = -1) Then
+                    Start_gleicher_Pegel = i
                 End If
                 i += 1
             End While
-            If (Anzahl_glinechem_Pegel <> -1) Then
-                swrite.WriteLine(Sammlung_time(Anzahl_glinechem_Pegel) & " " & Sammlung_pegel(Anzahl_glinechem_Pegel))
+            If (Start_gleicher_Pegel <> -1) Then
+                swrite.WriteLine(Sammlung_time(Start_gleicher_Pegel) & " " & Sammlung_pegel(Start_gleicher_Pegel))
             End If
             swrite.WriteLine(Sammlung_time(i) & " " & Sammlung_pegel(i))
         Next
