@@ -63,12 +63,12 @@ Partial Public Class Container_dBuV
         Dim value_signal_array As Object
         Dim time_file_array As Array
 
-        Dim für_anzahl_datensreihen As Integer
+        Dim lese_bis_Index As Integer
 
-        Dim i_data_start As Integer
-        Dim i_data_ende As Integer
+        Dim Datei_Format As Integer
+        Dim lese_ab_Index As Integer
         Dim data_spalte As Integer
-        Dim data_start_column As Integer
+        Dim Daten_Trenn_Zeichen As Integer
 
         Dim X_sample_rate As Decimal
         Dim Y_sample_rate As Decimal
@@ -148,15 +148,16 @@ Partial Public Class Container_dBuV
 
                             Exit Sub
                         Else
-                            ' Fields used below: 0 is the format name, 1 the data end index, 2 the
-                            ' start column, 3 a series count (nurData_txt and LeCroy only), 4 the
-                            ' step flag, 5 the column count, 9 the step positions.
+                            ' Fields used below: 0 is the format name, 1 the first data line, 2 the
+                            ' separator character code, 3 the last data line (read by nurData_txt
+                            ' and LeCroy only), 4 the step flag, 5 the column count, 9 the step
+                            ' positions.
                             value_signal_array = Split(Formatstring, ",")
 
-                            i_data_start = 0
-                            i_data_ende = value_signal_array(1)
-                            für_anzahl_datensreihen = UBound(time_file_array, 1)
-                            data_start_column = value_signal_array(2)
+                            Datei_Format = 0
+                            lese_ab_Index = value_signal_array(1)
+                            lese_bis_Index = UBound(time_file_array, 1)
+                            Daten_Trenn_Zeichen = value_signal_array(2)
                             ' These are reset for every file so that values from an earlier file
                             ' don't carry into the next node. Both limits fit the Decimal range
                             ' and its 28 decimal places.
@@ -175,7 +176,7 @@ Partial Public Class Container_dBuV
                             data_spalte = 1
                             ' A True result is treated as not enough memory and stops the import
                             ' of this and all later files.
-                            If kann_Array_erzeugt_werden(für_anzahl_datensreihen, i_data_ende) Then
+                            If kann_Array_erzeugt_werden(lese_bis_Index, lese_ab_Index) Then
                                 Nachricht_short_text_dBuv = "can´t read file, memory full" & OpenFileDialog1.FileNames(files_aktuelles_limit)
                                 Nachricht_full_text_dBuv = " daten konnten nicht gelesen werden ! speicher voll !" & OpenFileDialog1.FileNames(files_aktuelles_limit)
                                 Nachricht_symbol_dBuv = 5 'Error
@@ -189,14 +190,14 @@ Partial Public Class Container_dBuV
 
                                 Case ".tdd"
                                     '   zeitsignal file laden
-                                    i_data_start = 0
-                                    i_data_ende = value_signal_array(1)
+                                    Datei_Format = 0
+                                    lese_ab_Index = value_signal_array(1)
                                     ' These repeat the values already set before the Select, so
                                     ' this branch uses the defaults unchanged.
-                                    für_anzahl_datensreihen = UBound(time_file_array, 1)
-                                    data_start_column = value_signal_array(2)
-                                    erstelle_Zeit_Arrays_für_TreeNode(i_data_start, time_file_array, i_data_ende,
-                                                                      für_anzahl_datensreihen, data_start_column, Time_X_paralell, Time_Y_paralell,
+                                    lese_bis_Index = UBound(time_file_array, 1)
+                                    Daten_Trenn_Zeichen = value_signal_array(2)
+                                    erstelle_Zeit_Arrays_für_TreeNode(Datei_Format, time_file_array, lese_ab_Index,
+                                                                      lese_bis_Index, Daten_Trenn_Zeichen, Time_X_paralell, Time_Y_paralell,
                                                                       X_sample_rate, Y_sample_rate,
                                                                       data_spalte, X_sample_rate_Knoten, Y_sample_rate_Knoten)
 
@@ -210,12 +211,12 @@ Partial Public Class Container_dBuV
                                     ' name. The other csv formats need an exact match. These are
                                     ' separate Ifs, so every check runs.
                                     If InStr(value_signal_array(0), "DPO") Then
-                                        i_data_start = 0
-                                        i_data_ende = value_signal_array(1)
-                                        für_anzahl_datensreihen = UBound(time_file_array, 1)
-                                        data_start_column = value_signal_array(2)
-                                        erstelle_Zeit_Arrays_für_TreeNode(i_data_start, time_file_array, i_data_ende,
-                                                                          für_anzahl_datensreihen, data_start_column, Time_X_paralell, Time_Y_paralell,
+                                        Datei_Format = 0
+                                        lese_ab_Index = value_signal_array(1)
+                                        lese_bis_Index = UBound(time_file_array, 1)
+                                        Daten_Trenn_Zeichen = value_signal_array(2)
+                                        erstelle_Zeit_Arrays_für_TreeNode(Datei_Format, time_file_array, lese_ab_Index,
+                                                                          lese_bis_Index, Daten_Trenn_Zeichen, Time_X_paralell, Time_Y_paralell,
                                                                           X_sample_rate, Y_sample_rate,
                                                                           data_spalte, X_sample_rate_Knoten, Y_sample_rate_Knoten)
 
@@ -228,12 +229,12 @@ Partial Public Class Container_dBuV
                                     If value_signal_array(0) = "Tektronix Scope" Then
                                         ' Tektronix Scope data starts at row 1. The other formats
                                         ' start at row 0.
-                                        i_data_start = 1
-                                        i_data_ende = value_signal_array(1)
-                                        für_anzahl_datensreihen = UBound(time_file_array, 1)
-                                        data_start_column = value_signal_array(2)
-                                        erstelle_Zeit_Arrays_für_TreeNode(i_data_start, time_file_array, i_data_ende,
-                                                                          für_anzahl_datensreihen, data_start_column, Time_X_paralell, Time_Y_paralell,
+                                        Datei_Format = 1
+                                        lese_ab_Index = value_signal_array(1)
+                                        lese_bis_Index = UBound(time_file_array, 1)
+                                        Daten_Trenn_Zeichen = value_signal_array(2)
+                                        erstelle_Zeit_Arrays_für_TreeNode(Datei_Format, time_file_array, lese_ab_Index,
+                                                                          lese_bis_Index, Daten_Trenn_Zeichen, Time_X_paralell, Time_Y_paralell,
                                                                           X_sample_rate, Y_sample_rate,
                                                                           data_spalte, X_sample_rate_Knoten, Y_sample_rate_Knoten)
 
@@ -245,12 +246,12 @@ Partial Public Class Container_dBuV
 
                                     ' LeCroy csv file
                                     If value_signal_array(0) = "LeCroy" Then
-                                        i_data_start = 0
-                                        i_data_ende = value_signal_array(1)
-                                        für_anzahl_datensreihen = UBound(time_file_array, 1)
-                                        data_start_column = value_signal_array(2)
-                                        erstelle_Zeit_Arrays_für_TreeNode(i_data_start, time_file_array, i_data_ende,
-                                                                          für_anzahl_datensreihen, data_start_column, Time_X_paralell, Time_Y_paralell,
+                                        Datei_Format = 0
+                                        lese_ab_Index = value_signal_array(1)
+                                        lese_bis_Index = UBound(time_file_array, 1)
+                                        Daten_Trenn_Zeichen = value_signal_array(2)
+                                        erstelle_Zeit_Arrays_für_TreeNode(Datei_Format, time_file_array, lese_ab_Index,
+                                                                          lese_bis_Index, Daten_Trenn_Zeichen, Time_X_paralell, Time_Y_paralell,
                                                                           X_sample_rate, Y_sample_rate,
                                                                           data_spalte, X_sample_rate_Knoten, Y_sample_rate_Knoten)
 
@@ -261,12 +262,12 @@ Partial Public Class Container_dBuV
                                     End If
 
                                     If value_signal_array(0) = "nurData_txt" Then ' cvs
-                                        i_data_start = 0
-                                        i_data_ende = value_signal_array(1)
+                                        Datei_Format = 0
+                                        lese_ab_Index = value_signal_array(1)
                                         ' Here the series count comes from field 3 and not from
                                         ' the array's upper bound.
-                                        für_anzahl_datensreihen = value_signal_array(3)
-                                        data_start_column = value_signal_array(2)
+                                        lese_bis_Index = value_signal_array(3)
+                                        Daten_Trenn_Zeichen = value_signal_array(2)
 
                                         Dim y_axes_names As Object
                                         Dim y_axes_names_selected As String
@@ -277,7 +278,7 @@ Partial Public Class Container_dBuV
                                             ' separator, for example 44 gives a comma. Element 0
                                             ' of the header is the x column, so the names for the
                                             ' data columns start at index 1.
-                                            y_axes_names = Split(time_file_array(0), Chr(data_start_column))
+                                            y_axes_names = Split(time_file_array(0), Chr(Daten_Trenn_Zeichen))
 
                                             If Not IsNumeric(y_axes_names(0)) Then
 
@@ -298,8 +299,8 @@ Partial Public Class Container_dBuV
 
                                             End If
 
-                                            erstelle_Zeit_Arrays_für_TreeNode(i_data_start, time_file_array, i_data_ende,
-                                                                              für_anzahl_datensreihen, data_start_column, Time_X_paralell, Time_Y_paralell,
+                                            erstelle_Zeit_Arrays_für_TreeNode(Datei_Format, time_file_array, lese_ab_Index,
+                                                                              lese_bis_Index, Daten_Trenn_Zeichen, Time_X_paralell, Time_Y_paralell,
                                                                               X_sample_rate, Y_sample_rate,
                                                                               data_spalte, X_sample_rate_Knoten, Y_sample_rate_Knoten)
 
@@ -322,9 +323,9 @@ Partial Public Class Container_dBuV
                                         cut_time_LTspice = time_file_array(0).Split(cut_LTspice, StringSplitOptions.RemoveEmptyEntries)
 
                                         ' lese ein zeitsignal
-                                        i_data_start = 0
-                                        i_data_ende = value_signal_array(1)
-                                        für_anzahl_datensreihen = UBound(time_file_array, 1)
+                                        Datei_Format = 0
+                                        lese_ab_Index = value_signal_array(1)
+                                        lese_bis_Index = UBound(time_file_array, 1)
 
                                         ' An LTspice header containing "Freq." holds frequency
                                         ' data. It stops the whole import, in the same way as the
@@ -338,8 +339,8 @@ Partial Public Class Container_dBuV
                                             Exit Sub
                                         End If
 
-                                        data_start_column = value_signal_array(2)
-                                        data_start_column = value_signal_array(2)
+                                        Daten_Trenn_Zeichen = value_signal_array(2)
+                                        Daten_Trenn_Zeichen = value_signal_array(2)
 
                                         ' This loop stops at field 5 minus 1, while the csv loop
                                         ' runs up to field 5. Column 0 of the LTspice header is
@@ -352,8 +353,8 @@ Partial Public Class Container_dBuV
                                             cut_y_axes_names_selected = Replace(cut_y_axes_names_selected, ")", "")
                                             cut_y_axes_names_selected = "_" & cut_y_axes_names_selected
 
-                                            erstelle_Zeit_Arrays_für_TreeNode(i_data_start, time_file_array, i_data_ende,
-                                                                              für_anzahl_datensreihen, data_start_column, Time_X_paralell, Time_Y_paralell,
+                                            erstelle_Zeit_Arrays_für_TreeNode(Datei_Format, time_file_array, lese_ab_Index,
+                                                                              lese_bis_Index, Daten_Trenn_Zeichen, Time_X_paralell, Time_Y_paralell,
                                                                               X_sample_rate, Y_sample_rate,
                                                                               data_spalte, X_sample_rate_Knoten, Y_sample_rate_Knoten)
 
@@ -378,13 +379,13 @@ Partial Public Class Container_dBuV
                                         ' Each step spans the rows between two positions from
                                         ' field 9, so field 9 needs at least as many entries as
                                         ' field 5. Example: positions "0 1002 2004" with field 5 =
-                                        ' 3 give two steps, with i_data_ende 1 and 1003 and
-                                        ' für_anzahl_datensreihen 1001 and 2003.
+                                        ' 3 give two steps, with lese_ab_Index 1 and 1003 and
+                                        ' lese_bis_Index 1001 and 2003.
                                         For cut_params_i As Integer = 0 To CInt(value_signal_array(5)) - 2
-                                            i_data_ende = CInt(cut_params_positionen(cut_params_i)) + 1
-                                            für_anzahl_datensreihen = CInt(cut_params_positionen(cut_params_i + 1)) - 1
+                                            lese_ab_Index = CInt(cut_params_positionen(cut_params_i)) + 1
+                                            lese_bis_Index = CInt(cut_params_positionen(cut_params_i + 1)) - 1
 
-                                            cut_param_line = Split(time_file_array(i_data_ende - 1), " ")
+                                            cut_param_line = Split(time_file_array(lese_ab_Index - 1), " ")
                                             cut_params_name = ""
                                             ' Header tokens from index 2 on are joined with no
                                             ' separator. Example: "R=1.5" becomes "R_1_5".
@@ -397,15 +398,15 @@ Partial Public Class Container_dBuV
                                             cut_params_name = Replace(cut_params_name, "/", "_")
                                             cut_params_name = Replace(cut_params_name, ")", "")
                                             ' A fixed value is used here instead of field 2.
-                                            data_start_column = 9
+                                            Daten_Trenn_Zeichen = 9
 
 
                                             ' data_spalte is not reset in this branch, so it still
                                             ' holds the 1 set before the Select. The same applies
                                             ' to the txt branches for nurData_txt and LeCroy
                                             ' below.
-                                            erstelle_Zeit_Arrays_für_TreeNode(i_data_start, time_file_array, i_data_ende,
-                                                                              für_anzahl_datensreihen, data_start_column, Time_X_paralell, Time_Y_paralell,
+                                            erstelle_Zeit_Arrays_für_TreeNode(Datei_Format, time_file_array, lese_ab_Index,
+                                                                              lese_bis_Index, Daten_Trenn_Zeichen, Time_X_paralell, Time_Y_paralell,
                                                                               X_sample_rate, Y_sample_rate,
                                                                               data_spalte, X_sample_rate_Knoten, Y_sample_rate_Knoten)
 
@@ -415,13 +416,13 @@ Partial Public Class Container_dBuV
 
                                     If value_signal_array(0) = "nurData_txt" Then
                                         ' cvs
-                                        i_data_start = 0
-                                        i_data_ende = value_signal_array(1)
-                                        für_anzahl_datensreihen = value_signal_array(3)
-                                        data_start_column = value_signal_array(2)
+                                        Datei_Format = 0
+                                        lese_ab_Index = value_signal_array(1)
+                                        lese_bis_Index = value_signal_array(3)
+                                        Daten_Trenn_Zeichen = value_signal_array(2)
 
-                                        erstelle_Zeit_Arrays_für_TreeNode(i_data_start, time_file_array, i_data_ende,
-                                                                          für_anzahl_datensreihen, data_start_column, Time_X_paralell, Time_Y_paralell,
+                                        erstelle_Zeit_Arrays_für_TreeNode(Datei_Format, time_file_array, lese_ab_Index,
+                                                                          lese_bis_Index, Daten_Trenn_Zeichen, Time_X_paralell, Time_Y_paralell,
                                                                           X_sample_rate, Y_sample_rate,
                                                                           data_spalte, X_sample_rate_Knoten, Y_sample_rate_Knoten)
 
@@ -433,15 +434,15 @@ Partial Public Class Container_dBuV
 
                                     If value_signal_array(0) = "LeCroy" Then
                                         ' cvs
-                                        i_data_start = 0
-                                        i_data_ende = value_signal_array(1)
+                                        Datei_Format = 0
+                                        lese_ab_Index = value_signal_array(1)
                                         ' In the txt case the LeCroy series count comes from field
                                         ' 3. The csv LeCroy branch uses the array's upper bound.
-                                        für_anzahl_datensreihen = value_signal_array(3)
-                                        data_start_column = value_signal_array(2)
+                                        lese_bis_Index = value_signal_array(3)
+                                        Daten_Trenn_Zeichen = value_signal_array(2)
 
-                                        erstelle_Zeit_Arrays_für_TreeNode(i_data_start, time_file_array, i_data_ende,
-                                                                          für_anzahl_datensreihen, data_start_column, Time_X_paralell, Time_Y_paralell,
+                                        erstelle_Zeit_Arrays_für_TreeNode(Datei_Format, time_file_array, lese_ab_Index,
+                                                                          lese_bis_Index, Daten_Trenn_Zeichen, Time_X_paralell, Time_Y_paralell,
                                                                           X_sample_rate, Y_sample_rate,
                                                                           data_spalte, X_sample_rate_Knoten, Y_sample_rate_Knoten)
 
