@@ -537,16 +537,16 @@ Partial Public Class Container_dBuV
         'erstzeile schreiben 
         Writer_f.WriteLine("#    Hz  RE   IM")
 
-        Dim frequenz_start_zeile As Integer
+        Dim frequenz_letzte_zeile As Integer
         Dim teilnehmer As Integer
 
         ' Frequenz array in csv file schreiben 
-        frequenz_start_zeile = UBound(SignalFrequenz_Array.x_data_Node)
+        frequenz_letzte_zeile = UBound(SignalFrequenz_Array.x_data_Node)
 
         Dim text_zeile_abziehen As Integer = 0
         ' Only the last x entry is checked. If it is not numeric, it is taken as a text row and
         ' left out of the file.
-        If IsNumeric(SignalFrequenz_Array.x_data_Node(frequenz_start_zeile)) Then
+        If IsNumeric(SignalFrequenz_Array.x_data_Node(frequenz_letzte_zeile)) Then
             text_zeile_abziehen = 0
         Else
             text_zeile_abziehen = 1
@@ -555,8 +555,8 @@ Partial Public Class Container_dBuV
         Dim temp_B As Double 'als lin 
         Dim temp_phase As Double
 
-        Dim Magintude_dB As Double
-        Dim phase_degree As Double
+        Dim re_Wert As Double
+        Dim im_Wert As Double
 
         If SignalFrequenz_Array.y2_data_Node_AVG_Phase = "avg" Then
 
@@ -571,12 +571,12 @@ Partial Public Class Container_dBuV
 
                 ' Magnitude and phase go in as one text, mag & "i" & phase. The two calls return
                 ' the real and imaginary parts for the RE and IM columns.
-                Magintude_dB = Modul_Komplex_Rechnen.Mag_lin_Phase_in_re_complex(temp_B & "i" & temp_phase)
-                phase_degree = Modul_Komplex_Rechnen.Mag_lin_Phase_in_im_complex(temp_B & "i" & temp_phase)
+                re_Wert = Modul_Komplex_Rechnen.Mag_lin_Phase_in_re_complex(temp_B & "i" & temp_phase)
+                im_Wert = Modul_Komplex_Rechnen.Mag_lin_Phase_in_im_complex(temp_B & "i" & temp_phase)
 
                 ' x is stored in MHz, so multiplying by 1e6 gives the Hz named in the header line.
                 ' For example, 30 MHz is written as 30000000.
-                Writer_f.WriteLine(SignalFrequenz_Array.x_data_Node(teilnehmer) * 1000000.0 & "," & Magintude_dB & "," & phase_degree)
+                Writer_f.WriteLine(SignalFrequenz_Array.x_data_Node(teilnehmer) * 1000000.0 & "," & re_Wert & "," & im_Wert)
             Next
         Else
             For teilnehmer = 0 To UBound(SignalFrequenz_Array.x_data_Node) - text_zeile_abziehen
@@ -587,10 +587,10 @@ Partial Public Class Container_dBuV
 
                 temp_phase = SignalFrequenz_Array.y2_data_Node(teilnehmer)
 
-                Magintude_dB = Modul_Komplex_Rechnen.Mag_lin_Phase_in_re_complex(temp_B & "i" & temp_phase)
-                phase_degree = Modul_Komplex_Rechnen.Mag_lin_Phase_in_im_complex(temp_B & "i" & temp_phase)
+                re_Wert = Modul_Komplex_Rechnen.Mag_lin_Phase_in_re_complex(temp_B & "i" & temp_phase)
+                im_Wert = Modul_Komplex_Rechnen.Mag_lin_Phase_in_im_complex(temp_B & "i" & temp_phase)
 
-                Writer_f.WriteLine(SignalFrequenz_Array.x_data_Node(teilnehmer) * 1000000.0 & "," & Magintude_dB & "," & phase_degree)
+                Writer_f.WriteLine(SignalFrequenz_Array.x_data_Node(teilnehmer) * 1000000.0 & "," & re_Wert & "," & im_Wert)
 
             Next
 
@@ -629,14 +629,14 @@ Partial Public Class Container_dBuV
         'erstzeile schreiben 
         Writer_f.WriteLine("#    Hz  Mag Phase")
 
-        Dim frequenz_start_zeile As Integer
+        Dim frequenz_letzte_zeile As Integer
         Dim teilnehmer As Integer
 
         ' Frequenz array in csv file schreiben 
-        frequenz_start_zeile = UBound(SignalFrequenz_Array.x_data_Node)
+        frequenz_letzte_zeile = UBound(SignalFrequenz_Array.x_data_Node)
 
         Dim text_zeile_abziehen As Integer = 0
-        If IsNumeric(SignalFrequenz_Array.x_data_Node(frequenz_start_zeile)) Then
+        If IsNumeric(SignalFrequenz_Array.x_data_Node(frequenz_letzte_zeile)) Then
             text_zeile_abziehen = 0
         Else
             text_zeile_abziehen = 1
