@@ -31,8 +31,8 @@ Partial Public Class Container_dBuV
         Dim Offset_Spannung As Decimal
         Dim normal_x_array() As Decimal
         Dim normal_y_array() As Decimal
-        Dim Neues_SignalTimeArray() As Decimal
-        Dim Neueser_SignalTimeArray() As Decimal
+        Dim y_Neues_SignalTimeArray() As Decimal
+        Dim x_Neues_SignalTimeArray() As Decimal
 
         ' Messages from an earlier run are removed first.
         Nachrichten_ListView_dBuV.Items.Clear()
@@ -162,8 +162,8 @@ Partial Public Class Container_dBuV
                 ReDim Array_teil2_x(Anzahl_neuer_Punkte)
                 ReDim Array_teil2_y(Anzahl_neuer_Punkte)
 
-                ReDim Neueser_SignalTimeArray(0)
-                ReDim Neues_SignalTimeArray(0)
+                ReDim x_Neues_SignalTimeArray(0)
+                ReDim y_Neues_SignalTimeArray(0)
                 Name_of_Signal = ""
                 'rauschen davor
                 If RadioButton_rauschen_davor.Checked = True Then
@@ -245,12 +245,12 @@ Partial Public Class Container_dBuV
                     Threading.Thread.Sleep(50)
                     ' The combined length is the noise block plus all original samples, and the
                     ' noise goes first.
-                    ReDim Neueser_SignalTimeArray(Array_teil2_x.Length + normal_x_array.Length - 1)
-                    ReDim Neues_SignalTimeArray(Array_teil2_y.Length + normal_y_array.Length - 1)
-                    Array_teil2_x.CopyTo(Neueser_SignalTimeArray, 0)
-                    normal_x_array.CopyTo(Neueser_SignalTimeArray, Array_teil2_x.Length)
-                    Array_teil2_y.CopyTo(Neues_SignalTimeArray, 0)
-                    normal_y_array.CopyTo(Neues_SignalTimeArray, Array_teil2_y.Length)
+                    ReDim x_Neues_SignalTimeArray(Array_teil2_x.Length + normal_x_array.Length - 1)
+                    ReDim y_Neues_SignalTimeArray(Array_teil2_y.Length + normal_y_array.Length - 1)
+                    Array_teil2_x.CopyTo(x_Neues_SignalTimeArray, 0)
+                    normal_x_array.CopyTo(x_Neues_SignalTimeArray, Array_teil2_x.Length)
+                    Array_teil2_y.CopyTo(y_Neues_SignalTimeArray, 0)
+                    normal_y_array.CopyTo(y_Neues_SignalTimeArray, Array_teil2_y.Length)
                 End If
                 'rauschen hinten
                 If RadioButton_rauschen_hinten_ran.Checked = True Then
@@ -307,14 +307,14 @@ Partial Public Class Container_dBuV
                         Array_teil2_x(1) = Spiegel_Array_zeit_1
                         Array_teil2_y(1) = Spiegel_Array_y_1
                     End If
-                    ReDim Neueser_SignalTimeArray(Array_teil2_x.Length + normal_x_array.Length - 1)
-                    ReDim Neues_SignalTimeArray(Array_teil2_y.Length + normal_y_array.Length - 1)
+                    ReDim x_Neues_SignalTimeArray(Array_teil2_x.Length + normal_x_array.Length - 1)
+                    ReDim y_Neues_SignalTimeArray(Array_teil2_y.Length + normal_y_array.Length - 1)
                     ' The noise comes after the signal here; in the 'before' branch it comes
                     ' first.
-                    normal_x_array.CopyTo(Neueser_SignalTimeArray, 0)
-                    Array_teil2_x.CopyTo(Neueser_SignalTimeArray, normal_x_array.Length)
-                    normal_y_array.CopyTo(Neues_SignalTimeArray, 0)
-                    Array_teil2_y.CopyTo(Neues_SignalTimeArray, normal_y_array.Length)
+                    normal_x_array.CopyTo(x_Neues_SignalTimeArray, 0)
+                    Array_teil2_x.CopyTo(x_Neues_SignalTimeArray, normal_x_array.Length)
+                    normal_y_array.CopyTo(y_Neues_SignalTimeArray, 0)
+                    Array_teil2_y.CopyTo(y_Neues_SignalTimeArray, normal_y_array.Length)
                 End If
                 ' The new node gets the merged arrays and their first and last times as its range.
                 ' The y minimum and maximum are copied unchanged from the source node.
@@ -327,8 +327,8 @@ Partial Public Class Container_dBuV
                 ProgressBar1_dBuV.Value = 0
                 Threading.Thread.Sleep(100)
                 'einen neuen Knoten erstellen
-                erzeuge_einen_Knoten_Zeitsignal(Name_of_Signal, Neueser_SignalTimeArray, Neues_SignalTimeArray, selektierte_Knoten_rauschen(a).y1_min_data_Node, _
-                                                selektierte_Knoten_rauschen(a).y1_max_data_Node, "", Neueser_SignalTimeArray(LBound(Neueser_SignalTimeArray)), Neueser_SignalTimeArray(UBound(Neueser_SignalTimeArray)))
+                erzeuge_einen_Knoten_Zeitsignal(Name_of_Signal, x_Neues_SignalTimeArray, y_Neues_SignalTimeArray, selektierte_Knoten_rauschen(a).y1_min_data_Node, _
+                                                selektierte_Knoten_rauschen(a).y1_max_data_Node, "", x_Neues_SignalTimeArray(LBound(x_Neues_SignalTimeArray)), x_Neues_SignalTimeArray(UBound(x_Neues_SignalTimeArray)))
 
             End If
         Next
