@@ -1,6 +1,6 @@
 // Stand-in for the MPFit library (MINPACK-1 Levenberg-Marquardt least squares), which is not in the
 // tree and is served by no package registry. Own code, written from what Fit_Solver
-// (002_MPFitLibTest) calls: the residual delegate, MPFit.Solve, mp_par, mp_config and mp_result.
+// (src/MPFitLib.Test) calls: the residual delegate, MPFit.Solve, mp_par, mp_config and mp_result.
 // Real fit: Levenberg-Marquardt as in MINPACK (column-norm scaling, trust region starting at
 // stepfactor, ftol/xtol/gtol tests) on a forward-difference Jacobian; the linear algebra is handed on
 // to MathNet.Numerics. pars gets the fit, bestnorm is the chi-square, xerror the unscaled 1-sigma

@@ -11,10 +11,10 @@ Public Module TestUmgebung
         Bereit = True
         Dim d As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
         Dim Konfiguration As String = d.Parent.Name                                 ' bin\<Debug>\net48
-        Do Until Directory.Exists(Path.Combine(d.FullName, "003_VEL3"))
+        Do Until Directory.Exists(Path.Combine(d.FullName, "src", "VEL3"))
             d = d.Parent
         Loop
-        Dim VEL3_bin = Path.Combine(d.FullName, "003_VEL3", "src", "bin", Konfiguration, "net48")
+        Dim VEL3_bin = Path.Combine(d.FullName, "src", "VEL3", "bin", Konfiguration, "net48")
         For Each alt In {"ini", "data", "Solver", "license", "MISC", "tmp_S_Par", "tmp_Fit_Calc", "tmp3D"}
             If Directory.Exists(Path.Combine(Application.StartupPath, alt)) Then Directory.Delete(Path.Combine(Application.StartupPath, alt), True)
         Next
