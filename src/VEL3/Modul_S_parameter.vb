@@ -44,6 +44,8 @@ Module Modul_S_parameter
                     myString_tmp = myString_tmp & " " & t_array(i)
                 End If
             Next
+            myString = myString_tmp
+            myString_tmp = ""
         End If
         t_array = Split(myString, " ")
         For i = 0 To UBound(t_array)

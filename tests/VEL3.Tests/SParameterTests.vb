@@ -519,4 +519,10 @@ Public Class SParameterTests
         m.Button3.PerformClick()
     End Sub
 
+    ' Hilfsroutinen in Modul_S_parameter: Tab und Leerzeichen zu je einem Leerzeichen
+    <Fact>
+    Public Sub Modul_Text_und_Phasensuche()
+        Assert.Equal("a b c", Modul_S_parameter.String_Space_TAB_nur_Einmal("a" & vbTab & "b  c"))
+    End Sub
+
 End Class
