@@ -337,7 +337,7 @@ Module Modul_S_parameter
         Dim temp_mittelwert As Double
         ' Each block reads four points starting at i, so index i+3 must exist for the last block.
         ' Mixed blocks average to values such as 50, 0 or -50, which the search below ignores.
-        For i = 0 To UBound(array_double_neu, 2) - 1 Step datenpunkte_parameter
+        For i = 0 To UBound(array_double_neu, 2) - datenpunkte_parameter + 1 Step datenpunkte_parameter
             temp_mittelwert = 0
             For x = 0 To datenpunkte_parameter - 1
                 temp_mittelwert += array_double_neu(1, i + x)

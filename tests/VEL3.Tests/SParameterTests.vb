@@ -519,10 +519,16 @@ Public Class SParameterTests
         m.Button3.PerformClick()
     End Sub
 
-    ' Hilfsroutinen in Modul_S_parameter: Tab und Leerzeichen zu je einem Leerzeichen
+    ' Hilfsroutinen in Modul_S_parameter: Tab und Leerzeichen zu je einem Leerzeichen; Phasensuche mit 6 Punkten
     <Fact>
     Public Sub Modul_Text_und_Phasensuche()
         Assert.Equal("a b c", Modul_S_parameter.String_Space_TAB_nur_Einmal("a" & vbTab & "b  c"))
+        Dim d(1, 5) As String
+        For i = 0 To 5
+            d(0, i) = (i + 1).ToString
+            d(1, i) = "-20i0"
+        Next
+        Assert.Empty(Modul_S_parameter.Suche_Frequenzpunkte_wo_Phase_keine_Steigung_hat(d))
     End Sub
 
 End Class
