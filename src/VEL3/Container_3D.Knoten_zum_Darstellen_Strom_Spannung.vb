@@ -9,7 +9,7 @@ Partial Public Class Container_3D
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim Datei As New ArrayList
-        Dim fstart As Double = 1
+        Dim fstart As Double = TextBox_3D_fstart.Text
         ' The text is converted implicitly using the current culture, and non-numeric text throws
         ' before any file is built.
         Dim fstop As Double = TextBox_3D_fstop.Text
