@@ -160,14 +160,17 @@ Partial Public Class Container_3D
 
             Protokol_3D_TextBox.AppendText("speicher Projekt Daten ...." & vbCrLf)
             ' Any old data folder is deleted first, and the loop polls every 100 ms until it is
-            ' really gone. DoEvents keeps the window painting meanwhile. Recreating the folders
-            ' before deletion finishes would race with it.
+            ' really gone, for at most 10 s. DoEvents keeps the window painting meanwhile. Recreating
+            ' the folders before deletion finishes would race with it; a folder that is still there
+            ' makes the first erstelle_dir below fail with its message.
             If (ist_Folder_vorhanden(D3_File_Ordner_Daten_Pfad)) Then
                 Protokol_3D_TextBox.AppendText("lösche alte Projekt Daten ....start....." & vbCrLf)
                 delete_folder(D3_File_Ordner_Daten_Pfad)
-                While (ist_Folder_vorhanden(D3_File_Ordner_Daten_Pfad))
+                Dim Warte_Schritte As Integer = 0
+                While (ist_Folder_vorhanden(D3_File_Ordner_Daten_Pfad)) And Warte_Schritte < 100
                     My.Application.DoEvents()
                     Threading.Thread.Sleep(100)
+                    Warte_Schritte += 1
                 End While
                 Protokol_3D_TextBox.AppendText("lösche alte Projekt Daten ....ende....." & vbCrLf)
             End If
