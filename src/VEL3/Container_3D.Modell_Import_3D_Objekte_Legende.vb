@@ -33,9 +33,9 @@ Partial Public Class Container_3D
 
             End If
 
-            ' The .stl, .3ds and .nec checks ignore case. InStr searches the whole path, so a name containing several of these
-            ' extensions runs every matching branch.
-            If InStr(Container_3D_OpenFileDialog.FileName, ".3ds", CompareMethod.Text) > 0 Then
+            ' The .stl, .3ds, .obj and .nec checks ignore case. InStr searches the whole path, so a name containing several of these
+            ' extensions runs every matching branch. .obj goes the .3ds way: ModelImporter picks its reader by extension.
+            If InStr(Container_3D_OpenFileDialog.FileName, ".3ds", CompareMethod.Text) > 0 Or InStr(Container_3D_OpenFileDialog.FileName, ".obj", CompareMethod.Text) > 0 Then
 
                 Dim Model_STL_Treeview_Eintrag As New TreeNode
 
