@@ -48,10 +48,13 @@ Partial Public Class Container_dBuV
                 delete_folder(Save_Data)
                 ' The new data folder is created right after this, so the old one must be fully
                 ' gone first. DoEvents keeps the form processing messages while the folder is
-                ' polled every 100 ms.
-                While ist_Folder_vorhanden(Save_Data) = True
+                ' polled every 100 ms, for at most 10 s; a folder that is still there makes
+                ' erstelle_dir below fail with its message.
+                Dim Warte_Schritte As Integer = 0
+                While ist_Folder_vorhanden(Save_Data) = True And Warte_Schritte < 100
                     My.Application.DoEvents()
                     System.Threading.Thread.Sleep(100)
+                    Warte_Schritte += 1
                 End While
                 Nachricht_short_text_dBuv = "delete old project...end"
                 Nachricht_full_text_dBuv = "lösche alte Projekt Daten ....ende....."
