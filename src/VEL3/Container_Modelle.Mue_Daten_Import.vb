@@ -51,7 +51,7 @@ Partial Public Class Container_Modelle
         ' treated as data.
         For i As Integer = 0 To UBound(DatenArray_Mue_Strich_Mue_Strich_Strich)
             Versuch_numeric = DatenArray_Mue_Strich_Mue_Strich_Strich(i).Split(TrennzeichenListe, StringSplitOptions.RemoveEmptyEntries)
-            If IsNumeric(Versuch_numeric(0)) Then
+            If UBound(Versuch_numeric) >= 0 AndAlso IsNumeric(Versuch_numeric(0)) Then
                 Start_Zeile_Zahlen_Daten = i
                 Exit For
             End If

@@ -247,6 +247,15 @@ Public Class ModelleTests
     End Sub
 
     <Fact>
+    Public Sub Induktor_Mue_Datei_mit_Leerzeile_vor_den_Daten()
+        Dim c = Modelle()
+        Dim fehler = "no"
+        c.Lese_Daten_Mu_RE_Mu_IM_in_den_Tree({"# MHz DA=25 DI=15 H=10", "", "1 2000 50", "10 1500 900"}, "Leerzeile", fehler)
+        Assert.Equal("no", fehler)
+        Assert.Equal({1D, 10D}, Kind(c.TreeView_Modelle_parameter.Nodes(1).LastNode, "complex mue").x_data_Node)
+    End Sub
+
+    <Fact>
     Public Sub Induktor_komplexes_Mue_Stadler_Olbrich_und_Kerngeometrie()
         Dim c = Modelle()
         Dim ring = Induktor_Import(c, "Ring")
