@@ -406,8 +406,8 @@ Partial Public Class Container_Modelle
             End Try
             'Format prüfen und in Real-Imaginary-part, Mag-lin, Mag-dB und Phase umrechnen
             Daten_Magnitude_Format = Daten_Magnitude_Format.ToUpper
-            ' The frequency is scaled after parsing, e.g. 2 with "KHZ" becomes 2000.
-            Daten_frequency(ii) *= multiplyer_freq
+            ' The frequency is scaled to MHz after parsing, e.g. 2 with "KHZ" becomes 0.002.
+            Daten_frequency(ii) /= multiplyer_freq
 
             Select Case Daten_Magnitude_Format
                 Case "RI"
