@@ -62,13 +62,13 @@ Public Class Material_Data
 
             If Not IsNothing(Selected_Material_Name) Then
 
-                Dim delimiterChars() As String = {",", " ", vbTab}
+                Dim delimiterChars() As String = {vbTab}
 
                 Dim words = Selected_Material_Name.Split(delimiterChars, StringSplitOptions.RemoveEmptyEntries)
 
-                ' words counts tokens after splitting on comma, space and tab and dropping empty
-                ' ones, not columns. An empty cell or a name with a space shifts this position,
-                ' and fewer than six tokens raises an exception.
+                ' words counts tokens after splitting on tab and dropping empty ones, not
+                ' columns. An empty cell shifts this position, and fewer than six tokens raises an
+                ' exception.
                 If IsNumeric(words(5)) Then
 
                     Modelle_Melde_Fenster.Kondensator_Fit_Er_TextBox3.Text = words(5)
@@ -104,7 +104,7 @@ Public Class Material_Data
 
             If Not IsNothing(Selected_Material_Name) Then
 
-                Dim delimiterChars() As String = {",", " ", vbTab}
+                Dim delimiterChars() As String = {vbTab}
 
                 Dim words = Selected_Material_Name.Split(delimiterChars, StringSplitOptions.RemoveEmptyEntries)
 

@@ -379,6 +379,23 @@ Public Class ModelleTests
     End Sub
 
     <Fact>
+    Public Sub Materialwahl_mit_Leerzeichen_im_Namen()
+        Dim c = Modelle()
+        For Each Aufruf In {"Container_Modelle_Kondensator", "Container_Modelle_Induktivität"}
+            Dim md = VEL3.My.MyProject.Forms.Material_Data
+            md.Show()
+            md.Lese_Material_Daten()
+            md.Material_Filter_TextBox1.Text = "ferr"
+            Rufe(md, "Material_Filter_TextBox1_KeyUp", New KeyEventArgs(Keys.R))
+            md.MaterialList.SelectedItems(0).SubItems(1).Text = "Ferrit N30"
+            Module_Vars.Material_Datenbank_Aufruf = Aufruf
+            Assert.Empty(Angezeigte_Meldungen(Sub() Rufe(md, "Material_Selected_ok_Button1_Click")))
+        Next
+        Assert.Equal("12", VEL3.My.MyProject.Forms.Modelle_Melde_Fenster.Kondensator_Fit_Er_TextBox3.Text)
+        Assert.StartsWith("Ferrit_Beispiel", c.TreeView_Modelle_parameter.Nodes(1).LastNode.Text)
+    End Sub
+
+    <Fact>
     Public Sub Induktor_z1p_speichern_lesen_und_RL_Spice_Modell()
         Dim c = Modelle()
         Dim ring = Induktor_Import(c, "Ring_z")
