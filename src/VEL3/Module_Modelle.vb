@@ -160,6 +160,8 @@ Module Module_Modelle
 
                     For Each nodeChild In Container_Modelle.TreeView_Modelle_parameter.Nodes.Item(ii_Counter).Nodes.Item(iii_Counter).Nodes
 
+                        ' Past the palette the slots wrap to 0, as the nodes take their styles.
+                        If i_Counter > UBound(Linien_Farben_Modelle) Then i_Counter = 0
                         Linien_Farben_Modelle(i_Counter) = nodeChild.Modelle_data_Node_Strich_Farbe
 
                         If nodeChild.Modelle_data_Node_Strich_Dicke = 0 Then

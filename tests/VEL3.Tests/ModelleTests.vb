@@ -522,6 +522,26 @@ Public Class ModelleTests
     End Sub
 
     <Fact>
+    Public Sub Schliessen_mit_mehr_Kurven_als_Linienarten()
+        Dim c = Modelle()
+        Dim ini = Path.Combine(Application.StartupPath, "ini", "Modelle_Color.ini")
+        Dim original = File.ReadAllBytes(ini)
+        Dim alt = {Linien_Farben_Modelle, Linien_Dicke_Modelle, Linien_Art_Modelle}
+        Try
+            ' a palette of two line styles, read as the container's start reads it, and three curves
+            File.WriteAllLines(ini, {"255 2 0", "65280 2 0"})
+            Linien_Farben_Modelle = New Integer(0) {} : Linien_Dicke_Modelle = New Integer(0) {} : Linien_Art_Modelle = New Integer(0) {}
+            Module_Modelle.Lade_ini_File_Modelle()
+            c.Lese_Daten_Mu_RE_Mu_IM_in_den_Tree({"# MHz", "1 2000 50", "10 1500 900"}, "Drei_Kurven", "no")
+            c.Close()
+            Assert.Equal(2, File.ReadAllLines(ini).Length)
+        Finally
+            File.WriteAllBytes(ini, original)
+            Linien_Farben_Modelle = alt(0) : Linien_Dicke_Modelle = alt(1) : Linien_Art_Modelle = alt(2)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Materialdatenbank_lesen_filtern_bearbeiten_speichern_und_Er_waehlen()
         Modelle()
         Dim datei = Path.Combine(Application.StartupPath, "data", "VEL3_Material.dat")
