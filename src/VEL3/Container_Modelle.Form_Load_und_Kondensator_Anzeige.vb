@@ -542,8 +542,8 @@ Partial Public Class Container_Modelle
                 Dim Dx As Double = Modelle_Kondensator_copy_to_clipborad_PictureBox1.Width / Modelle_Melde_Fenster.Modell_clipboard_dummy_Panel.Width
                 Dim Dy As Double = Modelle_Kondensator_copy_to_clipborad_PictureBox1.Height / Modelle_Melde_Fenster.Modell_clipboard_dummy_Panel.Height
 
-                Delta_x = dBuV_Melde_Fenster.Ergebniss_clipboard_dummy_PictureBox.Left * Dx
-                Delta_y = dBuV_Melde_Fenster.Ergebniss_clipboard_dummy_PictureBox.Top * Dy
+                Delta_x = Modelle_Melde_Fenster.Modell_clipboard_dummy_PictureBox.Left * Dx
+                Delta_y = Modelle_Melde_Fenster.Modell_clipboard_dummy_PictureBox.Top * Dy
                 ' The legend keeps its on-screen size and is not scaled by Dx or Dy. It is painted
                 ' into the chart bitmap itself.
                 g.DrawImage(Quell_Legende, Delta_x, Delta_y, PictureBox_Modelle_Legende_Kondensator.Width, PictureBox_Modelle_Legende_Kondensator.Height)

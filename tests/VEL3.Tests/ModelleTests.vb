@@ -173,6 +173,28 @@ Public Class ModelleTests
     End Sub
 
     <Fact>
+    Public Sub Kondensator_Grafik_mit_Legende_an_der_Stelle_aus_der_Vorschau_kopieren()
+        Dim c = Modelle()
+        Klick(c, Kondensator_Import(c, "C_Kopie", "0 1e-6" & vbLf & "10 8.5e-7" & vbLf & "20 6e-7" & vbLf))
+        Dim m = VEL3.My.MyProject.Forms.Modelle_Melde_Fenster
+        Dim alt = {m.Modell_clipboard_benutzer_RadioButton.Checked, m.Modell_clipboard_immer_unten_RadioButton.Checked}
+        ' the user places the legend at the top left corner of the preview
+        m.Modell_clipboard_benutzer_RadioButton.Checked = True
+        m.Modell_clipboard_dummy_PictureBox.Location = New Point(0, 0)
+        Module_Modelle.Speicher_Settings_Modelle()
+        Try
+            Rufe(c, "CopyToClipboardToolStripMenuItem_Click")
+            Dim bild = CType(c.Modelle_Kondensator_copy_to_clipborad_PictureBox1.Image, Bitmap), legende = CType(c.PictureBox_Modelle_Legende_Kondensator.Image, Bitmap)
+            Dim punkte = From x In Enumerable.Range(0, legende.Width) From y In Enumerable.Range(0, legende.Height) Select New Point(x, y)
+            Assert.Equal(punkte.Select(Function(p) legende.GetPixel(p.X, p.Y)), punkte.Select(Function(p) bild.GetPixel(p.X, p.Y)))
+        Finally
+            m.Modell_clipboard_benutzer_RadioButton.Checked = alt(0) : m.Modell_clipboard_immer_unten_RadioButton.Checked = alt(1)
+            m.Modell_clipboard_dummy_PictureBox.Location = New Point(87, 67)
+            Module_Modelle.Speicher_Settings_Modelle()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Kondensator_Import_mit_Leerzeichenzeile_zwischen_den_Daten()
         Dim c = Modelle()
         Dim n = Kondensator_Import(c, "C_Luecke", "0 1e-6" & vbLf & " " & vbLf & "10 8.5e-7" & vbLf & "20 6e-7" & vbLf)
