@@ -290,8 +290,8 @@ Partial Public Class Container_S_Parameter
                 ' Any exception at this frequency discards the values already written for it and
                 ' copies every entry from the previous frequency point, then logs one warning with
                 ' the frequency index. Infinite or very large Double values that fail conversion
-                ' to Decimal end up here.
-                For x_zaehler = 0 To UBound(y_pegel, 2)
+                ' to Decimal end up here. At the first point nothing is copied.
+                For x_zaehler = 0 To If(frequenz > 0, UBound(y_pegel, 2), -1)
                     ags_pegel(frequenz, x_zaehler, 0) = ags_pegel(frequenz - 1, x_zaehler, 0)  ' Rp
                     ags_pegel(frequenz, x_zaehler, 1) = ags_pegel(frequenz - 1, x_zaehler, 1) ' Y_IM
                     ags_pegel(frequenz, x_zaehler, 2) = ags_pegel(frequenz - 1, x_zaehler, 2) ' RL_include_RP
@@ -600,8 +600,9 @@ Partial Public Class Container_S_Parameter
 
             Catch ex As Exception
 
-                ' On any exception the whole row is copied from the previous frequency point.
-                For x_zaehler = 0 To UBound(y_pegel, 2)
+                ' On any exception the whole row is copied from the previous frequency point. At
+                ' the first point nothing is copied.
+                For x_zaehler = 0 To If(frequenz > 0, UBound(y_pegel, 2), -1)
                     ags_pegel(frequenz, x_zaehler, 0) = ags_pegel(frequenz - 1, x_zaehler, 0)  ' Rp
                     ags_pegel(frequenz, x_zaehler, 1) = ags_pegel(frequenz - 1, x_zaehler, 1) ' Y_IM
                     ags_pegel(frequenz, x_zaehler, 2) = ags_pegel(frequenz - 1, x_zaehler, 2) ' RL_include_RP

@@ -167,7 +167,7 @@ Partial Public Class Container_S_Parameter
                     End If
                 Next j_zz
             Catch ex As Exception
-                For j_zz = 0 To UBound(Array_S_Y, 2)
+                For j_zz = 0 To If(i_zz > 0, UBound(Array_S_Y, 2), -1)
                     Array_S_RC(i_zz, j_zz, 0) = Array_S_RC(i_zz - 1, j_zz, 0)
                     Array_S_RC(i_zz, j_zz, 1) = Array_S_RC(i_zz - 1, j_zz, 1)
                     Array_S_RC(i_zz, j_zz, 2) = Array_S_RC(i_zz - 1, j_zz, 2) ' siehe oben getestet
@@ -354,7 +354,7 @@ Partial Public Class Container_S_Parameter
                     End If
                 Next j_zz
             Catch ex As Exception
-                For j_zz = 0 To UBound(Array_S_Y, 2)
+                For j_zz = 0 To If(i_zz > 0, UBound(Array_S_Y, 2), -1)
                     Array_S_RC(i_zz, j_zz, 0) = Array_S_RC(i_zz - 1, j_zz, 0)
                     Array_S_RC(i_zz, j_zz, 1) = Array_S_RC(i_zz - 1, j_zz, 1)
                     Array_S_RC(i_zz, j_zz, 2) = Array_S_RC(i_zz - 1, j_zz, 2) ' siehe oben getestet

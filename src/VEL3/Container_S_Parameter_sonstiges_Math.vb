@@ -175,8 +175,8 @@ Partial Public Class Container_S_Parameter
             Catch ex As Exception
                 ' Any exception in the conversion, such as the Decimal overflow from 20 * Log10(0)
                 ' = -Infinity, makes this frequency repeat the previous frequency's five values
-                ' for every entry.
-                For y = 0 To UBound(Daten_re, 2)
+                ' for every entry. At the first frequency nothing is copied.
+                For y = 0 To If(x > 0, UBound(Daten_re, 2), -1)
                     Berechnete_Daten(x, y, 0) = Berechnete_Daten(x - 1, y, 0)
                     Berechnete_Daten(x, y, 1) = Berechnete_Daten(x - 1, y, 1)
                     Berechnete_Daten(x, y, 2) = Berechnete_Daten(x - 1, y, 2)

@@ -226,6 +226,16 @@ Public Class SParameterTests
         Pruefe(l, c.FromYParameterToolStripMenuItem, zl.Magnitude ^ 2 / 10, zl.Magnitude ^ 2 / (w * zl.Imaginary))
         Pruefe(k, c.FromZParameterToolStripMenuItem1, 10, 0.000000001)
         Pruefe(k, c.FromYParameterToolStripMenuItem1, zc.Magnitude ^ 2 / 10, -zc.Imaginary / (w * zc.Magnitude ^ 2))
+        ' erster Punkt bei 0 MHz, x-Achse linear (S = ±0.5j, Z = 30 ± 40j): die Umrechnung läuft weiter, bei 10 MHz R = 30 bzw. Rp = 2500/30
+        c.RadioButton_X_Achse_Lin_S_Parameter.Checked = True
+        Dim l0 = Lade(c, "l0.s1p", "# MHz S RI R 50" & vbLf & "0 0 0.5" & vbLf & "10 0 0.5" & vbLf)
+        Dim k0 = Lade(c, "k0.s1p", "# MHz S RI R 50" & vbLf & "0 0 -0.5" & vbLf & "10 0 -0.5" & vbLf)
+        For Each f In {Tuple.Create(l0, c.FromZParameterToolStripMenuItem, 30.0), Tuple.Create(l0, c.FromYParameterToolStripMenuItem, 2500 / 30),
+                       Tuple.Create(k0, c.FromZParameterToolStripMenuItem1, 30.0), Tuple.Create(k0, c.FromYParameterToolStripMenuItem1, 2500 / 30)}
+            Klick(c, f.Item1)
+            f.Item2.PerformClick()
+            Assert.Equal(f.Item3, CDbl(CType(Letzter(c).Nodes(0), My_S_Parameter_Node).y_data_Node_MAG_LOG(1)), 2)
+        Next
     End Sub
 
     <Fact>
@@ -279,6 +289,14 @@ Public Class SParameterTests
             Assert.Equal(0.0, (Z12(i + 2) - erwartet(i)).Magnitude, 4)
         Next
         Assert.Equal(28.0, CDbl(Kind(c.TreeView_S_parameter.Nodes(3), "Z2,1").y_data_Node_IM(0)), 3)
+        ' A-B mit A = B am ersten Punkt (Betrag 0): die Rechnung läuft weiter, bei 2 MHz 5+1j
+        Dim a1 = Lade(c, "a1.z1p", "# MHz Z RI R 1" & vbLf & "1 10 2" & vbLf & "2 10 2" & vbLf)
+        Dim b1 = Lade(c, "b1.z1p", "# MHz Z RI R 1" & vbLf & "1 10 2" & vbLf & "2 5 1" & vbLf)
+        Klick(c, a1)
+        Klick(c, b1, True)
+        VEL3.My.MyProject.Forms.S_Z_Y_Data_Mathe.ComboBox1.SelectedItem = "A-B"
+        c.Data_Mathe()
+        Assert.Equal(5.0, CDbl(Kind(Letzter(c), "Z1,1").y_data_Node_RE(1)), 4)
     End Sub
 
     <Fact>
