@@ -40,16 +40,17 @@ Public Class LT_Spice_Plot_Data
             ' The ".plt" check is a case-sensitive substring test anywhere in the full path.
             If InStr(OpenFileDialog1.FileName, ".plt") > 0 Then
                 ' lade den text in das zweite Array für die Rohdaten array
-                myArray = System.IO.File.ReadAllLines(OpenFileDialog1.FileName)
+                Dim neue_Zeilen() As String = System.IO.File.ReadAllLines(OpenFileDialog1.FileName)
                 ' Only files whose first line contains this marker are accepted. Otherwise the
                 ' previous data stays as it was.
-                If InStr(myArray(0), "[FFT of time domain data]") = 0 Then
+                If InStr(neue_Zeilen(0), "[FFT of time domain data]") = 0 Then
                     ' Fehlermeldung da keine gültige plt - Datei geladen wurde
                     Nachricht_short_text_dBuv = "loaded plt file is not valid !"
                     Nachricht_full_text_dBuv = "loaded plt file is not valid !, es wurde in der ersten Zeile kein [FFT of time domain data] gefunden.."
                     Nachricht_symbol_dBuv = 5
                     Container_dBuV.Meine_Nachricht_dBuV(Container_dBuV.Nachrichten_ListView_dBuV, Nachricht_symbol_dBuv, Nachricht_short_text_dBuv, Nachricht_full_text_dBuv)
                 Else
+                    myArray = neue_Zeilen
                     TextBox1.Clear()
                     ' take data from LT Spice plot and write it down to a text box , the file myArray is the data from the *.plt- file
                     Call Erzeuge_LT_Spice_PLT_als_Text()
