@@ -43,7 +43,7 @@ Public Class LT_Spice_Plot_Data
                 Dim neue_Zeilen() As String = System.IO.File.ReadAllLines(OpenFileDialog1.FileName)
                 ' Only files whose first line contains this marker are accepted. Otherwise the
                 ' previous data stays as it was.
-                If InStr(neue_Zeilen(0), "[FFT of time domain data]") = 0 Then
+                If neue_Zeilen.Length = 0 OrElse InStr(neue_Zeilen(0), "[FFT of time domain data]") = 0 Then
                     ' Fehlermeldung da keine gültige plt - Datei geladen wurde
                     Nachricht_short_text_dBuv = "loaded plt file is not valid !"
                     Nachricht_full_text_dBuv = "loaded plt file is not valid !, es wurde in der ersten Zeile kein [FFT of time domain data] gefunden.."

@@ -549,14 +549,15 @@ Public Class DbuvTests
         Assert.Equal("V2 10 11 SINE(0 0.014142135623731 2000000 0 0 90)", File.ReadAllLines(lib_td)(8))
         ' LTspice plot settings (.plt): a loaded FFT plot file gets the selected result's peak curve (full range),
         ' linear, as Line: "dB" colour style (f1,V1) (f2,V2), indented by the file's widest spacing + 4;
-        ' a file without the FFT marker, loaded after it, is refused and it stays loaded
+        ' a file without the FFT marker and an empty file, loaded after it, are refused and it stays loaded
         Dim kopf = {"[FFT of time domain data]", "{", "   Npanes: 1", "   {", "      traces: 1 {524290,0,""V(out)""}"}
         Dim plt = Datei("fft.plt", String.Join(vbLf, kopf) & vbLf & "   }" & vbLf & "}" & vbLf)
-        Dim plt_tran = Datei("tran.plt", "[Transient Analysis]" & vbLf & "{" & vbLf & "}" & vbLf)
+        Dim plt_tran = Datei("tran.plt", "[Transient Analysis]" & vbLf & "{" & vbLf & "}" & vbLf), plt_leer = Datei("leer.plt", "")
         Dim plt_neu = Path.Combine(Ordner, "ex_neu.plt")
         File.Delete(plt_neu)
         Im_Dialog(Of LT_Spice_Plot_Data)(Sub(f)
-                                             Antworte(plt, plt_tran, plt_neu)
+                                             Antworte(plt, plt_tran, plt_leer, plt_neu)
+                                             f.ToolStripButton16.PerformClick()
                                              f.ToolStripButton16.PerformClick()
                                              f.ToolStripButton16.PerformClick()
                                              f.Update_Start_ToolStripButton.PerformClick()
