@@ -550,6 +550,11 @@ Partial Public Class Container_dBuV
                     End If
 
                 Next
+                ' Without a "#" line the data start at line 0 and the default header below is used.
+                If InStr(Text_temp, "#") = 0 Then
+                    j_anfang_Daten = -1
+                    Text_temp = ""
+                End If
 
                 ' Einheiten aus Kopfzeile analysieren
                 If Text_temp = "" Then

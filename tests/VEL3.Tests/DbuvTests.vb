@@ -345,17 +345,20 @@ Public Class DbuvTests
         Assert.Equal(4, c.TreeView_dBuV.Nodes(3).Nodes.Count)
     End Sub
 
-    ' CSV results: frequencies in MHz, kHz or Hz, levels in dBuV or in V (as the Pk[V] export writes them)
+    ' CSV results: frequencies in MHz, kHz or Hz, levels in dBuV or in V (as the Pk[V] export writes them);
+    ' a file without "#" header line is read whole as Hz and dBuV
     <Fact>
     Public Sub Ergebnisse_CSV_importieren()
         Dim c = Fenster()
         Antworte(Datei("mhz.csv", "# MHz Pk[dBuV]" & vbLf & "0.15,60" & vbLf & "30,40" & vbLf),
                  Datei("khz.csv", "# kHz Pk[dBuV]" & vbLf & "150,60" & vbLf & "30000,40" & vbLf),
-                 Datei("v.csv", "! warnings : 0" & vbLf & "#    Hz  Pk[V]  Phase[deg]" & vbLf & "150000,0.001,0" & vbLf & "30000000,0.0001,0" & vbLf))
+                 Datei("v.csv", "! warnings : 0" & vbLf & "#    Hz  Pk[V]  Phase[deg]" & vbLf & "150000,0.001,0" & vbLf & "30000000,0.0001,0" & vbLf),
+                 Datei("ohne.csv", "150000,60" & vbLf & "30000000,40" & vbLf))
         c.FromCSVDataFreqMAGPeakToolStripMenuItem.PerformClick()
         c.FromCSVDataFreqMAGPeakToolStripMenuItem.PerformClick()
         c.import_Freq_MAG_Phase_DataToolStripMenuItem.PerformClick()
-        For Each n In {"mhz", "khz", "v"}
+        c.FromCSVDataFreqMAGPeakToolStripMenuItem.PerformClick()
+        For Each n In {"mhz", "khz", "v", "ohne"}
             Assert.Equal({0.15D, 30D}, CType(Knoten(c, 3, n).x_data_Node, Decimal()))
             Assert.Equal({60D, 40D}, CType(Knoten(c, 3, n).y1_data_Node, Decimal()))
         Next
