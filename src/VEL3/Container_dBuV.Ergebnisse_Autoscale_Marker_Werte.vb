@@ -69,7 +69,8 @@ Partial Public Class Container_dBuV
                     End If
                     'Rausfinden ob 0 vorhanden ist
                     If a_Wert = 0 Then
-                        For index = 0 To UBound(selektierte_Knoten(i).x_data_Node) - 1
+                        ' The search starts at 1, as the first sample may be 0 Hz.
+                        For index = 1 To UBound(selektierte_Knoten(i).x_data_Node) - 1
                             If selektierte_Knoten(i).x_data_Node(index) = 0 Then
                                 Exit For
                             End If

@@ -799,6 +799,21 @@ Public Class DbuvTests
         Assert.InRange(spalten.Min, Zeichenbereich_offset_links + breite * 6 \ 9 - 3, Zeichenbereich_offset_links + breite * 6 \ 9 + 3)
     End Sub
 
+    ' autoscale of a result from 0 Hz whose tail is zero-padded: the axis ends at the last frequency
+    ' before the padding
+    <Fact>
+    Public Sub Ergebnisse_Autoscale_ab_0_Hz_mit_Nullen_am_Ende()
+        Dim c = Fenster()
+        Dim az = Fdd("az.fdd", 50, 60, 0)
+        File.WriteAllText(az, File.ReadAllText(az).Replace(vbCrLf & "1" & vbTab, vbCrLf & "0" & vbTab).Replace(vbCrLf & "3" & vbTab, vbCrLf & "0" & vbTab))
+        Antworte(az)
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        c.RadioButton_dBuV_Ergebniss_lin.Checked = True
+        Klick(c, Knoten(c, 3, "az"))
+        c.autoscale_x_y_ToolStripMenuItem_dBuV_Ergebnisse.PerformClick()
+        Assert.Equal(2.0, CDbl(c.TextBox_dBuV_Ergebnisse_Frequenz_max.Text))
+    End Sub
+
     ' results as SVG file: on a 0..100 dBuV grid every 10 with room for its text each line is labelled;
     ' the font is written as font-family
     <Fact>
