@@ -301,16 +301,16 @@ Partial Public Class Container_dBuV
             For j = 0 To UBound(selektierte_Knoten) - 1
                 Grafen_namen_Array(j) = selektierte_Knoten(j).Text
                 'Suche den x_Wert
-                For i = 0 To UBound(selektierte_Knoten(j).x_data_Node)
-                    ' This stops at the first sample at or above the cursor frequency, so
-                    ' x_data_Node has to be ascending.
+                For i = 1 To UBound(selektierte_Knoten(j).x_data_Node)
+                    ' This stops at the first sample after the first one at or above the cursor
+                    ' frequency, so x_data_Node has to be ascending.
                     If gerade_x <= selektierte_Knoten(j).x_data_Node(i) Then    'x_Wert gefunden
                         Exit For
                     End If
                 Next
-                ' The cursor lies beyond the last sample of this measurement. Its frequency is
-                ' still reported, but all four detector values are set to 0.
-                If i > UBound(selektierte_Knoten(j).x_data_Node) Then
+                ' The cursor lies beyond the last or left of the first sample of this measurement.
+                ' Its frequency is still reported, but all four detector values are set to 0.
+                If i > UBound(selektierte_Knoten(j).x_data_Node) OrElse gerade_x < selektierte_Knoten(j).x_data_Node(0) Then
                     i = UBound(selektierte_Knoten(j).x_data_Node)
                     '*****************achtung****************************
                     'Ergebnisse

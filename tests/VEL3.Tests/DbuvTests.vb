@@ -814,6 +814,21 @@ Public Class DbuvTests
         Assert.Equal(2.0, CDbl(c.TextBox_dBuV_Ergebnisse_Frequenz_max.Text))
     End Sub
 
+    ' results marker: a cursor double-clicked left of the first sample (1 MHz) still gives the marker table
+    <Fact>
+    Public Sub Ergebnisse_Marker_vor_dem_ersten_Punkt()
+        Dim c = Fenster()
+        Antworte(Fdd("mk.fdd", 50, 60, 40))
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        c.TextBox_dBuV_Ergebnisse_Frequenz_min.Text = "0.1"
+        c.TextBox_dBuV_Ergebnisse_Frequenz_max.Text = "10"
+        Klick(c, Knoten(c, 3, "mk"))
+        c.marker_ToolStripMenuItem_dBuV_Ergebnisse.PerformClick()
+        Dim pb = c.PictureBox_dBuV_Ergebnisse
+        Ereignis(pb, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, Zeichenbereich_offset_links + 5, pb.Height \ 2, 0))
+        Assert.True(c.PictureBox_dBuV_Ergebnisse_Marker.Visible)
+    End Sub
+
     ' results as SVG file: on a 0..100 dBuV grid every 10 with room for its text each line is labelled;
     ' the font is written as font-family
     <Fact>
