@@ -296,7 +296,7 @@ Partial Public Class Container_dBuV
 
         Dim Grafen_namen_Array(anzahl_grafen) As String
         For k = 0 To anz_cursor
-            Berechne_Markerdaten_aus_pixel_in_Werte(PictureBox_dBuV_Ergebnisse, pt_Fadenkreuz_dBuV_Ergebnisse_Marker_Punkte_Array(k).X, pt_Fadenkreuz_dBuV_Ergebnisse_Marker_Punkte_Array(k).Y, Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, True, False, x_Achse_Start_Wert_dBuV_Ergebnisse, x_Achse_Ende_Wert_dBuV_Ergebnisse, y_Achse_Start_Wert_Mag_dBuV_Ergebnisse, y_Achse_Ende_Wert_Mag_dBuV_Ergebnisse, dat_x_Wert, dat_y_Wert)
+            Berechne_Markerdaten_aus_pixel_in_Werte(PictureBox_dBuV_Ergebnisse, pt_Fadenkreuz_dBuV_Ergebnisse_Marker_Punkte_Array(k).X, pt_Fadenkreuz_dBuV_Ergebnisse_Marker_Punkte_Array(k).Y, Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, RadioButton_dBuV_Ergebniss_log.Checked, False, x_Achse_Start_Wert_dBuV_Ergebnisse, x_Achse_Ende_Wert_dBuV_Ergebnisse, y_Achse_Start_Wert_Mag_dBuV_Ergebnisse, y_Achse_Ende_Wert_Mag_dBuV_Ergebnisse, dat_x_Wert, dat_y_Wert)
             gerade_x = dat_x_Wert
             For j = 0 To UBound(selektierte_Knoten) - 1
                 Grafen_namen_Array(j) = selektierte_Knoten(j).Text

@@ -93,12 +93,12 @@ Partial Public Class Container_dBuV
                     ' Pixel y grows downward. Both corners are converted first and then put in
                     ' order, so the drag may run in any direction.
                     Berechne_Markerdaten_aus_pixel_in_Werte(PictureBox_dBuV_Ergebnisse, dBuV_Ergebnisse_ersterPoint_Zomm.X, dBuV_Ergebnisse_ersterPoint_Zomm.Y,
-                                                             Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, True, False,
+                                                             Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, RadioButton_dBuV_Ergebniss_log.Checked, False,
                                                               x_Achse_Start_Wert_dBuV_Ergebnisse, x_Achse_Ende_Wert_dBuV_Ergebnisse, y_Achse_Start_Wert_Mag_dBuV_Ergebnisse, y_Achse_Ende_Wert_Mag_dBuV_Ergebnisse,
                                                               x_Wert_dBuV_Ergebnisse_min, y_Wert_dBuV_Ergebnisse_max)
 
                     Berechne_Markerdaten_aus_pixel_in_Werte(PictureBox_dBuV_Ergebnisse, pt_Fadenkreuz_dBuV_Ergebnisse.X, pt_Fadenkreuz_dBuV_Ergebnisse.Y,
-                                                              Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, True, False,
+                                                              Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, RadioButton_dBuV_Ergebniss_log.Checked, False,
                                                             x_Achse_Start_Wert_dBuV_Ergebnisse, x_Achse_Ende_Wert_dBuV_Ergebnisse, y_Achse_Start_Wert_Mag_dBuV_Ergebnisse, y_Achse_Ende_Wert_Mag_dBuV_Ergebnisse,
                                                             x_Wert_dBuV_Ergebnisse_max, y_Wert_dBuV_Ergebnisse_min)
 
@@ -235,7 +235,7 @@ Partial Public Class Container_dBuV
                         ' Punkt umrechnen aus Pisel in x und y Wernte
                         Berechne_Markerdaten_aus_pixel_in_Werte(PictureBox_dBuV_Ergebnisse, pt_Fadenkreuz_dBuV_Ergebnisse.X,
                                              pt_Fadenkreuz_dBuV_Ergebnisse.Y,
-                                            Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, True, False,
+                                            Zeichenbereich_offset_links, Zeichenbereich_offset_rechts, Zeichenbereich_offset_oben, Zeichenbereich_offset_unten, RadioButton_dBuV_Ergebniss_log.Checked, False,
                                             x_Achse_Start_Wert_dBuV_Ergebnisse, x_Achse_Ende_Wert_dBuV_Ergebnisse,
                                             y_Achse_Start_Wert_Mag_dBuV_Ergebnisse, y_Achse_Ende_Wert_Mag_dBuV_Ergebnisse,
                                             x_Wert_dBuV_Ergebnisse_Cursor_freischwebend, y_Wert_dBuV_Ergebnisse_Cursor_freischwebend)

@@ -829,6 +829,29 @@ Public Class DbuvTests
         Assert.True(c.PictureBox_dBuV_Ergebnisse_Marker.Visible)
     End Sub
 
+    ' results zoom on a linear frequency axis 1..10 MHz: dragging over the middle half of the plot
+    ' area gives 3.25..7.75 MHz, as the curves are drawn
+    <Fact>
+    Public Sub Ergebnisse_Zoom_lineare_Achse()
+        Dim c = Fenster()
+        Antworte(Fdd("zl.fdd", 50, 60, 40))
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        c.TextBox_dBuV_Ergebnisse_Frequenz_min.Text = "1"
+        c.TextBox_dBuV_Ergebnisse_Frequenz_max.Text = "10"
+        c.RadioButton_dBuV_Ergebniss_lin.Checked = True
+        Klick(c, Knoten(c, 3, "zl"))
+        Dim pb = c.PictureBox_dBuV_Ergebnisse
+        Dim breite = pb.Width - Zeichenbereich_offset_links - Zeichenbereich_offset_rechts
+        Dim taste = Type.GetType("System.Windows.Forms.XplatUIX11, System.Windows.Forms").GetField("MouseState", BindingFlags.NonPublic Or BindingFlags.Static)
+        taste.SetValue(Nothing, MouseButtons.Left)
+        Ereignis(pb, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, Zeichenbereich_offset_links + breite \ 4, pb.Height \ 4, 0))
+        Ereignis(pb, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, Zeichenbereich_offset_links + breite * 3 \ 4, pb.Height * 3 \ 4, 0))
+        taste.SetValue(Nothing, MouseButtons.None)
+        Ereignis(pb, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, Zeichenbereich_offset_links + breite * 3 \ 4, pb.Height * 3 \ 4, 0))
+        Assert.InRange(CDbl(c.TextBox_dBuV_Ergebnisse_Frequenz_min.Text), 3.2, 3.3)
+        Assert.InRange(CDbl(c.TextBox_dBuV_Ergebnisse_Frequenz_max.Text), 7.7, 7.8)
+    End Sub
+
     ' results as SVG file: on a 0..100 dBuV grid every 10 with room for its text each line is labelled;
     ' the font is written as font-family
     <Fact>
