@@ -116,7 +116,7 @@ Public Class Hauptfenster
         Me.Height = Screen.PrimaryScreen.WorkingArea.Height - 100
 
         Dim Dateiname_ini_Startfenster2 As String = Application.StartupPath + "\ini\ScaleMode.ini"
-        Dim CheckBox2_Checked As AutoSizeMode = 0
+        Dim CheckBox2_Checked As AutoScaleMode = 0
         Dim CheckBox2_Checked_string As String = ""
 
         If IO.File.Exists(Dateiname_ini_Startfenster2) Then
@@ -145,34 +145,34 @@ Public Class Hauptfenster
 
         End If
 
-        Software_Stand.AutoSizeMode = CheckBox2_Checked
-        If WPF_vorhanden Then Container_3D.AutoSizeMode = CheckBox2_Checked
-        Container_3D_Eingabefenster.AutoSizeMode = CheckBox2_Checked
-        my_InputBox.AutoSizeMode = CheckBox2_Checked
-        Container_dBuV.AutoSizeMode = CheckBox2_Checked
-        dBuV_Limit_Line_Data.AutoSizeMode = CheckBox2_Checked
-        dbuV_Mathe_Frequenzsignale_Form.AutoSizeMode = CheckBox2_Checked
-        dbuV_Mathe_Zeitsignale_Form.AutoSizeMode = CheckBox2_Checked
-        dBuV_Melde_Fenster.AutoSizeMode = CheckBox2_Checked
-        LT_Spice_Plot_Data.AutoSizeMode = CheckBox2_Checked
-        If WPF_vorhanden Then Container_Kabel.AutoSizeMode = CheckBox2_Checked
-        If WPF_vorhanden Then Container_Kabel_Eingabefenster.AutoSizeMode = CheckBox2_Checked
-        Container_Material.AutoSizeMode = CheckBox2_Checked
-        Material_Data.AutoSizeMode = CheckBox2_Checked
-        Container_Modelle.AutoSizeMode = CheckBox2_Checked
-        Modelle_Melde_Fenster.AutoSizeMode = CheckBox2_Checked
-        Container_S_Parameter.AutoSizeMode = CheckBox2_Checked
-        Container_S_Parameter_Eingaben.AutoSizeMode = CheckBox2_Checked
-        S_parameter_Melde_Fenster.AutoSizeMode = CheckBox2_Checked
-        S_Parameter_Solver_Settings.AutoSizeMode = CheckBox2_Checked
-        S_parameter_Zeige_Information.AutoSizeMode = CheckBox2_Checked
-        S_Z_Y_Data_Mathe.AutoSizeMode = CheckBox2_Checked
-        Container_V_m.AutoSizeMode = CheckBox2_Checked
-        V_m_Melde_Fenster.AutoSizeMode = CheckBox2_Checked
-        meine_person.AutoSizeMode = CheckBox2_Checked
-        user_Form.AutoSizeMode = CheckBox2_Checked
-        Form_Protokol.AutoSizeMode = CheckBox2_Checked
-        Punkt_Komma_Fenster.AutoSizeMode = CheckBox2_Checked
+        Software_Stand.AutoScaleMode = CheckBox2_Checked
+        If WPF_vorhanden Then Container_3D.AutoScaleMode = CheckBox2_Checked
+        Container_3D_Eingabefenster.AutoScaleMode = CheckBox2_Checked
+        my_InputBox.AutoScaleMode = CheckBox2_Checked
+        Container_dBuV.AutoScaleMode = CheckBox2_Checked
+        dBuV_Limit_Line_Data.AutoScaleMode = CheckBox2_Checked
+        dbuV_Mathe_Frequenzsignale_Form.AutoScaleMode = CheckBox2_Checked
+        dbuV_Mathe_Zeitsignale_Form.AutoScaleMode = CheckBox2_Checked
+        dBuV_Melde_Fenster.AutoScaleMode = CheckBox2_Checked
+        LT_Spice_Plot_Data.AutoScaleMode = CheckBox2_Checked
+        If WPF_vorhanden Then Container_Kabel.AutoScaleMode = CheckBox2_Checked
+        If WPF_vorhanden Then Container_Kabel_Eingabefenster.AutoScaleMode = CheckBox2_Checked
+        Container_Material.AutoScaleMode = CheckBox2_Checked
+        Material_Data.AutoScaleMode = CheckBox2_Checked
+        Container_Modelle.AutoScaleMode = CheckBox2_Checked
+        Modelle_Melde_Fenster.AutoScaleMode = CheckBox2_Checked
+        Container_S_Parameter.AutoScaleMode = CheckBox2_Checked
+        Container_S_Parameter_Eingaben.AutoScaleMode = CheckBox2_Checked
+        S_parameter_Melde_Fenster.AutoScaleMode = CheckBox2_Checked
+        S_Parameter_Solver_Settings.AutoScaleMode = CheckBox2_Checked
+        S_parameter_Zeige_Information.AutoScaleMode = CheckBox2_Checked
+        S_Z_Y_Data_Mathe.AutoScaleMode = CheckBox2_Checked
+        Container_V_m.AutoScaleMode = CheckBox2_Checked
+        V_m_Melde_Fenster.AutoScaleMode = CheckBox2_Checked
+        meine_person.AutoScaleMode = CheckBox2_Checked
+        user_Form.AutoScaleMode = CheckBox2_Checked
+        Form_Protokol.AutoScaleMode = CheckBox2_Checked
+        Punkt_Komma_Fenster.AutoScaleMode = CheckBox2_Checked
 
         user_und_rechner_daten()
         Haupt_Menue_Aufbauen()

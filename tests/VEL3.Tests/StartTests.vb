@@ -11,9 +11,15 @@ Public Class StartTests
     Public Sub Start_ohne_Lizenz_file()
         ' the modal message of the licence check is read and closed as a user would
         Dim LTSpice_vorher = LTSpice_Path        ' Load looks for LTspice; other tests keep theirs
+        ' ini\ScaleMode.ini names the forms' AutoScaleMode (2 = Dpi)
+        Dim ScaleMode_ini = Path.Combine(Application.StartupPath, "ini", "ScaleMode.ini")
+        Dim ScaleMode_vorher = File.ReadAllText(ScaleMode_ini)
+        File.WriteAllText(ScaleMode_ini, "AutoScaleMode=2")
         Dim h = VEL3.My.MyProject.Forms.Hauptfenster
         Dim Meldungen = Angezeigte_Meldungen(Sub() h.Show())
         LTSpice_Path = LTSpice_vorher
+        File.WriteAllText(ScaleMode_ini, ScaleMode_vorher)
+        Assert.Equal({AutoScaleMode.Dpi, AutoScaleMode.Dpi}, {VEL3.My.MyProject.Forms.Container_dBuV.AutoScaleMode, VEL3.My.MyProject.Forms.Material_Data.AutoScaleMode})
 
         Assert.Equal({"no license file !"}, Meldungen.ToArray)
         Assert.Equal("VEL 3.0 , license :  days", h.Text)
