@@ -49,7 +49,9 @@ Public Class Container_Material
 
     Private Sub Material_Daten_import_Button3_Click(sender As Object, e As EventArgs) Handles Material_Daten_import_Button3.Click
         Dim IN_DATA(0) As String
-        Dim IN_DIR As String = "D:\VEL\VEL_3_test_Daten\Kabel_Modelle\Materials"
+        Dim Ordner_Dialog As New FolderBrowserDialog
+        If Ordner_Dialog.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim IN_DIR As String = Ordner_Dialog.SelectedPath
 
         Dim TMP_STR As String = ""
 

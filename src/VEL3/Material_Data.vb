@@ -143,7 +143,9 @@ Public Class Material_Data
         ' info always ends with one empty slot, so the loop below stops at UBound - 1. An empty
         ' folder adds no rows.
         Dim info(0) As String
-        Dim Directory_Name As String = "D:\VEL\VEL_3_test_Daten\Kabel_Modelle\Materials"
+        Dim Ordner_Dialog As New FolderBrowserDialog
+        If Ordner_Dialog.ShowDialog() <> DialogResult.OK Then Exit Sub
+        Dim Directory_Name As String = Ordner_Dialog.SelectedPath
         Dim file_NAME As String = ""
         Dim einlesezeilen() As String
 

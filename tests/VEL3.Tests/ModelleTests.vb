@@ -17,7 +17,7 @@ Public Class ModelleTests
         Return c
     End Function
 
-    ' answers the next modal dialog: a file dialog gets the path, an input box the text, a message box OK
+    ' answers the next modal dialog: a file dialog gets the path, an input box the text, a folder dialog the text as folder, a message box OK
     Friend Shared Sub Antworte(Optional dlg As FileDialog = Nothing, Optional text As String = "")
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
@@ -34,6 +34,7 @@ Public Class ModelleTests
                                    t.Stop()
                                    For Each ctl As Control In frm.Controls
                                        If TypeOf ctl Is TextBox Then ctl.Text = text
+                                       If ctl.GetType.Name = "FolderBrowserTreeView" Then CType(ctl.GetType.GetField("parentDialog", fl).GetValue(ctl), FolderBrowserDialog).SelectedPath = text
                                    Next
                                    frm.DialogResult = DialogResult.OK
                                Next
@@ -589,6 +590,22 @@ Public Class ModelleTests
         Finally
             File.WriteAllBytes(datei, original)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Materialdatenbank_import_aus_gewaehltem_Ordner()
+        Modelle()
+        Dim ordner = Path.Combine(Tmp, "Materials")
+        Directory.CreateDirectory(ordner)
+        File.WriteAllLines(Path.Combine(ordner, "Messing.mtd"), {".Kappa ""1.5e7""", ".Epsilon ""1"""})
+        For Each md As Form In {VEL3.My.MyProject.Forms.Material_Data, VEL3.My.MyProject.Forms.Container_Material}
+            md.Show()
+            Antworte(text:=ordner)
+            Rufe(md, "Material_Daten_import_Button3_Click")
+            Dim zeile = CType(md.Controls.Find("MaterialList", True)(0), ListView).Items(0)
+            Assert.Equal({"Messing", "1.5e7"}, {zeile.SubItems(1).Text, zeile.SubItems(2).Text})
+            md.Close()
+        Next
     End Sub
 
     <Fact>
