@@ -46,7 +46,7 @@ Partial Public Class Container_3D
                     Container_3D_Eingabefenster.Visible = True
                 End If
             End If
-            If token(0) = "EX" And token(1) = "Strom" Then
+            If token(0) = "EX" AndAlso token(1) = "Strom" Then
                 If Not Container_3D_Eingabefenster.Visible Then
                     Container_3D_Eingabefenster.Objekt_TAG_zum_Löschen.Text = CType(colect_selected_Knoten.Tag, String)
                     Container_3D_Eingabefenster.Text = "properties Stromquelle"
@@ -80,7 +80,7 @@ Partial Public Class Container_3D
                     Container_3D_Eingabefenster.Visible = True
                 End If
             End If
-            If token(0) = "EX" And token(1) = "Spannung" Then
+            If token(0) = "EX" AndAlso token(1) = "Spannung" Then
                 If Not Container_3D_Eingabefenster.Visible Then
                     Container_3D_Eingabefenster.Objekt_TAG_zum_Löschen.Text = CType(colect_selected_Knoten.Tag, String)
                     Container_3D_Eingabefenster.Text = "properties Spannungsquelle"
@@ -111,7 +111,7 @@ Partial Public Class Container_3D
                 End If
             End If
 
-            If token(0) = "LD" And token(1) = "RLC_Ser" Then
+            If token(0) = "LD" AndAlso token(1) = "RLC_Ser" Then
                 If Not Container_3D_Eingabefenster.Visible Then
                     Container_3D_Eingabefenster.Objekt_TAG_zum_Löschen.Text = CType(colect_selected_Knoten.Tag, String)
                     Container_3D_Eingabefenster.Text = "properties RLC Seriel"
@@ -136,7 +136,7 @@ Partial Public Class Container_3D
                     Container_3D_Eingabefenster.Visible = True
                 End If
             End If
-            If token(0) = "LD" And token(1) = "RLC_Par" Then
+            If token(0) = "LD" AndAlso token(1) = "RLC_Par" Then
                 If Not Container_3D_Eingabefenster.Visible Then
                     Container_3D_Eingabefenster.Objekt_TAG_zum_Löschen.Text = CType(colect_selected_Knoten.Tag, String)
                     Container_3D_Eingabefenster.Text = "properties RLC Parallel"
@@ -259,8 +259,9 @@ l1:
             model_group.Text = temp_name
             model_group.Name = "Modell_Gruppe"
             ' The tag is the child count of the first root node at the moment the group is
-            ' created.
-            model_group.Tag = TreeView_3D.Nodes(0).Nodes.Count
+            ' created, followed by "/0" (no 3D object), so it splits on "/" as the tags of the
+            ' other nodes do.
+            model_group.Tag = TreeView_3D.Nodes(0).Nodes.Count & "/0"
             model_group.SelectedImageIndex = 0
             model_group.ImageIndex = 0
             ' The group is added before the selection is collected. Add returns its index, which
