@@ -255,10 +255,12 @@ Partial Public Class Container_S_Parameter
         Dim Index As Integer = 0
         Dim Haupt_S_param_Knoten As My_S_Parameter_Node
         ' The line style index starts at the total child count of all top-level nodes, counted
-        ' before the new main node is added, so new curves continue the style sequence.
+        ' before the new main node is added, so new curves continue the style sequence. Past the end
+        ' of the colour table it starts again at 0, as after each curve below.
         For Each Haupt_S_param_Knoten In TreeView_S_parameter.Nodes
             Index += Haupt_S_param_Knoten.GetNodeCount(False)
         Next
+        If Index > UBound(Linien_Farben_S_Parameter, 1) Then Index = 0
 
         '################ erzeuge Hauptknoten ###################
         If Soll_Haupt_Knoten_erzeugt_werden = True Then

@@ -507,6 +507,22 @@ Public Class SParameterTests
         Assert.Equal({"-0.01", "0.3"}, {c.TextBox_Mag_Min_S_Parameter.Text, c.TextBox_Mag_Max_S_Parameter.Text})
     End Sub
 
+    ' mehr Kurven im Baum als Linienstile: die Umrechnung beginnt wieder beim ersten Stil
+    <Fact>
+    Public Sub Umrechnung_bei_mehr_Kurven_als_Linienstilen()
+        Dim c = Fenster()
+        Dim n = CInt(Math.Ceiling(Math.Sqrt(UBound(Linien_Farben_S_Parameter) + 1)))
+        Dim zeile = "1"
+        For i = 0 To n * n - 1
+            zeile &= If(i Mod (n + 1) = 0, " 0.1 0", " 0 0")
+        Next
+        Dim s = Lade(c, "viele.s" & n & "p", "# MHz S RI R 50" & vbLf & zeile & vbLf)
+        Klick(c, s)
+        c.Berechne_Z_ParameterToolStripMenuItem.PerformClick()
+        Assert.Equal(n * n, Letzter(c).Nodes.Count)
+        Assert.Equal(50 * 1.1 / 0.9, CDbl(Kind(Letzter(c), "Z1,1").y_data_Node_RE(0)), 3)
+    End Sub
+
     ' Plot in die Zwischenablage, in der Größe aus den Einstellungen (S_parameter_Melde_Fenster, ini\S_Parameter_all.ini)
     <Fact>
     Public Sub Kopie_in_die_Zwischenablage()
