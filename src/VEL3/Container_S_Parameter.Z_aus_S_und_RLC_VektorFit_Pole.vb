@@ -260,10 +260,10 @@ Partial Public Class Container_S_Parameter
 
         Dim max_iterate As Integer
         Dim pole_Count As Integer
-        ' Assigning text to an Integer throws if the box does not hold a number. Values of zero or
-        ' below are raised to 1, and the box is updated to show the value actually used.
-        max_iterate = RLC_VektorFit_Max_Iteration_TextBox.Text
-        max_pole = Anzahl_der_Pole_TextBox.Text
+        ' Text that is not a number counts as 0. Values of zero or below are raised to 1, and
+        ' the box is updated to show the value actually used.
+        max_iterate = If(IsNumeric(RLC_VektorFit_Max_Iteration_TextBox.Text), CInt(RLC_VektorFit_Max_Iteration_TextBox.Text), 0)
+        max_pole = If(IsNumeric(Anzahl_der_Pole_TextBox.Text), CInt(Anzahl_der_Pole_TextBox.Text), 0)
 
         If max_iterate <= 0 Then
             RLC_VektorFit_Max_Iteration_TextBox.Text = "1"

@@ -287,10 +287,10 @@ Partial Public Class Container_S_Parameter
         Erzeuge_einen_Hauptknoten_fuer_informationen_zum_Vektor_Fit_und_RLC_Modell(Haupt_MY_TreeNode_S_Par_Node_Name, CStr(Anzahl_aktueller_Modelle), Knoten_ID_Nummer, Haupt_MY_TreeNode_S_Par_Daten_Typ)
         S_Parameter_in_Z_Parameter(False, aktueller_Node, Knoten_ID_Nummer, 50)
 
-        ' CInt throws on non-numeric text. Values of zero or below are reset to 1 in the box and
+        ' Non-numeric text counts as 0. Values of zero or below are reset to 1 in the box and
         ' in the variable.
-        Dim Max_Iteration As Integer = CInt(RLC_VektorFit_Max_Iteration_TextBox.Text)
-        Anzahl_aktueller_Modelle = CInt(Anzahl_der_Pole_TextBox.Text)
+        Dim Max_Iteration As Integer = If(IsNumeric(RLC_VektorFit_Max_Iteration_TextBox.Text), CInt(RLC_VektorFit_Max_Iteration_TextBox.Text), 0)
+        Anzahl_aktueller_Modelle = If(IsNumeric(Anzahl_der_Pole_TextBox.Text), CInt(Anzahl_der_Pole_TextBox.Text), 0)
 
         If Max_Iteration <= 0 Then
             RLC_VektorFit_Max_Iteration_TextBox.Text = "1"
@@ -315,8 +315,9 @@ Partial Public Class Container_S_Parameter
 
         Dim child_Node As My_S_Parameter_Node = CType(aktueller_Node.FirstNode, My_S_Parameter_Node)
 
-        Dim fmin As Double = CDbl(TextBox_F_Start.Text)
-        Dim fmax As Double = CDbl(TextBox_F_Ende.Text)
+        ' A box that holds no number stands for the first or last data frequency.
+        Dim fmin As Double = If(IsNumeric(TextBox_F_Start.Text), CDbl(TextBox_F_Start.Text), child_Node_Sub.x_data_Node(0))
+        Dim fmax As Double = If(IsNumeric(TextBox_F_Ende.Text), CDbl(TextBox_F_Ende.Text), child_Node_Sub.x_data_Node(UBound(child_Node_Sub.x_data_Node, 1)))
 
         Erzeuge_Vector_Fit_RE_IM_Daten(Child_Pfad_zum_Speichern_S_Par, child_Node, fmin, fmax)
 

@@ -523,6 +523,34 @@ Public Class SParameterTests
         Assert.Equal(50 * 1.1 / 0.9, CDbl(Kind(Letzter(c), "Z1,1").y_data_Node_RE(0)), 3)
     End Sub
 
+    ' Vektor-Fit mit leerem Feld für Pole bzw. Iterationen: wie 0 auf 1 gesetzt, mit Hinweis, der Fit läuft
+    <Fact>
+    Public Sub RLC_Fit_mit_leerem_Feld()
+        Dim c = Fenster()
+        Dim t = "# MHz S RI R 50" & vbLf
+        For Each f In {1.0, 3.0, 10.0, 30.0, 100.0}
+            Dim z As New Numerics.Complex(2, 2 * Math.PI * f * 0.1)       ' 2 Ohm + 100 nH
+            t &= Wert(f) & " " & Wert(((z - 50) / (z + 50)).Real) & " " & Wert(((z - 50) / (z + 50)).Imaginary) & vbLf
+        Next
+        Dim s = Lade(c, "rl.s1p", t)
+        Rechts(c, s)
+        c.RLCModelToolStripMenuItem.PerformClick()
+        c.TextBox_F_Start.Text = "1"
+        c.TextBox_F_Ende.Text = "100"
+        c.Anzahl_der_Pole_TextBox.Text = ""
+        c.RLC_VektorFit_Max_Iteration_TextBox.Text = "2"
+        Assert.Equal({"min pole = 1 !, start with 1"}, Angezeigte_Meldungen(Sub() c.Start_RLC_VektorFit_max_pole_berechnen()))
+        Rechts(c, s)
+        c.RLC_VektorFit_Max_Iteration_TextBox.Text = "x"
+        c.TextBox_F_Start.Text = ""     ' ab der ersten Frequenz der Daten, wie im Modus mit Polzahl
+        Dim p = Path.Combine(Ordner, "rl_auto.lib")
+        File.Delete(p)
+        ModelleTests.Antworte(c.SaveFileDialog1, p)
+        Assert.Equal({"min iteration = 1 !, start with 1"}, Angezeigte_Meldungen(Sub() c.Start_RLC_VektorFit_Automatisch()))
+        Assert.Equal({"1", "1"}, {c.Anzahl_der_Pole_TextBox.Text, c.RLC_VektorFit_Max_Iteration_TextBox.Text})
+        Assert.True(File.Exists(p))
+    End Sub
+
     ' Plot in die Zwischenablage, in der Größe aus den Einstellungen (S_parameter_Melde_Fenster, ini\S_Parameter_all.ini)
     <Fact>
     Public Sub Kopie_in_die_Zwischenablage()
