@@ -191,17 +191,17 @@ Partial Public Class Container_S_Parameter
 
     ''' <summary>
     ''' A limit at or below zero cannot be shown on a logarithmic axis, so both limits reset to 1e-6
-    ''' and 1e6. This happens only when the display mode is not already "LOG". CDbl throws on text
-    ''' that is not numeric.
+    ''' and 1e6. This happens only when the display mode is not already "LOG". Text that is not
+    ''' numeric stays as typed, as in the KeyUp handlers.
     ''' </summary>
     Private Sub RadioButton_log_Mag_S_Parameter_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton_log_Mag_S_Parameter.CheckedChanged
         If RadioButton_log_Mag_S_Parameter.Checked = True Then
             If Was_wird_Angezeigt_MAG_LOG_LIN_RE_IM <> "LOG" Then
-                If CDbl(TextBox_Mag_Min_S_Parameter.Text) <= 0 Then
+                If IsNumeric(TextBox_Mag_Min_S_Parameter.Text) AndAlso CDbl(TextBox_Mag_Min_S_Parameter.Text) <= 0 Then
                     TextBox_Mag_Min_S_Parameter.Text = "1e-6"
                     TextBox_Mag_Max_S_Parameter.Text = "1e6"
                 End If
-                If CDbl(TextBox_Mag_Max_S_Parameter.Text) <= 0 Then
+                If IsNumeric(TextBox_Mag_Max_S_Parameter.Text) AndAlso CDbl(TextBox_Mag_Max_S_Parameter.Text) <= 0 Then
                     TextBox_Mag_Min_S_Parameter.Text = "1e-6"
                     TextBox_Mag_Max_S_Parameter.Text = "1e6"
                 End If

@@ -505,6 +505,10 @@ Public Class SParameterTests
         c.autoscale_x_y_ToolStripMenuItem.PerformClick()
         ' RE/IM: oben Realteil (S12 = -0.01 ... S22 = 0.22), unten Imaginärteil
         Assert.Equal({"-0.01", "0.3"}, {c.TextBox_Mag_Min_S_Parameter.Text, c.TextBox_Mag_Max_S_Parameter.Text})
+        ' Min-Feld leer, dann Betrag log: das Feld bleibt wie getippt
+        c.TextBox_Mag_Min_S_Parameter.Text = ""
+        c.RadioButton_log_Mag_S_Parameter.Checked = True
+        Assert.Equal("", c.TextBox_Mag_Min_S_Parameter.Text)
     End Sub
 
     ' mehr Kurven im Baum als Linienstile: die Umrechnung beginnt wieder beim ersten Stil
