@@ -101,6 +101,12 @@ Partial Public Class Container_S_Parameter
                     AC_fStop_TextBox.Text = fmax.ToString
                 End If
 
+                ' Both requests above (or both below) the data leave fstart above the clamped fstop.
+                If fstart > fstop Then
+                    MessageBox.Show("fstart >= fstop", "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                End If
+
                 erstelle_Lib_und_Asy_neu(aktueller_Knoten, SaveFileDialog1.FileName, TBox_RLC_ASY_File, fstart, fstop)
 
                 Nachrichten_ListView_S_Par.Items.Clear()

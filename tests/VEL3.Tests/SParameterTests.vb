@@ -398,6 +398,14 @@ Public Class SParameterTests
         Assert.Contains("SYMATTR ModelFile AC_quelle.lib", asy)
         Assert.Contains("PIN -160 80 LEFT 8", asy)
         Assert.Contains("PIN 160 80 RIGHT 8", asy)
+        ' beide Frequenzen über den Daten (1..2 MHz): Hinweis, keine Datei
+        c.EQuelleToolStripMenuItem.PerformClick()
+        c.AC_fStart_TextBox.Text = "5"
+        c.AC_fStop_TextBox.Text = "10"
+        p = Path.Combine(Ordner, "AC_ueber.lib")
+        Antworte(Sub(f) Datei(c.SaveFileDialog1, p))
+        Assert.Equal({"fstart >= fstop"}, Angezeigte_Meldungen(Sub() c.Speicher_AC_Model_E_Quellen.PerformClick()))
+        Assert.False(File.Exists(p))
 
         ' Stromquellenmodell aus Y-Daten: im Kontextmenü der Y-Daten, G-Quellen
         Klick(c, s)
