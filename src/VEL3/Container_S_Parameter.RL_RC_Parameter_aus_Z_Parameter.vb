@@ -429,9 +429,9 @@ Partial Public Class Container_S_Parameter
             If Knoten.Text = "no data" Then Exit Sub
             If Knoten.BackColor = Me.Knoten_Selektiert_Back_Farbe Then Exit For
         Next
-        ' A For Each without Exit For leaves Knoten on the last root node, so Nothing here only
-        ' means the tree has no root nodes.
-        If IsNothing(Knoten) = True Then
+        ' A For Each without Exit For leaves Knoten on the last root node, so its colour tells
+        ' whether a highlighted root was found; Nothing means the tree has no root nodes.
+        If IsNothing(Knoten) = True OrElse Knoten.BackColor <> Me.Knoten_Selektiert_Back_Farbe Then
             Nachrichten_ListView_S_Par.Items.Clear()
             Nachricht_short_text_dBuv = "no data selected !"
             Nachricht_full_text_dBuv = "no data selected !"

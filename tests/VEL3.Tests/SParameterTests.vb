@@ -410,6 +410,10 @@ Public Class SParameterTests
         ' Stromquellenmodell aus Y-Daten: im Kontextmenü der Y-Daten, G-Quellen
         Klick(c, s)
         c.Berechne_Y_ParameterToolStripMenuItem.PerformClick()
+        ' kein Datensatz markiert (nur eine Kurve angeklickt): Hinweis statt des letzten Datensatzes
+        Klick(c, Letzter(c).Nodes(0))
+        c.HQuelleToolStripMenuItem.PerformClick()
+        Assert.Contains("no data selected !", c.Nachrichten_ListView_S_Par.Items.Cast(Of ListViewItem).Select(Function(x) x.SubItems(1).Text))
         Klick(c, Letzter(c))
         Rechts(c, Letzter(c))
         Assert.True(c.QuellenModelFürSpiceToolStripMenuItem.Visible)
