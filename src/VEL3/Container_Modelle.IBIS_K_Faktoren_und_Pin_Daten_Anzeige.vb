@@ -258,7 +258,7 @@ Partial Public Class Container_Modelle
         ' matched.
         Dim Model_Nodes() As My_Modelle_Node = {Nothing}
         ' Uses a fixed tree position. InStr matches substrings, so every node whose text contains
-        ' the model name is collected.
+        ' the model name is collected. The box starts on the node named exactly as the pin's model.
         For Each Node As My_Modelle_Node In TreeView_Modelle_parameter.Nodes(7).Nodes(0).Nodes(2).Nodes
             If InStr(Node.Text, Label_IBIS_Model.Text) Then
                 Model_Nodes(UBound(Model_Nodes)) = Node
@@ -281,7 +281,7 @@ Partial Public Class Container_Modelle
                 If UBound(Model_Nodes) >= 1 Then ReDim Preserve Model_Nodes(UBound(Model_Nodes) - 1)
                 ComboBox_IBIS_Model.Items.Clear()
                 ComboBox_IBIS_Model.Left = Label_IBIS_Model.Left + Label_IBIS_Model.Width + 10
-                ComboBox_IBIS_Model.Text = Model_Nodes(0).Text
+                ComboBox_IBIS_Model.Text = If(Array.Find(Model_Nodes, Function(m) m.Text.Split(t, StringSplitOptions.RemoveEmptyEntries).ElementAtOrDefault(1) = Label_IBIS_Model.Text), Model_Nodes(0)).Text
                 For i = 0 To UBound(Model_Nodes)
                     ComboBox_IBIS_Model.Items.Add(Model_Nodes(i).Text)
                     If Model_Nodes(i).Text.Length > neue_Breite Then neue_Breite = Model_Nodes(i).Text.Length
@@ -290,7 +290,7 @@ Partial Public Class Container_Modelle
 
             ComboBox_IBIS_Model.Width = neue_Breite * 7
 
-            ' Picks the node whose text equals the combo text, which was set to the first match.
+            ' Picks the node whose text equals the combo text set above.
             For i = 0 To UBound(Model_Nodes)
                 If ComboBox_IBIS_Model.Text = Model_Nodes(i).Text Then
                     gewählter_Node = Model_Nodes(i)
@@ -348,9 +348,9 @@ Partial Public Class Container_Modelle
             Dim t() As String = {" ", vbTab}
 
             For Each Node In TreeView_Modelle_parameter.Nodes(7).Nodes(0).Nodes(2).Nodes
-                ' Substring match: the first node whose text contains the selection is used, then
-                ' the loop exits.
-                If InStr(Node.Text, ComboBox_IBIS_Model.Text) Then
+                ' The combo items are the node texts, so the node with the selected text is used,
+                ' then the loop exits.
+                If Node.Text = ComboBox_IBIS_Model.Text Then
                     Dim Model As String = ""
                     For Each s As Object In Node.Modelle_Orginal_Daten
                         If InStr(s, "C_comp") = 1 Then

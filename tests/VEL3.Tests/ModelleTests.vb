@@ -655,11 +655,17 @@ Public Class ModelleTests
     Public Sub IBIS_Pin_mit_eigenem_RLC_und_Spannungsbereich()
         Dim c = Modelle()
         Dim ibs = IBIS_Datei(Tmp)
-        File.WriteAllText(ibs, File.ReadAllText(ibs).Replace("1 OUT buf", "1 OUT buf 0.3 2.2nH 0.8pF"))
+        ' before buf a model buf_fast, whose name holds the pin's model name
+        File.WriteAllText(ibs, File.ReadAllText(ibs).Replace("1 OUT buf", "1 OUT buf 0.3 2.2nH 0.8pF").Replace("[Model] buf", String.Join(vbLf, "[Model] buf_fast", "C_comp 5pF 4pF 6pF", "[Voltage Range] 5.0 4.5 5.5", "[Model] buf")))
         c.Lese_IBIS_Daten(ibs)
         Klick_mit_Lizenz(c, c.TreeView_Modelle_parameter.Nodes(7).Nodes(0).Nodes(1).Nodes(0))
         Assert.Equal({"0.3", "2.2n", "0.8p"}, {c.Pin_Info_R_Typ_TXB.Text, c.Pin_Info_L_Typ_TXB.Text, c.Pin_Info_C_Typ_TXB.Text})
-        Assert.Equal({"3.0", "3.3", "3.6"}, {c.Model_Info_V_Min_TXB.Text, c.Model_Info_V_Typ_TXB.Text, c.Model_Info_V_Max_TXB.Text})
+        Assert.Equal({"[Model] buf", "3.0", "3.3", "3.6"}, {c.ComboBox_IBIS_Model.Text, c.Model_Info_V_Min_TXB.Text, c.Model_Info_V_Typ_TXB.Text, c.Model_Info_V_Max_TXB.Text})
+        ' the user picks buf_fast and then buf again in the model box
+        c.ComboBox_IBIS_Model.SelectedItem = "[Model] buf_fast"
+        Assert.Equal("5pF", c.Model_Info_C_Typ_TXB.Text)
+        c.ComboBox_IBIS_Model.SelectedItem = "[Model] buf"
+        Assert.Equal({"2pF", "3.3"}, {c.Model_Info_C_Typ_TXB.Text, c.Model_Info_V_Typ_TXB.Text})
     End Sub
 
     ' a small IBIS file: one 3.3 V output buffer with I/V tables and two rising/falling waveforms (fixture to GND and to VCC)
