@@ -255,9 +255,9 @@ Partial Public Class Container_Modelle
             Elektromagnetische_konstante_nach_Craik_1 = (myue0 * Sw_nach_Craik_1 / L0_nach_Craik_1) * 1000000 * 10 ^ -9
 
             For Frequenzpunkt_Counter = 0 To UBound(Impedanz_Inductor_Frequenz)
-                ' Here mu' is the real part, so the result is ω·k·(mu' + j·mu''). It is not
-                ' multiplied by j as in the Stadler branch.
-                Dim Eingang_vereigenschaftswerte_re_und_im As Complex = New Complex(Mue_Daten_RE(Frequenzpunkt_Counter), Mue_Daten_IM(Frequenzpunkt_Counter))
+                ' As in the Stadler branch, (mu'', mu') is j·(mu' − j·mu''), so the result is
+                ' ω·k·(mu'' + j·mu'): loss as real part, reactance as imaginary part.
+                Dim Eingang_vereigenschaftswerte_re_und_im As Complex = New Complex(Mue_Daten_IM(Frequenzpunkt_Counter), Mue_Daten_RE(Frequenzpunkt_Counter))
                 Dim Ausgang As Complex = New Complex(0, 0)
                 Ausgang = 2 * Math.PI * (Impedanz_Inductor_Frequenz(Frequenzpunkt_Counter) * 1000000.0) * Eingang_vereigenschaftswerte_re_und_im * Elektromagnetische_konstante_nach_Craik_1
                 Impedanz_Inductor_Mag(Frequenzpunkt_Counter) = Ausgang.Magnitude

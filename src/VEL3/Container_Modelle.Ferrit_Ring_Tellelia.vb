@@ -38,14 +38,15 @@ Partial Public Class Container_Modelle
             ' An empty frequency array skips the loop and leaves the ranges untouched. A frequency
             ' array of Nothing makes UBound throw.
             For i = 0 To UBound(Impedanz_Inductor_Frequenz)
-                y_Punkt_Impedanz_Complex = New Complex(Impedanz_Inductor_RE2(i), Impedanz_Inductor_IM2(i))
+                y_Punkt_Impedanz_Complex = New Complex(Impedanz_Inductor_IM2(i), Impedanz_Inductor_RE2(i))
 
 
                 Admittanz_Swap_Complex = New Complex(0, 0)
 
-                ' Z = ω·μ·μ0·(h/2π)·ln(ra/ri), with the frequency taken in MHz. Example: f=1 MHz,
-                ' ra=0.01, ri=0.005, h=0.005 gives μ0·h/2π = 1e-9, times ln2 ≈ 6.931e-10, times
-                ' ω=6.283e6 ≈ 4.355e-3 per unit μ. So μ=(100,−50) gives RE≈0.4355, IM≈−0.218.
+                ' Z = jω·μ·μ0·(h/2π)·ln(ra/ri) with μ = μ' − jμ'', so (μ'', μ') is taken as above,
+                ' with the frequency in MHz. Example: f=1 MHz, ra=0.01, ri=0.005, h=0.005 gives
+                ' μ0·h/2π = 1e-9, times ln2 ≈ 6.931e-10, times ω=6.283e6 ≈ 4.355e-3 per unit μ. So
+                ' μ'=100, μ''=50 gives RE≈0.218, IM≈0.4355.
                 Admittanz_Swap_Complex = (2 * Math.PI * (Impedanz_Inductor_Frequenz(i) * 10 ^ 6)) * y_Punkt_Impedanz_Complex * u_0 * (Impedanz_Inductor_Core_Tiefe / (2 * Math.PI)) * Math.Log(Impedanz_Inductor_Core_Radius_Aussen / Impedanz_Inductor_Core_Radius_Innen)
                 Admittanz_Swap_Complex = Admittanz_Swap_Complex
 
@@ -164,7 +165,7 @@ Partial Public Class Container_Modelle
             For i = 0 To UBound(Impedanz_Inductor_Frequenz)
                 ' The measured imaginary data becomes the real part here and the measured real
                 ' data the imaginary part. Because the factor below is real, Real ends up as
-                ' ω·factor·IM2 and Imaginary as ω·factor·RE2, the reverse of the Velritec branch.
+                ' ω·factor·IM2 and Imaginary as ω·factor·RE2, as in the Velritec branch.
                 y_Punkt_Impedanz_Complex = New Complex(Impedanz_Inductor_IM2(i), Impedanz_Inductor_RE2(i))
 
 

@@ -289,6 +289,19 @@ Public Class ModelleTests
     End Sub
 
     <Fact>
+    Public Sub Induktor_Craik_und_Velritec_Impedanz_mit_j()
+        Dim c = Modelle()
+        c.Lese_Daten_Mu_RE_Mu_IM_in_den_Tree({"# MHz", "1 1000 200"}, "Craik", "no")
+        Dim mue = Kind(c.TreeView_Modelle_parameter.Nodes(1).LastNode, "complex mue")
+        ' Z = j*omega*k*(mu' - j*mu'') = omega*k*(mu'' + j*mu'): the loss is the real part, the reactance the imaginary part
+        Dim f(), m(), db(), ph(), re(), im() As Decimal, g(9) As Decimal
+        c.Berechne_Impedanz_eines_Ferrit_Ringes_nach_Stadler_algo(mue, f, m, db, ph, re, im, g(0), g(1), g(2), g(3), g(4), g(5), g(6), g(7), g(8), g(9), 10, 5, 10, 1, "Craik")
+        Assert.Equal(0.2, CDbl(re(0) / im(0)), 9)
+        c.Berechne_Impedanz_eines_Ferrit_Ringes_nach_Tellelia_algo(mue, f, m, db, ph, re, im, g(0), g(1), g(2), g(3), g(4), g(5), g(6), g(7), g(8), g(9), 10, 5, 10, 1, "Velritec")
+        Assert.Equal(0.2, CDbl(re(0) / im(0)), 9)
+    End Sub
+
+    <Fact>
     Public Sub Induktor_komplexes_Mue_Stadler_Olbrich_und_Kerngeometrie()
         Dim c = Modelle()
         Dim ring = Induktor_Import(c, "Ring")
