@@ -367,8 +367,8 @@ Partial Public Class Container_Modelle
 
         ' in Arrays einlesen
         Dim Daten_frequency(UBound(file_inhalt)) As Double
-        ' The arrays have one slot per file line and are indexed by line number, so slots before
-        ' the first data line stay 0 and are stored in the node as well.
+        ' The arrays have one slot per file line and are indexed by line number. The slots before
+        ' the first data line stay 0 and are left out when the node takes the arrays.
         Dim Daten_Spalte_1(UBound(file_inhalt)) As Double
         Dim Daten_Spalte_2(UBound(file_inhalt)) As Double
         Dim Daten_Complex__RE(UBound(file_inhalt)) As Double
@@ -444,12 +444,12 @@ Partial Public Class Container_Modelle
 
         Next
 
-        My_Inductor_node.x_data_Node = Daten_frequency
-        My_Inductor_node.y_data_Node_RE = Daten_Complex__RE
-        My_Inductor_node.y_data_Node_IM = Daten_Complex__IM
-        My_Inductor_node.y_data_Node_MAG_Lin = Daten_Complex__MAG_LIN
-        My_Inductor_node.y_data_Node_MAG_LOG = Daten_Complex__MAG_DB
-        My_Inductor_node.y_data_Node_Phase = Daten_Complex__PHASE
+        My_Inductor_node.x_data_Node = Daten_frequency.Skip(Daten_kommen_ab_Zeile).ToArray()
+        My_Inductor_node.y_data_Node_RE = Daten_Complex__RE.Skip(Daten_kommen_ab_Zeile).ToArray()
+        My_Inductor_node.y_data_Node_IM = Daten_Complex__IM.Skip(Daten_kommen_ab_Zeile).ToArray()
+        My_Inductor_node.y_data_Node_MAG_Lin = Daten_Complex__MAG_LIN.Skip(Daten_kommen_ab_Zeile).ToArray()
+        My_Inductor_node.y_data_Node_MAG_LOG = Daten_Complex__MAG_DB.Skip(Daten_kommen_ab_Zeile).ToArray()
+        My_Inductor_node.y_data_Node_Phase = Daten_Complex__PHASE.Skip(Daten_kommen_ab_Zeile).ToArray()
 
         My_Inductor_node.y_min_data_Node_RE = Daten_Complex__min
         My_Inductor_node.y_max_data_Node_RE = Daten_Complex__max

@@ -282,10 +282,12 @@ Public Class ModelleTests
     Public Sub Induktor_Z1P_Knoten_mit_Frequenz_in_kHz()
         Dim c = Modelle()
         Dim fehler = "no"
-        c.erstelle_Knoten_for_Induktor_Impedace_aus_Z1P_Daten("Z_kHz", {"# kHz Z RI R 50", "1500 10 20"}, 1, "kHz", "RI", Nothing, fehler)
-        ' the models' frequency axis is in MHz, as the z1p reader stores it: 1500 kHz is 1.5
+        c.erstelle_Knoten_for_Induktor_Impedace_aus_Z1P_Daten("Z_kHz", {"! comment", "# kHz Z RI R 50", "1500 10 20"}, 2, "kHz", "RI", Nothing, fehler)
+        ' the models' frequency axis is in MHz, as the z1p reader stores it: 1500 kHz is 1.5;
+        ' the comment and option lines give no points
         Dim z As My_Modelle_Node = c.TreeView_Modelle_parameter.Nodes(1).LastNode
-        Assert.Equal(1.5, CDbl(z.x_data_Node(1)))
+        Assert.Equal({1.5}, z.x_data_Node)
+        Assert.Equal({10.0}, z.y_data_Node_RE)
     End Sub
 
     <Fact>
