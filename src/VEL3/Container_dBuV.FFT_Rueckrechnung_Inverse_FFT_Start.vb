@@ -209,7 +209,7 @@ Partial Public Class Container_dBuV
         Phase_in_Grad_verzerrt(UBound(Phase_in_Grad_verzerrt)) = Phase_in_Grad_verzerrt(1) * (-1)
         Dim file3 As FileStream
         Dim sr3 As StreamWriter
-        Dim filename3 As String = "D:/Single_Shot_Daten_FFT_Daten_zum_Vergleich_in_dBu_Phase.txt"
+        Dim filename3 As String = IO.Path.Combine(IO.Path.GetTempPath(), "Single_Shot_Daten_FFT_Daten_zum_Vergleich_in_dBu_Phase.txt")
         ' FileMode.Create truncates any earlier file of that name.
         file3 = New FileStream(filename3, FileMode.Create, FileAccess.ReadWrite, FileShare.Read)
         sr3 = New StreamWriter(file3)
@@ -259,7 +259,7 @@ Partial Public Class Container_dBuV
         'Ausgabe in Datei zum Vergleich 
         Dim file2 As FileStream
         Dim sr2 As StreamWriter
-        Dim filename2 As String = "D:/FFT_Daten_zum_Vergleich_in_RE_IM.txt"
+        Dim filename2 As String = IO.Path.Combine(IO.Path.GetTempPath(), "FFT_Daten_zum_Vergleich_in_RE_IM.txt")
         file2 = New FileStream(filename2, FileMode.Create, FileAccess.ReadWrite, FileShare.Read)
         sr2 = New StreamWriter(file2)
         Try
@@ -314,7 +314,7 @@ Partial Public Class Container_dBuV
 
         Dim file5 As FileStream
         Dim sr5 As StreamWriter
-        Dim filename5 As String = "D:/IFFT_Test_Time.txt"
+        Dim filename5 As String = IO.Path.Combine(IO.Path.GetTempPath(), "IFFT_Test_Time.txt")
         file5 = New FileStream(filename5, FileMode.Create, FileAccess.ReadWrite, FileShare.Read)
         sr5 = New StreamWriter(file5)
         sr5.WriteLine("time" & ControlChars.Tab & "Time_nach_iFFT")

@@ -229,7 +229,7 @@ Partial Public Class Container_dBuV
         MathNet.Numerics.IntegralTransforms.Fourier.Forward(Set_Signal_input)
 
         Dim Dateiname_Rohdaten_RE_IM As String
-        Dateiname_Rohdaten_RE_IM = "D:/FFT_Test_Roh_Daten_Math_Numerics_RE_IM.txt"
+        Dateiname_Rohdaten_RE_IM = IO.Path.Combine(IO.Path.GetTempPath(), "FFT_Test_Roh_Daten_Math_Numerics_RE_IM.txt")
 
         Dim outputFile_math_net_numerics_Komplex As System.IO.FileStream
         Dim outputData_math_net_numerics_Komplex As IO.StreamWriter
@@ -249,7 +249,7 @@ Partial Public Class Container_dBuV
         outputFile_math_net_numerics_Komplex.Dispose()
         '*******************************************************************************************************************************************************
         Dim Dateiname_Rohdaten_Mag_Phase As String
-        Dateiname_Rohdaten_Mag_Phase = "D:/FFT_Test_Roh_Daten_Math_Numerics.txt"
+        Dateiname_Rohdaten_Mag_Phase = IO.Path.Combine(IO.Path.GetTempPath(), "FFT_Test_Roh_Daten_Math_Numerics.txt")
 
         Dim outputFile_math_net_numerics As System.IO.FileStream
         Dim outputData_math_net_numerics As IO.StreamWriter
@@ -364,7 +364,7 @@ Partial Public Class Container_dBuV
         knoten_abstand_zeit *= 2
         Dim zeit_abstand As Decimal = 1 / knoten_abstand_zeit
         Dim Dateiname_iFFT_Zeit As String
-        Dateiname_iFFT_Zeit = "D:/IFFT_Test_Time.txt"
+        Dateiname_iFFT_Zeit = IO.Path.Combine(IO.Path.GetTempPath(), "IFFT_Test_Time.txt")
         Dim outputFile_math_net_numerics_itime As System.IO.FileStream
         Dim outputData_math_net_numerics_itime As IO.StreamWriter
         outputFile_math_net_numerics_itime = New System.IO.FileStream(Dateiname_iFFT_Zeit, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)
@@ -513,7 +513,7 @@ Partial Public Class Container_dBuV
         MathNet.Numerics.IntegralTransforms.Fourier.Forward(Set_Signal_input)
 
         Dim Dateiname_Rohdaten_RE_IM As String
-        Dateiname_Rohdaten_RE_IM = "D:/Math_Frequenz_Rohdaten_aus_ZeitKnoten0.txt"
+        Dateiname_Rohdaten_RE_IM = IO.Path.Combine(IO.Path.GetTempPath(), "Math_Frequenz_Rohdaten_aus_ZeitKnoten0.txt")
 
         Dim outputFile_math_net_numerics_Komplex As System.IO.FileStream
         Dim outputData_math_net_numerics_Komplex As IO.StreamWriter
@@ -537,7 +537,7 @@ Partial Public Class Container_dBuV
         Dim knoten_abstand_zeit As Double = 1 / FenstersamplingsFrequenz
         Dim zeit_abstand As Decimal = 1 / knoten_abstand_zeit
         Dim Dateiname_iFFT_Zeit As String
-        Dateiname_iFFT_Zeit = "D:/IFFT_Test_Time.txt"
+        Dateiname_iFFT_Zeit = IO.Path.Combine(IO.Path.GetTempPath(), "IFFT_Test_Time.txt")
         Dim outputFile_math_net_numerics_itime As System.IO.FileStream
         Dim outputData_math_net_numerics_itime As IO.StreamWriter
         outputFile_math_net_numerics_itime = New System.IO.FileStream(Dateiname_iFFT_Zeit, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.Read)

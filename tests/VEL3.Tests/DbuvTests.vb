@@ -522,6 +522,12 @@ Public Class DbuvTests
         Assert.Equal("iFFT_from_Sinalss_iFFT_Points_128", t.Text)
         Assert.Equal(1.0, CDbl(CType(t.y1_data_Node, Decimal()).Max()), 3)
         Assert.Equal(0.00000127, CDbl(t.x_data_Node(UBound(t.x_data_Node))), 9)
+        ' the single-shot and inverse-FFT test buttons write their debug dumps and add their result and time nodes
+        Ereignis(c.Button1, "OnClick", EventArgs.Empty)
+        Ereignis(c.Button2, "OnClick", EventArgs.Empty)
+        Ereignis(c.Button4, "OnClick", EventArgs.Empty)
+        Assert.Equal(2, c.TreeView_dBuV.Nodes(3).Nodes.Count)
+        Assert.Equal(3, c.TreeView_dBuV.Nodes(0).Nodes.Count)
     End Sub
 
     ' exports of a result (60, 80, 40 dBuV at 1, 2, 3 MHz): CSV (mag/phase), RE/IM, LTspice .lib AC and TD, .plt
