@@ -343,7 +343,7 @@ Partial Public Class Container_dBuV
     Public Sub UQ_Lib_file_erstellen_for_avg_werte_ohne_Phase(path As String, filename As String, _
                                                      SignalFrequenz_Array As My_dBuV_Node)
         ' Same file layout as the peak export, but levels come from y2_data_Node, indexed by
-        ' x_data_Node.
+        ' x_data_Node; where y2 holds the phase, they come from y1.
         Dim value, lin_Wert As Double
         Dim Filename_lib As String
         Filename_lib = path & filename & ".lib"
@@ -362,7 +362,7 @@ Partial Public Class Container_dBuV
         sw.WriteLine(".subckt " & filename & " 1 2")
         sw.WriteLine("B1 1 2 V=V(11,0) DB FREQ=")
         For i As Integer = 0 To UBound(SignalFrequenz_Array.x_data_Node)
-            lin_Wert = (10 ^ (SignalFrequenz_Array.y2_data_Node(i) / 20)) * 10 ^ -6
+            lin_Wert = (10 ^ (If(SignalFrequenz_Array.y2_data_Node_AVG_Phase = "phase", SignalFrequenz_Array.y1_data_Node(i), SignalFrequenz_Array.y2_data_Node(i)) / 20)) * 10 ^ -6
             'umrechnen in dB
             value = 20 * Math.Log10(lin_Wert)
             sw.WriteLine("+" & "(" & SignalFrequenz_Array.x_data_Node(i) * 10 ^ 6 & "," & value & "," & "0" & ")")

@@ -439,8 +439,8 @@ Partial Public Class Container_dBuV
         stream_writer_ix.WriteLine(".subckt " & filename & " 1 2")
         stream_writer_ix.WriteLine("B1 1 2 V=V(11,0) DB FREQ=")
 
-        ' Unlike the peak variant, the level here comes from y2_data_Node; with "avg" the
-        ' phase is written as 0.
+        ' Unlike the peak variant, with "avg" the level comes from y2_data_Node and the phase
+        ' is written as 0; otherwise y2 holds the phase and the level is y1.
         If SignalFrequenz_Array.y2_data_Node_AVG_Phase = "avg" Then
             For ix = 0 To UBound(SignalFrequenz_Array.x_data_Node)
                 we_Volt = 10 ^ (SignalFrequenz_Array.y2_data_Node(ix) / 20) * 10 ^ (-6)
@@ -449,7 +449,7 @@ Partial Public Class Container_dBuV
             Next
         Else
             For ix = 0 To UBound(SignalFrequenz_Array.x_data_Node)
-                we_Volt = 10 ^ (SignalFrequenz_Array.y2_data_Node(ix) / 20) * 10 ^ (-6)
+                we_Volt = 10 ^ (SignalFrequenz_Array.y1_data_Node(ix) / 20) * 10 ^ (-6)
                 we_dBVolt = 20 * Math.Log10(we_Volt)
                 stream_writer_ix.WriteLine("+(" & SignalFrequenz_Array.x_data_Node(ix) * 10 ^ (+6) & "," & we_dBVolt & "," & SignalFrequenz_Array.y2_data_Node(ix) & ")")
             Next

@@ -578,6 +578,26 @@ Public Class DbuvTests
         Assert.Equal(kopf.Concat({ein & "(1000000,1000) (2000000,10000) ", ein & "(2000000,10000) (3000000,100) ", "   }", "}"}), File.ReadAllLines(plt_neu))
     End Sub
 
+    ' avg LTspice .lib of a single shot (60 dBuV, phase 50 deg), with and without phase: the level is the magnitude
+    <Fact>
+    Public Sub Single_Shot_avg_Lib()
+        Dim c = Fenster()
+        Dim s = Fdd("ssl.fdd", 60)
+        File.WriteAllText(s, File.ReadAllText(s).Replace("scan settings", "single shot settings"))
+        Antworte(s)
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        Dim n As My_dBuV_Node = Knoten(c, 3, "ssl")
+        c.UQ_Lib_file_erstellen_for_avg_werte(Ordner & Path.DirectorySeparatorChar, "ssl_p", n)
+        Assert.Equal("+(1000000,-60,50)", File.ReadAllLines(Path.Combine(Ordner, "ssl_p.lib"))(7))
+        Klick(c, n)
+        c.ToLTSpiceBToolStripMenuItem.PerformClick()
+        c.RadioButton_avg_AC_Sim.Checked = True
+        File.Delete(Path.Combine(Ordner, "ssl_a.lib"))
+        Antworte(Path.Combine(Ordner, "ssl_a.lib"))
+        c.f_Source_for_AC_simulation_export_Start_Button6.PerformClick()
+        Assert.Equal("+(1000000,-60,0)", File.ReadAllLines(Path.Combine(Ordner, "ssl_a.lib"))(7))
+    End Sub
+
     ' LTspice TD export (peak): a DC first point of 60 dBuV (linear f axis) is 1 mV; a one-point result closes on pin 2
     <Fact>
     Public Sub Ergebnisse_TD_Export_DC_und_ein_Punkt()
