@@ -730,7 +730,7 @@ Partial Public Class Container_dBuV
                                     ' With a DEG unit in the header, the phase is stored as read.
                                     data_y2(i - l) = Spalte(2)
                                 Else
-                                    data_y2(i - l) = 0.01745329251994329576923690768489 * Spalte(2)
+                                    data_y2(i - l) = 57.295779513082320876798154814105 * Spalte(2)
                                 End If
 
                                 data_y3(i - l) = CDec(0)
@@ -783,7 +783,7 @@ Partial Public Class Container_dBuV
                                 ElseIf Einheit_Phase = "DEG" Then
                                     data_y2(i - l) = Spalte(2)
                                 Else
-                                    data_y2(i - l) = 0.01745329251994329576923690768489 * Spalte(2)
+                                    data_y2(i - l) = 57.295779513082320876798154814105 * Spalte(2)
                                 End If
 
                                 ' managment of average data
@@ -849,7 +849,7 @@ Partial Public Class Container_dBuV
                                 ElseIf Einheit_Phase = "DEG" Then
                                     data_y2(i - l) = Spalte(2)
                                 Else
-                                    data_y2(i - l) = 0.01745329251994329576923690768489 * Spalte(2)
+                                    data_y2(i - l) = 57.295779513082320876798154814105 * Spalte(2)
 
                                 End If
 

@@ -353,15 +353,19 @@ Public Class DbuvTests
         Antworte(Datei("mhz.csv", "# MHz Pk[dBuV]" & vbLf & "0.15,60" & vbLf & "30,40" & vbLf),
                  Datei("khz.csv", "# kHz Pk[dBuV]" & vbLf & "150,60" & vbLf & "30000,40" & vbLf),
                  Datei("v.csv", "! warnings : 0" & vbLf & "#    Hz  Pk[V]  Phase[deg]" & vbLf & "150000,0.001,0" & vbLf & "30000000,0.0001,0" & vbLf),
-                 Datei("ohne.csv", "150000,60" & vbLf & "30000000,40" & vbLf))
+                 Datei("ohne.csv", "150000,60" & vbLf & "30000000,40" & vbLf),
+                 Datei("rad.csv", "# MHz Pk[dBuV] Phase[rad]" & vbLf & "0.15,60,3.14159265358979" & vbLf & "30,40,0" & vbLf))
         c.FromCSVDataFreqMAGPeakToolStripMenuItem.PerformClick()
         c.FromCSVDataFreqMAGPeakToolStripMenuItem.PerformClick()
         c.import_Freq_MAG_Phase_DataToolStripMenuItem.PerformClick()
         c.FromCSVDataFreqMAGPeakToolStripMenuItem.PerformClick()
-        For Each n In {"mhz", "khz", "v", "ohne"}
+        c.import_Freq_MAG_Phase_DataToolStripMenuItem.PerformClick()
+        For Each n In {"mhz", "khz", "v", "ohne", "rad"}
             Assert.Equal({0.15D, 30D}, CType(Knoten(c, 3, n).x_data_Node, Decimal()))
             Assert.Equal({60D, 40D}, CType(Knoten(c, 3, n).y1_data_Node, Decimal()))
         Next
+        ' a phase given in radians is stored in degrees
+        Assert.Equal(180.0, CDbl(Knoten(c, 3, "rad").y2_data_Node(0)), 6)
     End Sub
 
     ' CST XY data (f [MHz], re, im) from the clipboard: 12 points from line
