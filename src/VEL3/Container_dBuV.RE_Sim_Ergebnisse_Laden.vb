@@ -448,9 +448,9 @@ Partial Public Class Container_dBuV
 
                 For i = Endu To UBound(Text)
                     Spalte = Text(i).Split(Trennzeichen, StringSplitOptions.RemoveEmptyEntries)
-                    ' This scan stops at the first non-numeric first column. It only counts rows;
-                    ' values are read in the loop below.
-                    If IsNumeric(Spalte(0)) = False Then
+                    ' This scan stops at the first blank line or non-numeric first column. It only
+                    ' counts rows; values are read in the loop below.
+                    If Spalte.Length = 0 OrElse IsNumeric(Spalte(0)) = False Then
                         Exit For
                     End If
                 Next

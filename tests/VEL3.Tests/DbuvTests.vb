@@ -791,6 +791,15 @@ Public Class DbuvTests
         Assert.Equal(-3.0, CDbl(c.TextBox_dBuV_Zeit_Amplitue_max.Text))
     End Sub
 
+    ' FFTEMI file (kHz) with a blank line after its data block
+    <Fact>
+    Public Sub FFTEMI_mit_Leerzeile()
+        Dim c = Fenster()
+        Antworte(Datei("fe.txt", "FFTEMI" & vbLf & "[Data]" & vbLf & "x" & vbLf & "y" & vbLf & "150 50 40 45 42" & vbLf & "300 60 50 55 52" & vbLf & vbLf))
+        c.öffner_Ergebniss_Daten_ToolStripMenuItem.PerformClick()
+        Assert.Equal({0.15D, 0.3D}, CType(Knoten(c, 3, "fe").x_data_Node, Decimal()))
+    End Sub
+
     ' EMC32 import of two files, the second without the EMC32 header: it is reported by name and
     ' the first one is imported
     <Fact>
