@@ -68,7 +68,7 @@ Public Class LT_Spice_Plot_Data
     Private Sub ToolStripButton21_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton21.Click
         ' Kopiere alles aus der Texbox in die Zwischenablage
         System.Windows.Forms.Clipboard.Clear()
-        System.Windows.Forms.Clipboard.SetText(Me.TextBox1.Text)
+        If Me.TextBox1.Text <> "" Then System.Windows.Forms.Clipboard.SetText(Me.TextBox1.Text)
         Nachricht_short_text_dBuv = "copy to clipboard,.... end !"
         Nachricht_full_text_dBuv = "copy to clipboard,.... end !"
         Nachricht_symbol_dBuv = 2

@@ -602,6 +602,17 @@ Public Class DbuvTests
         Assert.Equal("+(1000000,-60,0)", File.ReadAllLines(Path.Combine(Ordner, "ssl_a.lib"))(7))
     End Sub
 
+    ' copy of the LTspice plot text while none is loaded: the clipboard is left empty
+    <Fact>
+    Public Sub LTspice_Plot_leer_kopieren()
+        Fenster()
+        Using f As New LT_Spice_Plot_Data
+            f.Show()
+            f.ToolStripButton21.PerformClick()
+            Assert.False(Clipboard.ContainsText())
+        End Using
+    End Sub
+
     ' LTspice TD export (peak): a DC first point of 60 dBuV (linear f axis) is 1 mV; a one-point result closes on pin 2
     <Fact>
     Public Sub Ergebnisse_TD_Export_DC_und_ein_Punkt()
