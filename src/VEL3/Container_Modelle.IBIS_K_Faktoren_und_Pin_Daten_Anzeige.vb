@@ -281,9 +281,10 @@ Partial Public Class Container_Modelle
                 If UBound(Model_Nodes) >= 1 Then ReDim Preserve Model_Nodes(UBound(Model_Nodes) - 1)
                 ComboBox_IBIS_Model.Items.Clear()
                 ComboBox_IBIS_Model.Left = Label_IBIS_Model.Left + Label_IBIS_Model.Width + 10
-                ComboBox_IBIS_Model.Text = If(Array.Find(Model_Nodes, Function(m) m.Text.Split(t, StringSplitOptions.RemoveEmptyEntries).ElementAtOrDefault(1) = Label_IBIS_Model.Text), Model_Nodes(0)).Text
+                ComboBox_IBIS_Model.Text = Model_Nodes(0).Text
                 For i = 0 To UBound(Model_Nodes)
                     ComboBox_IBIS_Model.Items.Add(Model_Nodes(i).Text)
+                    If Model_Nodes(i).Text.Split(t, StringSplitOptions.RemoveEmptyEntries).ElementAtOrDefault(1) = Label_IBIS_Model.Text Then ComboBox_IBIS_Model.Text = Model_Nodes(i).Text
                     If Model_Nodes(i).Text.Length > neue_Breite Then neue_Breite = Model_Nodes(i).Text.Length
                 Next
             End If
