@@ -42,9 +42,9 @@ Partial Public Class Container_3D
                 ' with no message.
                 If InStr(daten_zwischenablage(0), "CST XY Data") Then
                     ' Frequencies are stored in MHz. A "Frequency / Hz" header scales by 1e-6
-                    ' (2500000 becomes 2.5), and with neither header the factor stays 1000000. The
-                    ' Hz check runs last, so it wins if both texts appear.
-                    faktr = 1000000
+                    ' (2500000 becomes 2.5), and with neither header, as with CST's usual GHz, the
+                    ' factor stays 1000. The Hz check runs last, so it wins if both texts appear.
+                    faktr = 1000
 
                     For I = 1 To 10
                         If InStr(daten_zwischenablage(I), "Frequency / MHz") Then

@@ -95,9 +95,9 @@ Partial Public Class Container_dBuV
             Next
 
             ' This sets the factor to MHz. A "Frequency / MHz" header keeps the value, "Frequency
-            ' / Hz" scales by 1e-6 (2500000 Hz gives 2.5), and any other header multiplies by 1e6.
-            ' Only lines up to the first data line are searched.
-            faktor_f_andern = 1000000
+            ' / Hz" scales by 1e-6 (2500000 Hz gives 2.5), and any other header, such as CST's usual
+            ' "Frequency / GHz", multiplies by 1000. Only lines up to the first data line are searched.
+            faktor_f_andern = 1000
 
             For i As Integer = 1 To start
                 If InStr(clip_XY_Data(i), "Frequency / MHz") Then
@@ -355,7 +355,7 @@ Partial Public Class Container_dBuV
                 End If
             Next
 
-            faktor_f_andern = 1000000
+            faktor_f_andern = 1000
 
             For i As Integer = 1 To start
                 If InStr(clip_XY_Data(i), "Frequency / MHz") Then

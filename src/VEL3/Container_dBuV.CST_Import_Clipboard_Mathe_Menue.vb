@@ -78,9 +78,9 @@ Partial Public Class Container_dBuV
                 Next i
 
                 'multiplikationsfaktor check
-                multiplikations_faktor = 1000000
+                multiplikations_faktor = 1000
                 ' The frequency is scaled by unit. MHz is kept as is, Hz is multiplied by 1e-6
-                ' (150000 Hz gives 0.15), and 1000000 applies when no unit line matches. The later
+                ' (150000 Hz gives 0.15), and 1000 (GHz) applies when no unit line matches. The later
                 ' check wins when both match.
                 For i = 1 To start_Line
                     If InStr(tmp_array_string(i), "Frequency / MHz") <> 0 Then
@@ -93,11 +93,15 @@ Partial Public Class Container_dBuV
                     End If
                 Next i
                 ' This check runs last, so it overrides the two above. An X/Unit line containing
-                ' "MHz" keeps the values, any other X/Unit line containing "Hz" scales by 1e-6.
+                ' "MHz" keeps the values, one with "GHz" scales by 1000, and any other X/Unit line
+                ' containing "Hz" scales by 1e-6.
                 For i = 1 To start_Line
                     If InStr(tmp_array_string(i), "X/Unit") <> 0 Then
                         If InStr(tmp_array_string(i), "MHz") <> 0 Then
                             multiplikations_faktor = 1
+                            Exit For
+                        ElseIf InStr(tmp_array_string(i), "GHz") <> 0 Then
+                            multiplikations_faktor = 1000
                             Exit For
                         ElseIf InStr(tmp_array_string(i), "Hz") <> 0 Then
                             multiplikations_faktor = 0.000001
@@ -322,7 +326,7 @@ Partial Public Class Container_dBuV
                 Next i
 
                 'multiplikationsfaktor check
-                multiplikations_faktor = 1000000
+                multiplikations_faktor = 1000
                 For i = 1 To start_Line
                     If InStr(tmp_array_string(i), "Frequency / MHz") <> 0 Then
                         multiplikations_faktor = 1

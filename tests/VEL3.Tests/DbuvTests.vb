@@ -385,14 +385,20 @@ Public Class DbuvTests
         Assert.All(CType(n.y1_data_Node, Decimal()), Sub(y) Assert.Equal(60.0, CDbl(y), 6))
     End Sub
 
-    ' CST XY data whose X/Unit line says MHz: the frequencies are kept in MHz
+    ' CST XY data whose X/Unit line says MHz: the frequencies are kept in MHz; a GHz header
+    ' or X/Unit line gives a factor 1000, in the dBuV and in the dB import
     <Fact>
-    Public Sub Ergebnisse_CST_X_Unit_MHz()
+    Public Sub Ergebnisse_CST_X_Unit_MHz_und_GHz()
         Dim c = Fenster()
-        Dim kopf = {"CST XY Data Exchange Format V2", "Curvelabel = S", "Plot type = Complex", "X/Unit = MHz"}.Concat(Enumerable.Repeat("", 16))
-        Clipboard.SetText(String.Join(vbLf, kopf.Concat(Enumerable.Range(1, 12).Select(Function(i) i & vbTab & "0.001" & vbTab & "0"))) & vbLf)
-        c.CSTData_dBuV_FromClipboardToolStripMenuItem.PerformClick()
-        Assert.Equal(Enumerable.Range(1, 12).Select(Function(i) CDec(i)), CType(CType(c.TreeView_dBuV.Nodes(3).LastNode, My_dBuV_Node).x_data_Node, Decimal()))
+        For Each fall In {({"X/Unit = MHz"}, 1, c.CSTData_dBuV_FromClipboardToolStripMenuItem),
+                          ({"Xlabel = Frequency / GHz"}, 1000, c.CSTData_dBuV_FromClipboardToolStripMenuItem),
+                          ({"Xlabel = Frequency / GHz", "X/Unit = GHz"}, 1000, c.CSTData_dBuV_FromClipboardToolStripMenuItem),
+                          ({"Xlabel = Frequency / GHz"}, 1000, c.CSTData_dB_FromClipboardToolStripMenuItem)}
+            Dim kopf = {"CST XY Data Exchange Format V2", "Curvelabel = S", "Plot type = Complex"}.Concat(fall.Item1).Concat(Enumerable.Repeat("", 17 - fall.Item1.Length))
+            Clipboard.SetText(String.Join(vbLf, kopf.Concat(Enumerable.Range(1, 12).Select(Function(i) i & vbTab & "0.001" & vbTab & "0"))) & vbLf)
+            fall.Item3.PerformClick()
+            Assert.Equal(Enumerable.Range(1, 12).Select(Function(i) CDec(i * fall.Item2)), CType(CType(c.TreeView_dBuV.Nodes(3).LastNode, My_dBuV_Node).x_data_Node, Decimal()))
+        Next
     End Sub
 
     ' limit lines: open two .lim files, min of both, save one and read it back, delete
